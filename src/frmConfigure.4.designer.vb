@@ -1,0 +1,4 @@
+Partial Class frmConfigure
+    Inherits System.Windows.Forms.Form
+
+End Class
