@@ -349,7 +349,7 @@ Partial Public Class frmMain
                     Dim child As Microsoft.Win32.RegistryKey
                     ' Read-only access is enough; a subkey that cannot be opened or read is
                     ' skipped.
-                    child = key.OpenSubKey(subkey, RegistryKeyPermissionCheck.Default, Security.AccessControl.RegistryRights.ExecuteKey)
+                    child = key.OpenSubKey(subkey, RegistryKeyPermissionCheck.Default, System.Security.AccessControl.RegistryRights.ExecuteKey)
                     Output &= (" **** " & child.Name & vbCrLf)
 
                     For Each value As String In child.GetValueNames
@@ -494,6 +494,9 @@ Partial Public Class frmMain
         writeDebug("frmMain : ToolPrint_Click -> Started", True)
         PrintToolStripMenuItem_Click(sender, e)
         writeDebug("frmMain : ToolPrint_Click -> Complete", True)
+    End Sub
+
+    Private Sub PrintToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem.Click
     End Sub
 
 #End Region

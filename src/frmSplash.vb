@@ -66,14 +66,14 @@ Public Class frmSplash
     Private Sub btnSupportFiles_Click(sender As Object, e As EventArgs) Handles btnSupportFiles.Click
         writeDebug("frmSplash : btnSupportFiles -> Clicked", True)
 
-        updateLatestVersions()
+        versionCheck.updateLatestVersions()
 
         frmMain.UpdateSupportFilesToolStripMenuItem_Click(sender, e)
 
         ' The update check runs only when checkUpdates is set, and only after the support files
         ' are refreshed.
         If checkUpdates Then
-            checkForUpdates(False)
+            versionCheck.checkForUpdates(False)
         End If
 
     End Sub

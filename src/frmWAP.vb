@@ -17,7 +17,7 @@ Public Class frmWAP
 
     Private Sub btnProcess_Click(sender As Object, e As EventArgs) Handles btnProcess.Click
         ' Clear out array
-        Erase ADIFRecords
+        ADIFRecords = Nothing
         Call configureGrid()
 
         ' Option Compare Text makes this match case-insensitive. Only this award has a processing

@@ -555,7 +555,7 @@ Partial Module modMain
 
     Dim mArray(2) As Array
     ' Without a countries list every DXCC is accepted.
-    If File.Exists(datapath & "\countries.txt") = False Then
+    If IO.File.Exists(datapath & "\countries.txt") = False Then
       Return True
     End If
 

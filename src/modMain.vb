@@ -179,7 +179,9 @@ Partial Module modMain
           Exit Select
       End Select
 
-      ' The subkey is opened writable. If it does not exist, it is created at the same path.
+      ' The subkey is opened writable. If it does not exist, it is created at the same path. A
+      ' trailing separator is dropped so that the key is the one ReadRegValue opens.
+      SubKeyName = SubKeyName.TrimEnd("\"c)
       SubKey = ParentKey.OpenSubKey(SubKeyName, True)
 
       If SubKey Is Nothing Then

@@ -1,0 +1,5 @@
+Public Class frmDownload
+    Inherits System.Windows.Forms.Form
+    Public Sub updateHRDCountryFile()
+    End Sub
+End Class

@@ -1,0 +1,3 @@
+Public Class frmImport
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Public Class frmWais
+    Inherits System.Windows.Forms.Form
+End Class
