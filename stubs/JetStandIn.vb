@@ -33,6 +33,8 @@ Namespace JetStandIn
 
         Public Function NativePath(ByVal p As String) As String
             If IO.Path.DirectorySeparatorChar = "\"c Then Return p
+            ' Under Mono the program's own folder comes from a code base such as "file:/opt/at".
+            If p.StartsWith("file:") Then p = p.Substring(5)
             p = p.Replace("\", "/")
             Do While p.Contains("//")
                 p = p.Replace("//", "/")

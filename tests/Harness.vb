@@ -50,6 +50,15 @@ Public Module Ui
         t.IsBackground = True
         t.Start()
         ready.WaitOne()
+        ' The program's forms are closed and the UI thread ends before the test domain unloads;
+        ' Mono's finalizers of live Windows Forms objects would otherwise stop the unload.
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub()
+                                                             Run(Sub()
+                                                                     CloseProgram()
+                                                                     host.Close()
+                                                                 End Sub)
+                                                             t.Join(5000)
+                                                         End Sub
     End Sub
 
     Private Sub Tick(sender As Object, e As EventArgs)
@@ -91,11 +100,7 @@ Public Module Ui
     ''' </summary>
     Public Sub StartProgram(Optional settings As Dictionary(Of String, String) = Nothing)
         Run(Sub()
-                For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
-                    If f IsNot host Then f.Dispose()
-                Next
-                If Award_Tracker.modMain.odbcConn IsNot Nothing Then Award_Tracker.modMain.odbcConn.Close()
-                If Award_Tracker.modMain.usedConn IsNot Nothing Then Award_Tracker.modMain.usedConn.Close()
+                CloseProgram()
                 Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\TELRENO", False)
                 If Directory.Exists(DataPath) Then Directory.Delete(DataPath, True)
                 Messages.Clear()
@@ -108,6 +113,14 @@ Public Module Ui
                 End If
                 Award_Tracker.My.MyProject.Forms.frmMain.Show()
             End Sub)
+    End Sub
+
+    Private Sub CloseProgram()
+        For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
+            If f IsNot host Then f.Dispose()
+        Next
+        If Award_Tracker.modMain.odbcConn IsNot Nothing Then Award_Tracker.modMain.odbcConn.Close()
+        If Award_Tracker.modMain.usedConn IsNot Nothing Then Award_Tracker.modMain.usedConn.Close()
     End Sub
 
     Public Function Setting(name As String) As String
