@@ -166,7 +166,7 @@ Partial Public Class frmMain
                     frmLoadDatabase.syncCommCat()
                 Case "cqlog"
                     frmLoadDatabase.syncCQLog()
-                Case "logger32"
+                Case "logger32", "adif file"
                     ' Logger32 has no dedicated reader and goes through the generic ADIF file
                     ' sync.
                     frmLoadDatabase.syncADIFFile()

@@ -414,6 +414,32 @@ Partial Public Class frmMain
 #End Region
 
 #Region " Search Queries "
+    Private Sub ToolSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolSearch.Click
+        writeDebug("frmMain : ToolSearch -> Clicked", True)
+        writeDebug("frmMain : ToolSearch_Click : Execute -> hideAllForms", True)
+        hideAllForms()
+        printDataGridView = frmSearch.DataGridView1
+        frmSearch.MdiParent = Me
+        frmSearch.Show()
+    End Sub
+
+    Private Sub DatabaseSearchToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DatabaseSearchToolStripMenuItem.Click
+        ToolSearch_Click(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Enabled while frmSearch or frmSearchQueries is open; saves the query that form shows.
+    ''' </summary>
+    Private Sub SaveSearchQueryToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveSearchQueryToolStripMenuItem.Click
+        writeDebug("frmMain : SaveSearchQueryToolStripMenuItem -> Clicked", True)
+        If frmSearchQueries.Visible Then
+            dialogSearchSave.setSearchSaveOptions(frmSearchQueries.textQuery.Text, frmSearchQueries.cmbSavedQueries.Text)
+            dialogSearchSave.ShowDialog()
+        Else
+            frmSearch.saveSearch()
+        End If
+    End Sub
+
     Private Sub EditSearchQueriesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditSearchQueriesToolStripMenuItem.Click
         writeDebug("frmMain : EditSearchQueriesToolStripMenuItem -> Clicked", True)
         writeDebug("frmMain : EditSearchQueriesToolStripMenuItem : Execute -> hideAllForms", True)

@@ -13,7 +13,7 @@ Partial Module modMain
     ''' </summary>
     Public Function LoadSearchFields()
         '//put the search fields in an array.
-        Dim sSearchFields As String() = "Address,Age,A Index,Ant Azimuth,Ant Elevation,Ant Path,ARRL Section,Band,Band Rcvd,Call,Check,Class,Comment,Continent,Contest Id,Country,County,CQ Zone,Distance,DXCC,eQSL QSL Rcvd,eQSL QSL Rcvd Date,eQSL QSL Sent,eQSL QSL Sent Date,FISTS,FISTS Century Club,Frequency,Frequency Rcvd,Gridsquare,IOTA,ITU Zone,K Index,Lat,Lon,LOTW QSL Rcvd,LOTW QSL Rcvd Date,LOTW QSL Sent,LOTW QSL Sent Date,Max Bursts,Mode,MS Shower,My City,My County,My Country,My CQ Zone,My FISTS,My Gridsquare,My IOTA,My ITU Zone,My Lat,My Lon,My Name,My Postal Code,My Rig,My Special Interest Group,My SIG Info,My State,My Street,Name,Prefix,Precedence,Prop Mode,QSL Rcvd,QSL Rcvd Date,QSL Sent,QSL Sent Date,QSO Date,QTH,Record Id,RST Rcvd,RST Sent,Sat Mode,Sat Name,Straight Key Century Club,Solar Flux,Special Interest Group,State,Ten-Ten,Time On,Time Off,TX Power,User Defined 0,User Defined 1,User Defined 2,User Defined 3,User Defined 4,User Defined 5,User Defined 6,User Defined 7,User Defined 8,User Defined 9".Split(CType(",", Char()))
+        Dim sSearchFields As String() = "Address,Age,A Index,Ant Azimuth,Ant Elevation,Ant Path,ARRL Section,Band,Band Rcvd,Call,Check,Class,Comment,Continent,Contest Id,Country,County,CQ Zone,Distance,DXCC,eQSL Rcvd,eQSL QSL Rcvd Date,eQSL Sent,eQSL QSL Sent Date,FISTS,FISTS Century Club,Frequency,Frequency Rcvd,Gridsquare,IOTA,ITU Zone,K Index,Lat,Lon,LOTW QSL Rcvd,LOTW QSL Rcvd Date,LOTW QSL Sent,LOTW QSL Sent Date,Max Bursts,Mode,MS Shower,My City,My County,My Country,My CQ Zone,My FISTS,My Gridsquare,My IOTA,My ITU Zone,My Lat,My Lon,My Name,My Postal Code,My Rig,My Special Interest Group,My SIG Info,My State,My Street,Name,Prefix,Precedence,Prop Mode,QSL Rcvd,QSL Rcvd Date,QSL Sent,QSL Sent Date,QSO Date,QTH,Record Id,RST Rcvd,RST Sent,Sat Mode,Sat Name,Straight Key Century Club,Solar Flux,Special Interest Group,State,Ten-Ten,Time On,Time Off,TX Power,User Defined 0,User Defined 1,User Defined 2,User Defined 3,User Defined 4,User Defined 5,User Defined 6,User Defined 7,User Defined 8,User Defined 9".Split(CType(",", Char()))
 
         For x As Integer = 0 To UBound(sSearchFields)
             SearchFieldList(x) = sSearchFields(x)
@@ -69,6 +69,10 @@ Partial Module modMain
                 FieldtoTable = "COL_EQSL_QSL_RCVD"
             Case "eQSL Sent"
                 FieldtoTable = "COL_EQSL_QSL_SENT"
+            Case "eQSL QSL Rcvd Date"
+                FieldtoTable = "COL_EQSL_QSLRDATE"
+            Case "eQSL QSL Sent Date"
+                FieldtoTable = "COL_EQSL_QSLSDATE"
             Case "FISTS"
                 FieldtoTable = "COL_FISTS"
             Case "FISTS Century Club"
@@ -93,6 +97,10 @@ Partial Module modMain
                 FieldtoTable = "COL_LOTW_QSL_RCVD"
             Case "LOTW QSL Sent"
                 FieldtoTable = "COL_LOTW_QSL_SENT"
+            Case "LOTW QSL Rcvd Date"
+                FieldtoTable = "COL_LOTW_QSLRDATE"
+            Case "LOTW QSL Sent Date"
+                FieldtoTable = "COL_LOTW_QSLSDATE"
             Case "Max Bursts"
                 FieldtoTable = "COL_MAX_BURSTS"
             Case "Mode"
@@ -145,9 +153,12 @@ Partial Module modMain
                 FieldtoTable = "COL_QSL_RCVD"
             Case "QSL Sent"
                 FieldtoTable = "COL_QSL_SENT"
-            ' QSO Date and Time On read the same column.
+            Case "QSL Rcvd Date"
+                FieldtoTable = "COL_QSLRDATE"
+            Case "QSL Sent Date"
+                FieldtoTable = "COL_QSLSDATE"
             Case "QSO Date"
-                FieldtoTable = "COL_TIME_ON"
+                FieldtoTable = "COL_QSO_DATE"
             Case "QTH"
                 FieldtoTable = "COL_QTH"
             Case "Record Id"
@@ -203,7 +214,7 @@ Partial Module modMain
         Return FieldtoTable
     End Function
     Public Function sqlAllFields()
-        Dim results As String = CStr(0)
+        Dim results As String = ""
 
         For x As Int16 = 0 To UBound(SearchFieldList)
             If SearchFieldList(x) = vbNullString Then Continue For
