@@ -346,15 +346,15 @@ Public Class frm070
                 DataGridView1.Columns.Add("call", "Call Sign")
                 ' Three rows per band give process070TriWARC three slots each, in the order 12M,
                 ' 17M, 30M.
-                DataGridView1.Rows.Add("12M", "", "", "", "")
-                DataGridView1.Rows.Add("12M", "", "", "", "")
-                DataGridView1.Rows.Add("12M", "", "", "", "")
-                DataGridView1.Rows.Add("17M", "", "", "", "")
-                DataGridView1.Rows.Add("17M", "", "", "", "")
-                DataGridView1.Rows.Add("17M", "", "", "", "")
-                DataGridView1.Rows.Add("30M", "", "", "", "")
-                DataGridView1.Rows.Add("30M", "", "", "", "")
-                DataGridView1.Rows.Add("30M", "", "", "", "")
+                DataGridView1.Rows.Add("12M", "", "", "")
+                DataGridView1.Rows.Add("12M", "", "", "")
+                DataGridView1.Rows.Add("12M", "", "", "")
+                DataGridView1.Rows.Add("17M", "", "", "")
+                DataGridView1.Rows.Add("17M", "", "", "")
+                DataGridView1.Rows.Add("17M", "", "", "")
+                DataGridView1.Rows.Add("30M", "", "", "")
+                DataGridView1.Rows.Add("30M", "", "", "")
+                DataGridView1.Rows.Add("30M", "", "", "")
 
             Case "12/12M"
                 pageHeader = "070 Club - 12/12M"
@@ -1382,7 +1382,7 @@ Public Class frm070
         Dim odbcReader As Odbc.OdbcDataReader
         Dim bResult As Boolean = False
 
-        sSQL = "SELECT * FROM contacts WHERE COL_TIME_ON >= 20000601"
+        sSQL = "SELECT * FROM contacts WHERE COL_QSO_DATE >= 20000601"
 
         sSQL = sSQL & " AND COL_DXCC = '1' AND COL_STATE <> ''"
 
@@ -2089,7 +2089,7 @@ Public Class frm070
         Dim odbcReader As Odbc.OdbcDataReader
         Dim bResult As Boolean = False
 
-        sSQL = "SELECT * FROM contacts WHERE COL_TIME_ON >= 20000601"
+        sSQL = "SELECT * FROM contacts WHERE COL_QSO_DATE >= 20000601"
 
         ' Only contacts with DXCC '291' and a non-empty state other than HI and AK are read. The
         ' state value then selects the grid row.

@@ -102,6 +102,7 @@ Public Class frm1010
             hideAllForms()
             frmConfigure.MdiParent = frmMain
             frmConfigure.Show()
+            Exit Sub
         End If
 
         If cmbAwards.Items(cmbAwards.SelectedIndex) = "VP Worked All States (WAS) Award" And checkVPDate() = False Then
@@ -109,6 +110,7 @@ Public Class frm1010
             hideAllForms()
             frmConfigure.MdiParent = frmMain
             frmConfigure.Show()
+            Exit Sub
         End If
 
         ' Cleared before each run; the process routines add primary keys to it through
@@ -626,7 +628,6 @@ Public Class frm1010
         Dim numRecords As Long = countRecords(True)
 
         Dim strSql As String = Nothing
-        Dim timeconv As DateTime
 
         strSql = "SELECT * FROM contacts"
         strSql = strSql & " WHERE COL_TEN_TEN > 0" &
@@ -647,14 +648,11 @@ Public Class frm1010
             ' addToExport runs before the cells are filled. If a later line in the block throws,
             ' this key is still in the export while the row shows nothing.
             addToExport(selectContinentDR("COL_PRIMARY_KEY").ToString)
-            ' COL_TIME_ON must convert to a DateTime here. If it does not, the Africa row is left
-            ' blank by the Catch.
-            timeconv = selectContinentDR("COL_TIME_ON")
             DataGridView1.Item(1, 0).Value = selectContinentDR("COL_TEN_TEN").ToString.Trim
             DataGridView1.Item(2, 0).Value = selectContinentDR("COL_CALL").ToString.Trim
             DataGridView1.Item(3, 0).Value = selectContinentDR("COL_NAME").ToString.Trim
             DataGridView1.Item(4, 0).Value = selectContinentDR("COL_COUNTRY").ToString.Trim
-            DataGridView1.Item(5, 0).Value = timeconv.ToString("yyyy-MM-dd")
+            DataGridView1.Item(5, 0).Value = convertADIFDate(selectContinentDR("COL_QSO_DATE").ToString)
         Catch AFException As Exception
         End Try
         selectContinentDR.Close()
@@ -663,7 +661,7 @@ Public Class frm1010
         strSql = "SELECT * FROM contacts"
         strSql = strSql & " WHERE COL_TEN_TEN > 0" &
                 " AND COL_CONT = 'AS'" &
-                " AND COL_TIME_ON >= " & tentenDate
+                " AND COL_QSO_DATE >= " & tentenDate
 
         strSql = strSql & AddFilters(Me)
 
@@ -691,7 +689,7 @@ Public Class frm1010
         strSql = "SELECT * FROM contacts"
         strSql = strSql & " WHERE COL_TEN_TEN > 0" &
                 " AND COL_CONT = 'EU'" &
-                " AND COL_TIME_ON >= " & tentenDate
+                " AND COL_QSO_DATE >= " & tentenDate
 
         strSql = strSql & AddFilters(Me)
 
@@ -717,7 +715,7 @@ Public Class frm1010
         strSql = "SELECT * FROM contacts"
         strSql = strSql & " WHERE COL_TEN_TEN > 0" &
                 " AND COL_CONT = 'NA'" &
-                " AND COL_TIME_ON >= " & tentenDate
+                " AND COL_QSO_DATE >= " & tentenDate
 
         strSql = strSql & AddFilters(Me)
 
@@ -743,7 +741,7 @@ Public Class frm1010
         strSql = "SELECT * FROM contacts"
         strSql = strSql & " WHERE COL_TEN_TEN > 0" &
                 " AND COL_CONT = 'OC'" &
-                " AND COL_TIME_ON >= " & tentenDate
+                " AND COL_QSO_DATE >= " & tentenDate
 
         strSql = strSql & AddFilters(Me)
 
@@ -770,7 +768,7 @@ Public Class frm1010
         strSql = "SELECT * FROM contacts"
         strSql = strSql & " WHERE COL_TEN_TEN > 0" &
                 " AND COL_CONT = 'SA'" &
-                " AND COL_TIME_ON >= " & tentenDate
+                " AND COL_QSO_DATE >= " & tentenDate
 
         strSql = strSql & AddFilters(Me)
 
@@ -919,7 +917,7 @@ Public Class frm1010
             If okToAdd = True Then
 
                 addToExport(odbcDR("COL_PRIMARY_KEY").ToString)
-                DataGridView1.Rows.Add(DataGridView1.Rows.Count, odbcDR("COL_CALL").ToString.Trim, odbcDR("COL_NAME").ToString.Trim, odbcDR("COL_COUNTRY").ToString.Trim, convertADIFDate(odbcDR("COL_TIME_ON").ToString.Trim), odbcDR("COL_TEN_TEN").ToString.Trim)
+                DataGridView1.Rows.Add(DataGridView1.Rows.Count, odbcDR("COL_CALL").ToString.Trim, odbcDR("COL_NAME").ToString.Trim, odbcDR("COL_COUNTRY").ToString.Trim, convertADIFDate(odbcDR("COL_QSO_DATE").ToString), odbcDR("COL_TEN_TEN").ToString.Trim)
 
                 numRecRows = DataGridView1.Rows.Count - 1
                 frmMain.statusRecords.Text = "Displaying " & numRecRows.ToString.PadLeft(5) & " Records"
@@ -958,7 +956,7 @@ Public Class frm1010
         strSql = "SELECT * FROM contacts"
         strSql = strSql & " WHERE COL_TEN_TEN > 0" &
                 " AND COL_MODE = 'CW'" &
-                " AND COL_TIME_ON >= " & tentenDate
+                " AND COL_QSO_DATE >= " & tentenDate
 
         strSql = strSql & AddFilters(Me)
 
@@ -1031,7 +1029,7 @@ Public Class frm1010
 
         strSql = "SELECT * FROM contacts"
         strSql = strSql & " WHERE COL_TEN_TEN > 0" &
-                " AND COL_TIME_ON >= " & tentenDate
+                " AND COL_QSO_DATE >= " & tentenDate
 
         strSql = strSql & " AND ("
         strSql = strSql & "COL_MODE = 'AMTORFEC'" &
@@ -1114,7 +1112,7 @@ Public Class frm1010
         Dim odbcDR As OdbcDataReader
         Dim okToAdd As Boolean = False
 
-        strSql = "SELECT * FROM contacts WHERE COL_TEN_TEN > 0 AND COL_PFX <> '' AND COL_TIME_ON >= " & tentenDate
+        strSql = "SELECT * FROM contacts WHERE COL_TEN_TEN > 0 AND COL_PFX <> '' AND COL_QSO_DATE >= " & tentenDate
 
         strSql = strSql & AddFilters(Me)
         strSql = strSql & " ORDER BY " & "COL_PFX"
@@ -1182,7 +1180,7 @@ Public Class frm1010
 
         ' The column named in the registry is spliced straight into the SQL. It must be a real
         ' column of contacts, or ExecuteReader throws. Rows with a blank value in it are left out.
-        strSql = "SELECT * FROM contacts WHERE " & strFieldName & " <> '' AND COL_TIME_ON >= " & tentenvpDate
+        strSql = "SELECT * FROM contacts WHERE " & strFieldName & " <> '' AND COL_QSO_DATE >= " & tentenvpDate
 
         strSql = strSql & AddFilters(Me)
 

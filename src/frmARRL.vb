@@ -535,11 +535,11 @@ Public Class frmARRL
         odbcReader.Close()
         odbcCmd.Dispose()
 
-        ' A continent counts as worked when its Operator Name cell is non-empty. The cells start
-        ' as empty strings, so ToString never meets an unset value.
+        ' A continent counts as worked when its Call Sign cell is non-empty. The cells start as
+        ' empty strings, so ToString never meets an unset value.
         rCount = 0
         For i = 0 To 5
-            If DataGridView1.Rows(i).Cells(2).Value.ToString.Trim <> Nothing Then
+            If DataGridView1.Rows(i).Cells(1).Value.ToString.Trim <> Nothing Then
                 rCount += 1
             End If
         Next
@@ -1132,10 +1132,7 @@ Public Class frmARRL
                     frmShowMore.DataGridView1.Columns.Add("qslsent", "LOTW Sent")
 
                     While sqlReader.Read()
-                        ' A COL_QSO_DATE that cannot convert to Date throws and stops the list at
-                        ' the rows read so far. The dialog still opens.
-                        Dim d As Date = sqlReader("COL_QSO_DATE")
-                        frmShowMore.DataGridView1.Rows.Add(sval, d.ToString("yyyy-MM-dd"), sqlReader("COL_CALL").ToString, sqlReader("COL_BAND").ToString, sqlReader("COL_MODE").ToString, sqlReader("COL_QSL_SENT").ToString, sqlReader("COL_LOTW_QSL_SENT").ToString)
+                        frmShowMore.DataGridView1.Rows.Add(sval, convertADIFDate(sqlReader("COL_QSO_DATE").ToString), sqlReader("COL_CALL").ToString, sqlReader("COL_BAND").ToString, sqlReader("COL_MODE").ToString, sqlReader("COL_QSL_SENT").ToString, sqlReader("COL_LOTW_QSL_SENT").ToString)
                     End While
                 Catch ex As Exception
                     writeDebug("frmARRL : DataGridView1_CellDoubleClick : Error -> " & ex.Message, True)
@@ -1189,8 +1186,7 @@ Public Class frmARRL
                     frmShowMore.DataGridView1.Columns.Add("qslsent", "LOTW Sent")
 
                     While sqlReader.Read()
-                        Dim d As Date = sqlReader("COL_QSO_DATE")
-                        frmShowMore.DataGridView1.Rows.Add(sval, d.ToString("yyyy-MM-dd"), sqlReader("COL_CALL").ToString, sqlReader("COL_BAND").ToString, sqlReader("COL_MODE").ToString, sqlReader("COL_QSL_SENT").ToString, sqlReader("COL_LOTW_QSL_SENT").ToString)
+                        frmShowMore.DataGridView1.Rows.Add(sval, convertADIFDate(sqlReader("COL_QSO_DATE").ToString), sqlReader("COL_CALL").ToString, sqlReader("COL_BAND").ToString, sqlReader("COL_MODE").ToString, sqlReader("COL_QSL_SENT").ToString, sqlReader("COL_LOTW_QSL_SENT").ToString)
                     End While
                 Catch ex As Exception
                     writeDebug("frmARRL : DataGridView1_CellDoubleClick : Error -> " & ex.Message, True)

@@ -431,7 +431,7 @@ Public Class frmCQ
                         DataGridView1.Item(4, row).Value = dbDataReader("COL_BAND").ToString.Trim
                         DataGridView1.Item(5, row).Value = dbDataReader("COL_MODE").ToString.Trim
 
-                        recAdded = DataGridView1.Rows.Count - 1
+                        recAdded += 1
                         frmMain.statusRecords.Text = "Displaying " & recAdded.ToString.PadLeft(5) & " Records"
                         System.Windows.Forms.Application.DoEvents()
 

@@ -28,6 +28,7 @@ Public Class frmGeneral
         cmbAwards.Items.Add("Unique Calls - Card Sent")
         cmbAwards.Items.Add("Unique Calls - Card Not Sent")
 
+        cmbAwards.Items.Add("User Defined 0")
         cmbAwards.Items.Add("User Defined 1")
         cmbAwards.Items.Add("User Defined 2")
         cmbAwards.Items.Add("User Defined 3")
@@ -37,7 +38,6 @@ Public Class frmGeneral
         cmbAwards.Items.Add("User Defined 7")
         cmbAwards.Items.Add("User Defined 8")
         cmbAwards.Items.Add("User Defined 9")
-        cmbAwards.Items.Add("User Defined 10")
 
         ' Setting the index raises SelectedIndexChanged. That builds the grid and reads the award
         ' URL before the first Process click.
@@ -77,8 +77,10 @@ Public Class frmGeneral
                 Call processGrid()
             Case "Unique Calls - Card Sent"
                 DataGridView1.Rows.Clear()
-                Call processUniqueCalls()
+                Call processUniqueCalls(True)
             Case "Unique Calls - Card Not Sent"
+                DataGridView1.Rows.Clear()
+                Call processUniqueCalls(False)
             Case "User Defined 0"
                 DataGridView1.Rows.Clear()
                 Call processGeneric("COL_USER_DEFINED_0")
@@ -236,6 +238,7 @@ Public Class frmGeneral
             Case "User Defined 0"
                 pageHeader = "User Defined"
                 DataGridView1.Columns.Add("rec", "Record")
+                DataGridView1.Columns.Add("field", "User Defined 0")
                 DataGridView1.Columns.Add("call", "Call Sign")
                 DataGridView1.Columns.Add("band", "Band")
                 DataGridView1.Columns.Add("mode", "Mode")
@@ -744,7 +747,7 @@ Public Class frmGeneral
         Next column
     End Sub
 
-    Private Sub processUniqueCalls()
+    Private Sub processUniqueCalls(cardSent As Boolean)
         Dim eSql As String = vbNullString
         Dim dbRecordCount As Long = countRecords(False)
         Dim recordCount As Long = 0
@@ -754,12 +757,14 @@ Public Class frmGeneral
 
         'Build Select Query
         eSql = "SELECT * FROM contacts"
+        eSql = eSql & If(cardSent, " WHERE COL_QSL_SENT = ?", " WHERE (COL_QSL_SENT <> ? OR COL_QSL_SENT IS NULL)")
         eSql = eSql & AddFilters(Me)
         ' Sorting by call keeps the first record read for each call sign; column 1 is the
         ' duplicate check.
         eSql = eSql & " ORDER BY COL_CALL"
 
         Dim dbCommand As OdbcCommand = New OdbcCommand(eSql, odbcConn)
+        dbCommand.Parameters.AddWithValue("@sent", "Y")
         drLocal = dbCommand.ExecuteReader()
 
         Try
@@ -769,14 +774,17 @@ Public Class frmGeneral
                 If SearchExisting(DataGridView1, 1, drLocal.Item("COL_CALL").ToString.Trim) Then bProcess = False
                 If bProcess Then
                     addToExport(drLocal.Item("COL_PRIMARY_KEY").ToString)
-                    DataGridView1.Rows.Add(DataGridView1.Rows.Count,
+                    Dim cells As New List(Of Object) From {DataGridView1.Rows.Count,
                                            drLocal.Item("COL_CALL").ToString.Trim,
                                            drLocal.Item("COL_QSL_SENT").ToString.Trim,
                                            convertADIFDate(drLocal.Item("COL_QSLSDATE").ToString),
                                            UCase(drLocal.Item("COL_BAND").ToString.Trim),
                                            drLocal.Item("COL_MODE").ToString.Trim,
                                            drLocal.Item("COL_COUNTRY").ToString.Trim,
-                                           convertADIFDate(drLocal.Item("COL_QSO_DATE").ToString))
+                                           convertADIFDate(drLocal.Item("COL_QSO_DATE").ToString)}
+                    ' The Card Not Sent grid has no QSL Sent Date column.
+                    If Not cardSent Then cells.RemoveAt(3)
+                    DataGridView1.Rows.Add(cells.ToArray())
                     rowCount = DataGridView1.Rows.Count - 1
                     frmMain.statusRecords.Text = "Displaying " & rowCount.ToString.PadLeft(5) & " Records"
                     Application.DoEvents()

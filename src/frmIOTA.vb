@@ -1577,10 +1577,10 @@ Public Class frmIOTA
             ' SET TIME ON
             Dim timeUsed As String = CStr(odbcReader2("COL_TIME_ON"))
 
-            writeDebug("frmIOTA : processIOTAWorldDiploma : Execute -> checkIOTAWestIndies", True)
-            ' A contact can fill a World Diploma row only when checkIOTAWestIndies returns True
-            ' for its reference.
-            If checkIOTAWestIndies(odbcReader2("COL_IOTA").ToString.Trim) = False Then
+            writeDebug("frmIOTA : processIOTAWorldDiploma : Execute -> checkIOTAId", True)
+            ' A contact can fill a World Diploma row only when checkIOTAId returns True for its
+            ' reference.
+            If checkIOTAId(odbcReader2("COL_IOTA").ToString.Trim) = False Then
                 isValid = False
             End If
 

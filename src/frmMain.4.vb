@@ -166,6 +166,8 @@ Partial Public Class frmMain
                     frmLoadDatabase.syncCommCat()
                 Case "cqlog"
                     frmLoadDatabase.syncCQLog()
+                Case "adif file"
+                    frmLoadDatabase.syncADIFFile()
                 Case "logger32"
                     ' Logger32 has no dedicated reader and goes through the generic ADIF file
                     ' sync.
@@ -510,7 +512,7 @@ Partial Public Class frmMain
         frmConfigure.Show()
     End Sub
 
-    Private Sub toolOMISS_Click(sender As Object, e As EventArgs) Handles toolOMISS.Click
+    Private Sub toolOMISS_Click(sender As Object, e As EventArgs) Handles toolOMISS.Click, OMISSToolStripMenuItem.Click
         writeDebug("frmMain : toolOMISS_Click -> Started", True)
         writeDebug("frmMain : toolOMISS_Click : Execute -> hideAllForms()", True)
         hideAllForms()
@@ -521,7 +523,7 @@ Partial Public Class frmMain
         writeDebug("frmMain : toolOMISS_Click -> Complete", True)
     End Sub
 
-    Private Sub tool070_Click(sender As Object, e As EventArgs) Handles tool070.Click
+    Private Sub tool070_Click(sender As Object, e As EventArgs) Handles tool070.Click, ClubToolStripMenuItem.Click
         writeDebug("frmMain : tool070_Click -> Started", True)
         writeDebug("frmMain : tool070_Click : Execute -> hideAllForms()", True)
         hideAllForms()

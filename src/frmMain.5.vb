@@ -134,7 +134,7 @@ Partial Public Class frmMain
         writeDebug("frmMain : ImportAwardTrackerV1xFilesToolStripMenuItem_Click -> Complete", True)
     End Sub
 
-    Private Sub EPCClubToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EPCClubToolStripMenuItem.Click
+    Private Sub EPCClubToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EPCClubToolStripMenuItem.Click, ToolEPC.Click
         writeDebug("frmMain : EPCClubToolStripMenuItem_Click -> Started", True)
         printForm = frmEPC
         printDataGridView = frmEPC.DataGridView1

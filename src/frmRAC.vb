@@ -158,8 +158,8 @@ Public Class frmRAC
         cmd = New OdbcCommand(qry, odbcConn)
 
         ' DXCC entity 1 is Canada in the ADIF numbering. Only contacts with a state and a
-        ' COL_TIME_ON on or after the given bound are read.
-        qry = "SELECT * FROM contacts WHERE COL_DXCC = '1' AND COL_STATE <> '' AND COL_TIME_ON >= #1977-07-01#"
+        ' COL_QSO_DATE on or after the given bound are read.
+        qry = "SELECT * FROM contacts WHERE COL_DXCC = '1' AND COL_STATE <> '' AND COL_QSO_DATE >= 19770701"
 
         ' AddFilters(Me) reads this form's filter controls. Its text is appended after the base
         ' WHERE conditions, so it must come after them.
@@ -262,7 +262,7 @@ Public Class frmRAC
         cmd = New OdbcCommand(qry, odbcConn)
 
         qry = "SELECT * FROM contacts"
-        qry = qry & " WHERE COL_DXCC = '1' AND COL_STATE <> '' AND COL_TIME_ON >= 19770701"
+        qry = qry & " WHERE COL_DXCC = '1' AND COL_STATE <> '' AND COL_QSO_DATE >= 19770701"
 
         qry = qry & AddFilters(Me)
 
@@ -340,6 +340,30 @@ Public Class frmRAC
                         DataGridView1.Item(2, 5).Value = convertADIFTime(theTime)
                         DataGridView1.Item(3, 5).Value = dr("COL_BAND").ToString.Trim
                         DataGridView1.Item(4, 5).Value = dr("COL_MODE").ToString.Trim
+                    ElseIf dr("COL_QTH").ToString.ToUpper.Contains("WINNIPEG") And dr("COL_STATE").ToString.Trim.ToUpper = "MB" And DataGridView1.Item(1, 6).Value = Nothing Then
+                        addToExport(dr("COL_PRIMARY_KEY").ToString)
+                        DataGridView1.Item(1, 6).Value = convertADIFDate(theDate)
+                        DataGridView1.Item(2, 6).Value = convertADIFTime(theTime)
+                        DataGridView1.Item(3, 6).Value = dr("COL_BAND").ToString.Trim
+                        DataGridView1.Item(4, 6).Value = dr("COL_MODE").ToString.Trim
+                    ElseIf dr("COL_QTH").ToString.ToUpper.Contains("REGINA") And dr("COL_STATE").ToString.Trim.ToUpper = "SK" And DataGridView1.Item(1, 7).Value = Nothing Then
+                        addToExport(dr("COL_PRIMARY_KEY").ToString)
+                        DataGridView1.Item(1, 7).Value = convertADIFDate(theDate)
+                        DataGridView1.Item(2, 7).Value = convertADIFTime(theTime)
+                        DataGridView1.Item(3, 7).Value = dr("COL_BAND").ToString.Trim
+                        DataGridView1.Item(4, 7).Value = dr("COL_MODE").ToString.Trim
+                    ElseIf dr("COL_QTH").ToString.ToUpper.Contains("EDMONTON") And dr("COL_STATE").ToString.Trim.ToUpper = "AB" And DataGridView1.Item(1, 8).Value = Nothing Then
+                        addToExport(dr("COL_PRIMARY_KEY").ToString)
+                        DataGridView1.Item(1, 8).Value = convertADIFDate(theDate)
+                        DataGridView1.Item(2, 8).Value = convertADIFTime(theTime)
+                        DataGridView1.Item(3, 8).Value = dr("COL_BAND").ToString.Trim
+                        DataGridView1.Item(4, 8).Value = dr("COL_MODE").ToString.Trim
+                    ElseIf dr("COL_QTH").ToString.ToUpper.Contains("VICTORIA") And dr("COL_STATE").ToString.Trim.ToUpper = "BC" And DataGridView1.Item(1, 9).Value = Nothing Then
+                        addToExport(dr("COL_PRIMARY_KEY").ToString)
+                        DataGridView1.Item(1, 9).Value = convertADIFDate(theDate)
+                        DataGridView1.Item(2, 9).Value = convertADIFTime(theTime)
+                        DataGridView1.Item(3, 9).Value = dr("COL_BAND").ToString.Trim
+                        DataGridView1.Item(4, 9).Value = dr("COL_MODE").ToString.Trim
 
                     End If
                 Catch ex As Exception

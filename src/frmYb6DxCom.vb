@@ -21,7 +21,7 @@ Public Class frmYb6DxCom
 
         configureGrid(cmbAwards.SelectedIndex)
 
-        If cmbAwards.SelectedText = "President Award (3 Mode)" Then
+        If cmbAwards.SelectedItem = "President Award (3 Mode)" Then
             processPresident3Mode()
         End If
 
@@ -96,24 +96,24 @@ Public Class frmYb6DxCom
                     ' Option Compare Text makes these mode tests case-insensitive. SSB, AM and FM
                     ' count as phone, CW stands alone, and every other mode falls to data/digital.
                     If rsRecord("COL_MODE") = "SSB" Or rsRecord("COL_MODE").ToString = "AM" Or rsRecord("COL_MODE").ToString = "FM" Then
-                        DataGridView1.Item(1, 1).Value = rsRecord("COL_MODE").ToString
-                        DataGridView1.Item(1, 2).Value = rsRecord("COL_QSO_DATE").ToString
-                        DataGridView1.Item(1, 3).Value = rsRecord("COL_CALL").ToString
-                        DataGridView1.Item(1, 4).Value = rsRecord("COL_NAME").ToString
-                        DataGridView1.Item(1, 5).Value = rsRecord("COL_BAND").ToString
+                        DataGridView1.Item(1, 0).Value = rsRecord("COL_MODE").ToString
+                        DataGridView1.Item(2, 0).Value = rsRecord("COL_QSO_DATE").ToString
+                        DataGridView1.Item(3, 0).Value = rsRecord("COL_CALL").ToString
+                        DataGridView1.Item(4, 0).Value = rsRecord("COL_NAME").ToString
+                        DataGridView1.Item(5, 0).Value = rsRecord("COL_BAND").ToString
                     Else
                         If rsRecord("COL_MODE") = "CW" Then
-                            DataGridView1.Item(2, 1).Value = rsRecord("COL_MODE").ToString
-                            DataGridView1.Item(2, 2).Value = rsRecord("COL_QSO_DATE").ToString
-                            DataGridView1.Item(2, 3).Value = rsRecord("COL_CALL").ToString
-                            DataGridView1.Item(2, 4).Value = rsRecord("COL_NAME").ToString
-                            DataGridView1.Item(2, 5).Value = rsRecord("COL_BAND").ToString
+                            DataGridView1.Item(1, 1).Value = rsRecord("COL_MODE").ToString
+                            DataGridView1.Item(2, 1).Value = rsRecord("COL_QSO_DATE").ToString
+                            DataGridView1.Item(3, 1).Value = rsRecord("COL_CALL").ToString
+                            DataGridView1.Item(4, 1).Value = rsRecord("COL_NAME").ToString
+                            DataGridView1.Item(5, 1).Value = rsRecord("COL_BAND").ToString
                         Else
-                            DataGridView1.Item(3, 1).Value = rsRecord("COL_MODE").ToString
-                            DataGridView1.Item(3, 2).Value = rsRecord("COL_QSO_DATE").ToString
-                            DataGridView1.Item(3, 3).Value = rsRecord("COL_CALL").ToString
-                            DataGridView1.Item(3, 4).Value = rsRecord("COL_NAME").ToString
-                            DataGridView1.Item(3, 5).Value = rsRecord("COL_BAND").ToString
+                            DataGridView1.Item(1, 2).Value = rsRecord("COL_MODE").ToString
+                            DataGridView1.Item(2, 2).Value = rsRecord("COL_QSO_DATE").ToString
+                            DataGridView1.Item(3, 2).Value = rsRecord("COL_CALL").ToString
+                            DataGridView1.Item(4, 2).Value = rsRecord("COL_NAME").ToString
+                            DataGridView1.Item(5, 2).Value = rsRecord("COL_BAND").ToString
                         End If
                     End If
 

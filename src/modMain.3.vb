@@ -356,6 +356,9 @@ Partial Module modMain
         omissWAS6Band = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "OMISS WAS6Band", sErr)
         writeDebug("modMain : LoadSettings : omissWAS6Band -> " & omissWAS6Band, True)
 
+        omissWAS7Band = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "OMISS WAS7Band", sErr)
+        writeDebug("modMain : LoadSettings : omissWAS7Band -> " & omissWAS7Band, True)
+
         podxsPSKGolfURL = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "070 PSK Golf URL", sErr)
         writeDebug("modMain : LoadSettings : podxsPSKGolfURL -> " & podxsPSKGolfURL, True)
 

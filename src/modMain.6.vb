@@ -307,12 +307,12 @@ Partial Module modMain
     End Function
     Function checkIOTAArcticIsles(iotaGroup As String)
         writeDebug("modMain : checkIOTAArticIsles : iotaGroup -> " & iotaGroup, True)
-        If Not File.Exists(datapath & "\iotaarticisles.txt") Then
-            writeDebug("modMain : checkIOTAArticIsles : Eror -> iotaarticisles.txt does not exist", True)
+        If Not File.Exists(datapath & "\iotaarcticisles.txt") Then
+            writeDebug("modMain : checkIOTAArticIsles : Eror -> iotaarcticisles.txt does not exist", True)
             Return True
         End If
         Dim splitline() As String
-        Dim acsr As StreamReader = New StreamReader(datapath & "\iotaarticisles.txt")
+        Dim acsr As StreamReader = New StreamReader(datapath & "\iotaarcticisles.txt")
 
         Do While acsr.Peek() <> -1
             splitline = acsr.ReadLine().Split(",")

@@ -400,9 +400,9 @@ Partial Module modMain
             ' entered.
             If getControlValue(theForm, "radioPowerLess", "groupPower") = "True" Then
                 filterWhere &= " AND COL_TX_PWR < " & Val(filterPower)
-            ElseIf getControlValue(theForm, "radioPowerEq", "groupPower") = "True" Then
+            ElseIf getControlValue(theForm, "radioPowerEqual", "groupPower") = "True" Then
                 filterWhere &= " AND COL_TX_PWR = " & Val(filterPower)
-            ElseIf getControlValue(theForm, "radioPowerGreat", "groupPower") = "True" Then
+            ElseIf getControlValue(theForm, "radioPowerGreater", "groupPower") = "True" Then
                 filterWhere &= " AND COL_TX_PWR > " & Val(filterPower)
             End If
         End If
