@@ -133,7 +133,7 @@ Public Class AwardTests
     ''' <summary>Clicks the program's menu item or toolbar button and returns the award form it shows.</summary>
     Private Shared Function Open(item As Func(Of frmMain, ToolStripItem), form As Func(Of Form)) As Form
         Return Ui.RunGet(Function()
-                             item(Award_Tracker.My.MyProject.Forms.frmMain).PerformClick()
+                             item(AT.Forms.frmMain).PerformClick()
                              Assert.True(form().Visible)
                              Return form()
                          End Function)
