@@ -510,7 +510,7 @@ Partial Public Class frmMain
         frmConfigure.Show()
     End Sub
 
-    Private Sub toolOMISS_Click(sender As Object, e As EventArgs) Handles toolOMISS.Click
+    Private Sub toolOMISS_Click(sender As Object, e As EventArgs) Handles toolOMISS.Click, OMISSToolStripMenuItem.Click
         writeDebug("frmMain : toolOMISS_Click -> Started", True)
         writeDebug("frmMain : toolOMISS_Click : Execute -> hideAllForms()", True)
         hideAllForms()
@@ -521,7 +521,7 @@ Partial Public Class frmMain
         writeDebug("frmMain : toolOMISS_Click -> Complete", True)
     End Sub
 
-    Private Sub tool070_Click(sender As Object, e As EventArgs) Handles tool070.Click
+    Private Sub tool070_Click(sender As Object, e As EventArgs) Handles tool070.Click, ClubToolStripMenuItem.Click
         writeDebug("frmMain : tool070_Click -> Started", True)
         writeDebug("frmMain : tool070_Click : Execute -> hideAllForms()", True)
         hideAllForms()
