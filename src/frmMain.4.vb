@@ -612,4 +612,12 @@ Partial Public Class frmMain
         writeDebug("frmMain: ACLogToolsToolStripMenuItem_Click -> Complete", True)
     End Sub
 
+    Private Sub HamRadioDeluxeToolsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles HamRadioDeluxeToolsToolStripMenuItem.Click
+        writeDebug("frmMain: HamRadioDeluxeToolsToolStripMenuItem: Clicked -> Execute hideAllForms", True)
+        hideAllForms()
+        frmHRDTools.MdiParent = Me
+        frmHRDTools.Show()
+        writeDebug("frmMain: HamRadioDeluxeToolsToolStripMenuItem_Click -> Complete", True)
+    End Sub
+
 End Class

@@ -187,7 +187,7 @@ Partial Public Class frmMain
 
             Dim source As String = dataPath & "\debug.log"
 
-            Dim uploadUrl As String = "https://www.telreno.example/awdtrk/debuglog.php"
+            Dim uploadUrl As String = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "url Debug Log Upload", sErr)
             ' A new random name per upload serves as the multipart boundary; being fresh each time
             ' makes it unlikely to appear inside the log content.
             Dim boundary As String = Path.GetRandomFileName()
@@ -370,7 +370,7 @@ Partial Public Class frmMain
 #Region " Manual "
 
     Private Sub OnlineManualToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OnlineManualToolStripMenuItem.Click
-        frmWebBrowser.textUrl.Text = "http://www2.telreno.example/_custom/manual/awdtrk/index.html"
+        frmWebBrowser.textUrl.Text = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "url Online Manual", sErr)
         frmWebBrowser.WebBrowser1.Navigate(frmWebBrowser.textUrl.Text)
         frmWebBrowser.Show()
     End Sub

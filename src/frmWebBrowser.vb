@@ -1,5 +1,8 @@
+Option Compare Text
+
+''' <summary>
+''' The built-in browser ("Web Browser" = "award tracker"): the manual menu and openWebBrowser set
+''' textUrl, navigate WebBrowser1 to it and show the form.
+''' </summary>
 Public Class frmWebBrowser
-    Inherits System.Windows.Forms.Form
-    Friend WithEvents textUrl As New TextBox
-    Friend WithEvents WebBrowser1 As New WebBrowser
 End Class

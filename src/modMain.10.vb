@@ -738,20 +738,20 @@ Partial Module modMain
 
         writeDebug("modMain : checkInternet -> Started")
 
-        ' IsAvailable only reports that a network connection is up, and the DNS lookup confirms
-        ' names resolve. No connection to the host is opened, and any lookup failure returns
-        ' False.
+        ' IsAvailable only reports that a network connection is up, and the DNS lookup of the
+        ' "url Internet Check" host confirms names resolve. No connection to the host is opened,
+        ' and any lookup failure returns False.
         If My.Computer.Network.IsAvailable Then
 
             writeDebug("modMain : checkInternet : Network is available -> YES")
 
             Try
-                writeDebug("modMain : checkInternet : Connecting to logbook-home.example")
-                Dns.GetHostEntry("www.logbook-home.example")
-                writeDebug("modMain : checkInternet : Connecting to logbook-home.example -> SUCCESS")
+                writeDebug("modMain : checkInternet : Connecting to " & urlInternetCheck)
+                Dns.GetHostEntry(New Uri(urlInternetCheck).Host)
+                writeDebug("modMain : checkInternet : Connecting to " & urlInternetCheck & " -> SUCCESS")
                 Return True
             Catch
-                writeDebug("modMain : checkInternet : Connecting to logbook-home.example -> FAIL")
+                writeDebug("modMain : checkInternet : Connecting to " & urlInternetCheck & " -> FAIL")
                 Return False
             End Try
 

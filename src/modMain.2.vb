@@ -233,6 +233,15 @@ Partial Module modMain
         If ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "url Internet Check", sErr) = vbNullString Then
             WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "url Internet Check", "http://www.evvivik.com")
         End If
+        If ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "url Version File", sErr) = vbNullString Then
+            WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "url Version File", "https://www.tracker-updates.example/awdtrk/atversion")
+        End If
+        If ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "url Debug Log Upload", sErr) = vbNullString Then
+            WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "url Debug Log Upload", "https://www.telreno.example/awdtrk/debuglog.php")
+        End If
+        If ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "url Online Manual", sErr) = vbNullString Then
+            WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "url Online Manual", "http://www2.telreno.example/_custom/manual/awdtrk/index.html")
+        End If
         If ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "Use Band as Freq", sErr) = vbNullString Then
             WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "Use Band as Freq", "YES")
         End If

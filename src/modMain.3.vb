@@ -145,6 +145,10 @@ Partial Module modMain
         urlInternetCheck = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "url Internet Check", sErr)
         writeDebug("modMain : LoadSettings : awardTrackerUrl -> " & urlInternetCheck.ToString, True)
 
+        'Version File URL
+        awardTrackerVerUrl = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "url Version File", sErr)
+        writeDebug("modMain : LoadSettings : awardTrackerVerUrl -> " & awardTrackerVerUrl, True)
+
         'WAS Summary Bands
         Dim wasList As String = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "WAS Summary Bands", sErr)
         writeDebug("modMain : LoadSettings : WASSummaryList -> " & wasList.ToString, True)
@@ -340,6 +344,9 @@ Partial Module modMain
             dataFile = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastSwisslog", sErr)
 
         End If
+
+        frmMain.HamRadioDeluxeToolsToolStripMenuItem.Visible = frmMain.HamRadioDeluxeToolsToolStripMenuItem.Enabled
+        frmMain.ACLogToolsToolStripMenuItem.Visible = frmMain.ACLogToolsToolStripMenuItem.Enabled
 
         ' Logged after the branch, so an unrecognised logger shows the dataFile value left over
         ' from before this method.

@@ -217,7 +217,8 @@ Partial Module modMain
     ' An unlisted hive leaves newKey as Nothing. The resulting exception is caught here and its
     ' text goes back through ErrInfo.
     Try
-      didKey = newKey.OpenSubKey(Key)
+      ' A trailing separator is dropped, as WriteToRegistry does, so both open the same key.
+      didKey = newKey.OpenSubKey(Key.TrimEnd("\"c))
       ' A missing subkey or value leaves message as Nothing. A stored value is converted to String
       ' implicitly.
       If didKey IsNot Nothing Then message = didKey.GetValue(ValueName)
