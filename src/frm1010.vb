@@ -212,6 +212,8 @@ Public Class frm1010
         WindowState = FormWindowState.Maximized
 
         showUsedList = False
+        ' Only the Bar award below sets a fixed-width header.
+        fixedWidthHeader = Nothing
 
         frmMain.statusRecords.Text = "Displaying 0 Records"
 

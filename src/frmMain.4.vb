@@ -166,6 +166,8 @@ Partial Public Class frmMain
                     frmLoadDatabase.syncCommCat()
                 Case "cqlog"
                     frmLoadDatabase.syncCQLog()
+                Case "adif file"
+                    frmLoadDatabase.syncADIFFile()
                 Case "logger32"
                     ' Logger32 has no dedicated reader and goes through the generic ADIF file
                     ' sync.
@@ -578,7 +580,7 @@ Partial Public Class frmMain
             ' has been closed.
             Cursor.Current = Cursors.WaitCursor
 
-            exportFieldsSplit = Split(exportFields, "|")
+            exportFieldsSplit = Split(ADIFRecords, "|")
 
             ' Disposing the writer flushes and closes the file before the confirmation message
             ' appears.
@@ -586,7 +588,7 @@ Partial Public Class frmMain
 
                 objWriter.Write(adifHeader)
 
-                ' The last element of the split is never exported. When exportFields ends with a
+                ' The last element of the split is never exported. When ADIFRecords ends with a
                 ' separator, as in "CALL|BAND|", Split gives {"CALL","BAND",""} and the loop
                 ' covers only indexes 0 and 1, so the empty tail is skipped.
                 For i = 0 To UBound(exportFieldsSplit) - 1

@@ -10,6 +10,41 @@ Partial Public Class frmMain
 
 #Region " CSV Generation for Display list "
 
+    ''' <summary>
+    ''' Writes every field of the records the last award run listed, one loadCSVData line each,
+    ''' under a header naming the fields in loadCSVData's order.
+    ''' </summary>
+    Private Sub CSVToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CSVToolStripMenuItem.Click
+        writeDebug("frmMain : CSVToolStripMenuItem_Click -> Started", True)
+        Const csvFields As String = "CALL,ADDRESS,AGE,A_INDEX,ANT_AZ,ANT_EL,ANT_PATH,ARRL_SECT,BAND,BAND_RX,CHECK,CLASS,CNTY,COMMENT,CONT,CONTACTED_OP,CONTEST_ID," &
+            "COUNTRY,CQZ,DISTANCE,DXCC,EMAIL,EQ_CALL,EQSL_QSLRDATE,EQSL_QSLSDATE,EQSL_QSL_RCVD,EQSL_QSL_SENT,EQSL_STATUS,FISTS,FISTS_CC,FORCE_INIT,FREQ,FREQ_RX," &
+            "GRIDSQUARE,HEADING,IOTA,ITUZ,K_INDEX,LAT,LON,LOTW_QSLRDATE,LOTW_QSLSDATE,LOTW_QSL_RCVD,LOTW_QSL_SENT,LOTW_STATUS,MAX_BURSTS,MODE,MS_SHOWER,MY_CITY," &
+            "MY_CNTY,MY_COUNTRY,MY_CQ_ZONE,MY_FISTS,MY_GRIDSQUARE,MY_IOTA,MY_ITU_ZONE,MY_LAT,MY_LON,MY_NAME,MY_POSTAL_CODE,MY_RIG,MY_SIG,MY_SIG_INFO,MY_STATE," &
+            "MY_STREET,NAME,NOTES,NR_BURSTS,NR_PINGS,OPERATOR,OWNER_CALLSIGN,PFX,PRECEDENCE,PROP_MODE,PUBLIC_KEY,QSLMSG,QSLRDATE,QSLSDATE,QSL_RCVD,QSL_RCVD_VIA," &
+            "QSL_SENT,QSL_SENT_VIA,QSL_VIA,QSO_COMPLETE,QSO_DATE,QSO_RANDOM,QTH,RIG,RST_RCVD,RST_SENT,RX_PWR,SAT_MODE,SAT_NAME,SFI,SIG,SIG_INFO,SKCC,SRX," &
+            "SRX_STRING,STATE,STATION_CALLSIGN,STX,STX_STRING,SWL,TEN_TEN,TIME_OFF,TIME_ON,TX_PWR,WEB"
+        Dim saveFileDialog1 As New SaveFileDialog
+        saveFileDialog1.Filter = "CSV Files (*.csv)|*.csv|All files(*.*)|*.*"
+        saveFileDialog1.RestoreDirectory = True
+
+        If saveFileDialog1.ShowDialog() = DialogResult.OK Then
+            writeDebug("frmMain : CSVToolStripMenuItem_Click : File -> " & saveFileDialog1.FileName, True)
+            Cursor.Current = Cursors.WaitCursor
+            Dim quote As String = If(csvExportQuotes, Chr(34), "")
+            Using sw As New StreamWriter(saveFileDialog1.OpenFile())
+                If exportCSVHeaders Then sw.Write(quote & Join(Split(csvFields, ","), quote & csvExportDelimiter & quote) & quote & vbCrLf)
+                ' The same records, walked the same way, as the ADIF export.
+                Dim recordIds As String() = Split(ADIFRecords, "|")
+                For i As Integer = 0 To UBound(recordIds) - 1
+                    sw.Write(loadCSVData(recordIds(i)))
+                Next
+                Cursor.Current = Cursors.Arrow
+            End Using
+            MessageBox.Show(Path.GetFileName(saveFileDialog1.FileName) & " has been created", "Award Tracker - Notice", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
+        writeDebug("frmMain : CSVToolStripMenuItem_Click -> Complete", True)
+    End Sub
+
     Private Sub CSVDisplayedFieldsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CSVDisplayedFieldsToolStripMenuItem.Click
         writeDebug("frmMain : CSVDisplayedFieldsToolStripMenuItem_Click -> Started", True)
         Dim Output As String = Nothing
@@ -45,8 +80,9 @@ Partial Public Class frmMain
                         sw.Write(Output)
                         writeDebug("frmMain : CSVDisplayedFieldsToolStripMenuItem_Click : Header Output -> " & Output, True)
                     End If
-                    ' The last grid row is left out, being taken as the grid's blank new-row line.
-                    For rowCount As Integer = 0 To printDataGridView.RowCount - 2
+                    ' The grid's blank new-row line, on grids that have one, is left out.
+                    For rowCount As Integer = 0 To printDataGridView.RowCount - 1
+                        If printDataGridView.Rows(rowCount).IsNewRow Then Continue For
                         Output = Nothing
                         For colCount As Integer = 0 To printDataGridView.ColumnCount - 1
                             If colCount = 0 Then
@@ -55,7 +91,7 @@ Partial Public Class frmMain
                                 Output &= csvExportDelimiter
                                 If csvExportQuotes = True Then Output &= Chr(34)
                             End If
-                            Output &= printDataGridView(colCount, rowCount).Value.ToString
+                            Output &= printDataGridView(colCount, rowCount).Value & ""
                             If csvExportQuotes = True Then Output &= Chr(34)
                         Next
                         Output &= vbCrLf
@@ -496,7 +532,73 @@ Partial Public Class frmMain
         writeDebug("frmMain : ToolPrint_Click -> Complete", True)
     End Sub
 
+    ''' <summary>
+    ''' Shows the pages of the current award grid; the preview's print button sends them to the
+    ''' printer.
+    ''' </summary>
     Private Sub PrintToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem.Click
+        writeDebug("frmMain : PrintToolStripMenuItem_Click -> Started", True)
+        PrintPreviewDialog1.Document = PrintDocument1
+        PrintPreviewDialog1.ShowDialog()
+        writeDebug("frmMain : PrintToolStripMenuItem_Click -> Complete", True)
+    End Sub
+
+    ''' <summary>
+    ''' Each print run, the preview's included, starts again at the first row and page.
+    ''' </summary>
+    Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
+        oStringFormat = New StringFormat With {.LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter, .FormatFlags = StringFormatFlags.NoWrap}
+        nTotalWidth = 0
+        For Each oColumn As DataGridViewColumn In printDataGridView.Columns
+            nTotalWidth += oColumn.Width
+        Next
+        Header = pageHeader
+        nRowPos = 0
+        nPageNo = 1
+        NewPage = True
+    End Sub
+
+    ''' <summary>
+    ''' Prints the title, the column headers and as many grid rows as fit, with the page number
+    ''' below; the columns keep their widths in proportion across the margins.
+    ''' </summary>
+    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+        writeDebug("frmMain : PrintDocument1_PrintPage : Page -> " & nPageNo, True)
+        Dim nHeight As Single = printDataGridView.Font.GetHeight(e.Graphics) + 8
+        Dim nTop As Single = e.MarginBounds.Top
+        e.Graphics.DrawString(Header, New Font(printDataGridView.Font, FontStyle.Bold), Brushes.Black, e.MarginBounds.Left, nTop - nHeight * 1.5F)
+        e.Graphics.DrawString("Page " & nPageNo, printDataGridView.Font, Brushes.Black, e.MarginBounds.Left, e.MarginBounds.Bottom + nHeight / 2)
+        Do While nRowPos < printDataGridView.RowCount AndAlso Not printDataGridView.Rows(nRowPos).IsNewRow
+            If NewPage Then
+                printGridLine(e, Nothing, nTop, nHeight)
+                nTop += nHeight
+                NewPage = False
+            End If
+            If nTop + nHeight > e.MarginBounds.Bottom Then
+                NewPage = True
+                nPageNo += 1
+                e.HasMorePages = True
+                Exit Sub
+            End If
+            printGridLine(e, printDataGridView.Rows(nRowPos), nTop, nHeight)
+            nTop += nHeight
+            nRowPos += 1
+        Loop
+        e.HasMorePages = False
+    End Sub
+
+    ''' <summary>
+    ''' Draws one line of cells, the column headers when oRow is Nothing.
+    ''' </summary>
+    Private Sub printGridLine(ByVal e As Printing.PrintPageEventArgs, ByVal oRow As DataGridViewRow, ByVal nTop As Single, ByVal nHeight As Single)
+        Dim nLeft As Single = e.MarginBounds.Left
+        For Each oColumn As DataGridViewColumn In printDataGridView.Columns
+            Dim nWidth As Single = oColumn.Width * e.MarginBounds.Width / nTotalWidth
+            If oRow Is Nothing Then e.Graphics.FillRectangle(Brushes.LightGray, nLeft, nTop, nWidth, nHeight)
+            e.Graphics.DrawRectangle(Pens.Black, nLeft, nTop, nWidth, nHeight)
+            e.Graphics.DrawString(If(oRow Is Nothing, oColumn.HeaderText, oRow.Cells(oColumn.Index).Value & ""), printDataGridView.Font, Brushes.Black, New RectangleF(nLeft, nTop, nWidth, nHeight), oStringFormat)
+            nLeft += nWidth
+        Next
     End Sub
 
 #End Region
@@ -524,6 +626,8 @@ Partial Public Class frmMain
             writeDebug("frmMain : ToolStripMenuBackup_Click : Backup Registry Entries -> Started", True)
             Dim objRegKey = Registry.CurrentUser.OpenSubKey("Software\TELRENO\Award Tracker")
             ' Runs before packing, which collects every file present in dataPath at that point.
+            ' writeRegBackup appends, so the dump of an earlier backup is removed first.
+            File.Delete(dataPath & "\registry.bkp")
             scrollRegistry(objRegKey, Nothing)
             objRegKey.Close()
             writeDebug("frmMain : ToolStripMenuBackup_Click : Backup Registry Entries -> Complete", True)

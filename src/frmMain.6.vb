@@ -38,7 +38,8 @@ Partial Public Class frmMain
                     writeDebug("frmMain : FixedWidthDisplayedFieldsToolStripMenuItem_Click : Create Fixed width Header", True)
 
                     writer.Write(fixedWidthHeader)
-                    For rows = 0 To printDataGridView.RowCount - 4
+                    For rows = 0 To printDataGridView.RowCount - 1
+                        If printDataGridView.Rows(rows).IsNewRow Then Continue For
                         writeDebug("frmMain : FixedWidthDisplayedFieldsToolStripMenuItem_Click : Exporting Row -> " & CStr(rows), True)
                         ' Cleared for each row so a line holds only that row's cells.
                         outputString = Nothing

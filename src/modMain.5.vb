@@ -187,6 +187,9 @@ Partial Module modMain
     'Closes all forms except frmMain.
 
     writeDebug("modMain : hideAllForms -> Started", True)
+    ' The export titles set by the award form being closed do not carry over to the next one.
+    fixedWidthHeader = Nothing
+    ADIFTitle = Nothing
 
     frmMain.HelpToolStripMenuItem.Visible = True
     writeDebug("modMain : hideAllForms : Show HelpToolStripMenuItem -> OK", True)

@@ -8,8 +8,8 @@ Imports System.Security.Cryptography.X509Certificates
 
 Partial Module modMain
     ''' <summary>
-    ''' Builds one CSV line for the contact whose COL_PRIMARY_KEY equals recid. It emits 107 fields
-    ''' in a fixed order, separated by 106 delimiters and ended by CRLF. Any header row written
+    ''' Builds one CSV line for the contact whose COL_PRIMARY_KEY equals recid. It emits 109 fields
+    ''' in a fixed order, separated by 108 delimiters and ended by CRLF. Any header row written
     ''' elsewhere has to list the columns in this same order.
     ''' </summary>
     Public Function loadCSVData(ByVal recid As String)
@@ -39,6 +39,10 @@ Partial Module modMain
         ' A database null reads as DBNull, whose ToString is empty, so a null column and an empty
         ' string produce the same empty field. The Length check only skips appending an empty
         ' string and does not change the output.
+        If singleResult("COL_CALL").ToString.Length > 0 Then contactData &= singleResult("COL_CALL").ToString
+        If csvExportQuotes Then contactData &= """"
+        contactData &= csvExportDelimiter
+        If csvExportQuotes Then contactData &= """"
         If singleResult("COL_ADDRESS").ToString.Length > 0 Then contactData &= singleResult("COL_ADDRESS").ToString
         If csvExportQuotes Then contactData &= """"
         ' The delimiter is written between fields, never before the first one or after the last. A
@@ -374,6 +378,10 @@ Partial Module modMain
         contactData &= csvExportDelimiter
         If csvExportQuotes Then contactData &= """"
         If singleResult("COL_QSO_COMPLETE").ToString.Length > 0 Then contactData &= singleResult("COL_QSO_COMPLETE").ToString
+        If csvExportQuotes Then contactData &= """"
+        contactData &= csvExportDelimiter
+        If csvExportQuotes Then contactData &= """"
+        If singleResult("COL_QSO_DATE").ToString.Length > 0 Then contactData &= singleResult("COL_QSO_DATE").ToString
         If csvExportQuotes Then contactData &= """"
         contactData &= csvExportDelimiter
         If csvExportQuotes Then contactData &= """"

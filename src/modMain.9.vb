@@ -216,7 +216,7 @@ Partial Module modMain
     End Function
     Public Function addToExport(fieldId As String) As Boolean
 
-        exportFields &= fieldId & "|"
+        ADIFRecords &= fieldId & "|"
 
         Return True
     End Function
