@@ -768,7 +768,7 @@ Partial Public Class frmConfigure
         ElseIf logProgram = "dxlab" Then
             dataFile = ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastDXLab", sErr)
             If dataSync = "load" Then frmLoadDatabase.syncDXLab()
-        ElseIf logProgram = "comm cat" Then
+        ElseIf logProgram = "commcat" Then
             dataFile = ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastCommCat", sErr)
             If dataSync = "load" Then frmLoadDatabase.syncCommCat()
         ElseIf logProgram = "adif file" Then

@@ -144,61 +144,8 @@ Partial Public Class frmMain
         writeDebug("frmMain : frmMain_Load : Execute -> loadDBFields()", True)
         loadDBFields()
 
-        writeDebug("frmMain : Sync data option -> " & dataSync, True)
-        ' Ham Radio Deluxe is excluded here and handled in the Else branch, where dataFile is not
-        ' checked. The other programs only sync when dataFile is not "0". A logProgram value not
-        ' listed below loads nothing.
-        If dataSync = "load" And logProgram <> "ham radio deluxe" And dataFile <> "0" Then
-            frmLoadDatabase.MdiParent = Me
-            frmLoadDatabase.Show()
-            Me.Refresh()
-
-            Select Case logProgram.ToLower
-                Case "micro log"
-                    frmLoadDatabase.syncMicroLog()
-                Case "psk express"
-                    frmLoadDatabase.syncPSKExpress()
-                Case "aclog"
-                    frmLoadDatabase.syncACLog4()
-                Case "dxlab"
-                    frmLoadDatabase.syncDXLab()
-                Case "commcat"
-                    frmLoadDatabase.syncCommCat()
-                Case "cqlog"
-                    frmLoadDatabase.syncCQLog()
-                Case "logger32"
-                    ' Logger32 has no dedicated reader and goes through the generic ADIF file
-                    ' sync.
-                    frmLoadDatabase.syncADIFFile()
-                Case "log4om"
-                    frmLoadDatabase.syncLog4om()
-                Case "netlogger"
-                    frmLoadDatabase.syncNetLoggerFile()
-                Case "qso manager"
-                    frmLoadDatabase.syncQsoManager()
-                Case "swisslog"
-                    frmLoadDatabase.syncSwisslog()
-            End Select
-        Else
-            If dataSync = "load" And logProgram = "ham radio deluxe" Then
-                frmLoadDatabase.MdiParent = Me
-                frmLoadDatabase.Show()
-                Me.Refresh()
-                frmLoadDatabase.syncHamRadioDeluxe()
-            Else
-                writeDebug("frmMain : frmMain_Load : dataSync -> " & dataSync, True)
-                ' This runs only when no sync happened. Any logProgram value beginning with
-                ' "aclog" other than plain "aclog" is treated as an older ACLog and only produces
-                ' a warning.
-                If (logProgram.ToLower <> "aclog") And (logProgram.Substring(0, 5) = "aclog") Then
-                    writeDebug("frmMain : frmMain_Load : logProgram is old aclog.  Alerting the user", True)
-                    MessageBox.Show("ACLog Support has changed.  Only ACLog v5.x or greater is supported. " &
-                                    "If you must use ACLog 3 then please use the ADIF export functions of ACLog.  Version 4 may work but is not supported.", "Award Tracker - Notice",
-                                    MessageBoxButtons.OK)
-
-                End If
-            End If
-        End If
+        ' The start-up sync is the one the Refresh Database button runs.
+        toolRefreshData_Click(Me, EventArgs.Empty)
 
 
         statusDatabase.Text = statDatabase
@@ -489,6 +436,75 @@ Partial Public Class frmMain
         ' to repaint after each step.
         frmSplash.lblUpdate.Refresh()
         writeDebug("frmMain : updateSplashText -> Complete", True)
+    End Sub
+
+    ''' <summary>
+    ''' Loads the log of the current program again, as the start does.
+    ''' </summary>
+    Private Sub toolRefreshData_Click(sender As Object, e As EventArgs) Handles toolRefreshData.Click
+        writeDebug("frmMain : Sync data option -> " & dataSync, True)
+        ' Ham Radio Deluxe is excluded here and handled in the Else branch, where dataFile is not
+        ' checked. The other programs only sync when dataFile is not "0". A logProgram value not
+        ' listed below loads nothing.
+        If dataSync = "load" And logProgram <> "ham radio deluxe" And dataFile <> "0" Then
+            frmLoadDatabase.MdiParent = Me
+            frmLoadDatabase.Show()
+            Me.Refresh()
+
+            Select Case logProgram.ToLower
+                Case "micro log"
+                    frmLoadDatabase.syncMicroLog()
+                Case "psk express"
+                    frmLoadDatabase.syncPSKExpress()
+                Case "aclog"
+                    frmLoadDatabase.syncACLog4()
+                Case "dxlab"
+                    frmLoadDatabase.syncDXLab()
+                Case "commcat"
+                    frmLoadDatabase.syncCommCat()
+                Case "cqlog"
+                    frmLoadDatabase.syncCQLog()
+                Case "dxbase"
+                    frmLoadDatabase.syncDXBase()
+                Case "xmlog"
+                    frmLoadDatabase.syncXMLog()
+                Case "adif file"
+                    frmLoadDatabase.syncADIFFile()
+                Case "adif - lotw"
+                    frmLoadDatabase.syncLOTWFile()
+                Case "logger32"
+                    frmLoadDatabase.syncLogger32()
+                    If l32AdifAudit Then frmLoadDatabase.syncLogger32AdifAudit()
+                Case "log4om"
+                    frmLoadDatabase.syncLog4om()
+                Case "netlogger"
+                    frmLoadDatabase.syncNetLoggerFile()
+                Case "qso manager"
+                    frmLoadDatabase.syncQsoManager()
+                Case "swisslog"
+                    frmLoadDatabase.syncSwisslog()
+            End Select
+        Else
+            If dataSync = "load" And logProgram = "ham radio deluxe" Then
+                frmLoadDatabase.MdiParent = Me
+                frmLoadDatabase.Show()
+                Me.Refresh()
+                frmLoadDatabase.syncHamRadioDeluxe()
+            Else
+                writeDebug("frmMain : frmMain_Load : dataSync -> " & dataSync, True)
+                ' This runs only when no sync happened. Any logProgram value beginning with
+                ' "aclog" other than plain "aclog" is treated as an older ACLog and only produces
+                ' a warning.
+                If (logProgram.ToLower <> "aclog") And (logProgram.Substring(0, 5) = "aclog") Then
+                    writeDebug("frmMain : frmMain_Load : logProgram is old aclog.  Alerting the user", True)
+                    MessageBox.Show("ACLog Support has changed.  Only ACLog v5.x or greater is supported. " &
+                                    "If you must use ACLog 3 then please use the ADIF export functions of ACLog.  Version 4 may work but is not supported.", "Award Tracker - Notice",
+                                    MessageBoxButtons.OK)
+
+                End If
+            End If
+        End If
+
     End Sub
 
     Private Sub toolGeneral_Click(sender As Object, e As EventArgs) Handles toolGeneral.Click
