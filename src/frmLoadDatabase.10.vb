@@ -291,12 +291,14 @@ Partial Public Class frmLoadDatabase
                         ' Handle Date/TimeOff Value
                         If dateValue = True And foundTimeOff = True Then
                             sqlFields &= ",COL_TIME_OFF"
-                            sqlValues &= "," & numbersOnly(timeOffValue)
+                            sqlValues &= ",'" & numbersOnly(timeOffValue) & "'"
                         ElseIf dateValue = True And foundTimeOff = False Then
                             sqlFields &= ",COL_TIME_OFF"
                             sqlValues &= ",0"
                         End If
 
+                        ' A record left with no fields by the checks above (a first tag with no length) is skipped.
+                        If sqlFields = Nothing Then Continue Do
                         sqlFields = sqlFields.Substring(1)
                         sqlValues = sqlValues.Substring(1)
 

@@ -190,9 +190,9 @@ Partial Public Class frmLoadDatabase
                                         adifBandValue = checkBand(adifFieldValue)
                                         skipField = True
                                     Case l32Lat.ToUpper
-                                        adifFIeldName = "LAT"
+                                        adifFIeldName = "COL_LAT"
                                     Case l32Lon.ToUpper
-                                        adifFIeldName = "LON"
+                                        adifFIeldName = "COL_LON"
                                     ' Logger32's user fields and QSO number are stored in the
                                     ' program's own columns.
                                     Case "APP_LOGGER32_USER_1"
@@ -275,20 +275,22 @@ Partial Public Class frmLoadDatabase
                         ' missing TIME_ON or TIME_OFF is stored as 0.
                         If adifQSODateFound = True And adifTimeOnFound = True Then
                             adifSQLFields = adifSQLFields & ",COL_QSO_DATE,COL_TIME_ON"
-                            adifSQLValues = adifSQLValues & "," & adifQSODate & "," & adifTime_On
+                            adifSQLValues = adifSQLValues & "," & adifQSODate & ",'" & adifTime_On & "'"
                         ElseIf adifQSODateFound = True And adifTimeOnFound = Nothing Then
                             adifSQLFields = adifSQLFields & ",COL_QSO_DATE,COL_TIME_ON"
                             adifSQLValues = adifSQLValues & "," & adifQSODate & ",0"
                         End If
                         If adifQSODateFound = True And adifTimeOffFound = True Then
                             adifSQLFields = adifSQLFields & ",COL_TIME_OFF"
-                            adifSQLValues = adifSQLValues & "," & adifTime_Off
+                            adifSQLValues = adifSQLValues & ",'" & adifTime_Off & "'"
                         ElseIf adifQSODateFound = True And adifTimeOffFound = Nothing Then
                             adifSQLFields = adifSQLFields & ",COL_TIME_OFF"
                             adifSQLValues = adifSQLValues & ",0"
                         End If
                         ' Every fragment was added with a leading comma, so the first character is
                         ' dropped.
+                        ' A record left with no fields by the checks above (a first tag with no length) is skipped.
+                        If adifSQLFields = Nothing Then Continue Do
                         adifSQLFields = adifSQLFields.Substring(1)
                         adifSQLValues = adifSQLValues.Substring(1)
                         writeDebug("frmLoadDatabase : syncLogger32 : SQL Fields -> " & adifSQLFields, True)

@@ -56,7 +56,7 @@ Partial Public Class frmLoadDatabase
         writeDebug("frmLoadDatabase : syncLogger32AdifAudit -> Started", True)
         writeDebug("frmLoadDatabase : syncLogger32AdifAudit : logProgram -> " & logProgram, True)
 
-        Dim l32AdifAuditFile As String = "C:\Logger32\Adif Audit trail.txt"
+        Dim l32AdifAuditFile As String = l32AuditFile
 
         writeDebug("frmLoadDatabase : syncLogger32AdifAudit : auditFile -> " & l32AuditFile, True)
 
@@ -80,11 +80,11 @@ Partial Public Class frmLoadDatabase
             ''''''''''''''''''''''''''''''''''''''''
 
             If File.Exists(l32AdifAuditFile) = False Then
-                MessageBox.Show("Unable to open " & l32Path & "\ADIF Audit File.txt", "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("Unable to open " & l32AdifAuditFile, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             Else
-                writeDebug("frmLoadDatabase : syncLogger32AdifAudit : Opening ADIF Audit File - " & l32Path & "\ADIF Audit File.txt", True)
-                audFile = My.Computer.FileSystem.GetFileInfo(l32Path & "\ADIF Audit File.txt")
+                writeDebug("frmLoadDatabase : syncLogger32AdifAudit : Opening ADIF Audit File - " & l32AdifAuditFile, True)
+                audFile = My.Computer.FileSystem.GetFileInfo(l32AdifAuditFile)
                 writeDebug("frmLoadDatabase: syncLogger32AdifAudit : File Size -> " & audFile.Length, True)
                 ProgressBar1.Minimum = 0
                 ProgressBar1.Maximum = audFile.Length
@@ -93,7 +93,7 @@ Partial Public Class frmLoadDatabase
                 Try
                     Dim currentOffset As Integer = 0
 
-                    Dim dataStream As New StreamReader(l32Path & "\ADIF Audit File.txt")
+                    Dim dataStream As New StreamReader(l32AdifAuditFile)
                     Dim fileData As String = Nothing
 
                     Do
@@ -246,10 +246,10 @@ Partial Public Class frmLoadDatabase
                                     End If
 
                                     If adifField.Substring(4).ToUpper = l32Lat.ToUpper Then
-                                        adifField = "LAT"
+                                        adifField = "COL_LAT"
                                     End If
                                     If adifField.Substring(4).ToUpper = l32Lon.ToUpper Then
-                                        adifField = "LON"
+                                        adifField = "COL_LON"
                                     End If
                                     If adifField.Substring(4).ToUpper = "APP_LOGGER32_USER_1" Then
                                         adifField = "COL_USER_DEFINED_0"
@@ -267,11 +267,11 @@ Partial Public Class frmLoadDatabase
 
                                     If valBandFound = False Then
 
-                                        If adifFieldType(adifField.Substring(4)) = "n" Then
+                                        If adifGetFieldType(adifField.Substring(4)) = "n" Then
                                             If adifValue.Trim = Nothing Then adifValue = "0"
                                             sqlValues &= "," & numbersOnly(adifValue)
                                             sqlFields &= "," & adifField
-                                        ElseIf adifFieldType(adifField.Substring(4)) = "d" Then
+                                        ElseIf adifGetFieldType(adifField.Substring(4)) = "d" Then
                                             sqlValues &= "," & numbersOnly(adifValue)
                                             sqlFields &= "," & adifField
                                         Else
@@ -332,24 +332,26 @@ Partial Public Class frmLoadDatabase
                                 End If
                             End If
 
-                            'Format Logger32 date value to Logger32 ADIF format for insertion into database
+                            'The date and times were put in ADIF format when read
                             If foundQsoDate = True And foundTimeOn = True Then
                                 sqlFields &= ",COL_QSO_DATE,COL_TIME_ON"
-                                sqlValues &= "," & convertToAdifDate(valQsoDate) & "," & convertToAdifTime(valTimeOn)
+                                sqlValues &= "," & valQsoDate & ",'" & valTimeOn & "'"
                             ElseIf foundQsoDate = True And foundTimeOn = False Then
                                 sqlFields &= ",COL_QSO_DATE,COL_TIME_ON"
-                                sqlValues &= "," & convertToAdifDate(valQsoDate) & ",0"
+                                sqlValues &= "," & valQsoDate & ",0"
                             End If
 
                             If foundQsoDate = True And foundTimeOff = True Then
                                 sqlFields &= ",COL_TIME_OFF"
-                                sqlValues &= "," & convertToAdifTime(valTimeOff)
+                                sqlValues &= ",'" & valTimeOff & "'"
                             ElseIf foundQsoDate = True And foundTimeOff = False Then
                                 sqlFields &= ",COL_TIME_OFF"
                                 sqlValues &= ",0"
                             End If
 
                             'Strip-off those lead commas
+                            ' A record left with no fields by the checks above (a first tag with no length) is skipped.
+                            If sqlFields = Nothing Then Continue Do
                             sqlFields = sqlFields.Substring(1)
                             sqlValues = sqlValues.Substring(1)
 

@@ -279,12 +279,14 @@ Partial Public Class frmLoadDatabase
 
                         If found_QSODate = True And found_End = True Then
                             sqlFields = sqlFields + ",COL_TIME_OFF"
-                            sqlValues = sqlValues & "," & numbersOnly(found_EndValue)
+                            sqlValues = sqlValues & ",'" & numbersOnly(found_EndValue) & "'"
                         ElseIf found_QSODate = True And found_End = False Then
                             sqlFields = sqlFields + ",COL_TIME_OFF"
                             sqlValues = sqlValues & ",0"
                         End If
 
+                        ' A record left with no fields by the checks above (a first tag with no length) is skipped.
+                        If sqlFields = Nothing Then Continue Do
                         sqlFields = sqlFields.Substring(1)
 
                         sqlValues = sqlValues.Substring(1)

@@ -192,7 +192,7 @@ Partial Public Class frmLoadDatabase
                                 End If
 
                                 If validAppBand = False Then
-                                    If adifFieldType(tmpField.Substring(4)) = "n" Then
+                                    If adifGetFieldType(tmpField.Substring(4)) = "n" Then
 
                                         ' A blank numeric field is stored as 0 rather than left
                                         ' empty.
@@ -202,7 +202,7 @@ Partial Public Class frmLoadDatabase
                                         prmList.Add(numbersOnly(tmpValue))
                                         fldList = fldList & "," & tmpField
                                     Else
-                                        If adifFieldType(tmpField.Substring(4)) = "d" Then
+                                        If adifGetFieldType(tmpField.Substring(4)) = "d" Then
                                             valList = valList & ",?"
                                             prmList.Add(tmpValue)
                                             fldList = fldList & "," & tmpField
@@ -290,6 +290,8 @@ Partial Public Class frmLoadDatabase
 
                         ' Every list entry is built with a leading comma, and this drops the first
                         ' one.
+                        ' A record left with no fields by the checks above (a first tag with no length) is skipped.
+                        If fldList = Nothing Then Continue Do
                         fldList = fldList.Substring(1)
                         valList = valList.Substring(1)
                         writeDebug("frmLoadDatabase : syncLOTWFile : SQL Fields -> " & fldList, True)

@@ -258,6 +258,8 @@ Module modADIF
             isField = True
         ElseIf logProgram = "logger32" And fieldName.ToUpper = "APP_LOGGER32_QSO_NUMBER" Then
             isField = True
+        ElseIf logProgram = "logger32" And (fieldName Like "APP_LOGGER32_USER_[123]" Or fieldName = l32Lat Or fieldName = l32Lon) Then
+            isField = True
         ElseIf logProgram = "adif - lotw" And fieldName.ToUpper = "APP_LOTW_2XQSL" Then
             isField = True
         ElseIf logProgram = "netlogger" And fieldName.ToLower = "app_netlogger_clubmemberid" Then

@@ -260,6 +260,9 @@ Partial Module modMain
         ' "C:\Logger32\logger32.ini". An empty path gives "\logger32.ini", and a path ending in a
         ' backslash gives a doubled backslash.
         l32IniPath = l32Path + "\logger32.ini"
+        l32AuditFile = l32Path + "\ADIF audit trail.txt"
+        l32AdifAudit = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "Logger32 Enable ADIF audit trail", sErr) = "Y"
+        writeDebug("modMain : LoadSettings : l32AdifAudit -> " & l32AdifAudit.ToString, True)
 
         'NetLogger Settings
 
