@@ -1823,9 +1823,9 @@ Public Class frm1010
 
         frmMain.statusPBar.Value = 0
 
-        ' The last three grid rows are never inserted, and if the grid holds fewer than four rows
-        ' nothing is written. All other rows go in, from the top of the grid.
-        For I As Integer = 0 To DataGridView1.Rows.Count - 4
+        ' The blank new-row line, and the Summary and totals rows that addSummary adds when
+        ' summaries are shown, are never inserted. All other rows go in, from the top of the grid.
+        For I As Integer = 0 To DataGridView1.Rows.Count - If(appShowSummary, 4, 2)
 
             ' Progress runs from 0 toward 100 across the grid rows, e.g. row 50 of 101 gives 50.
             If DataGridView1.Rows.Count - 1 > 0 Then

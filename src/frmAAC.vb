@@ -813,6 +813,7 @@ Public Class frmAAC
         frmMain.AACAddToUsedToolStripMenuItem.Enabled = True
         frmMain.AACViewUsedListToolStripMenuItem.Enabled = True
         frmMain.AACIgnoreUsedListToolStripMenuItem.Enabled = True
+        frmMain.AACIgnoreUsedListToolStripMenuItem.Checked = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "AAC Ignore Used", sErr) = "True"
 
     End Sub
 
@@ -1029,6 +1030,8 @@ Public Class frmAAC
                                    aUsedList(3), aUsedList(4),
                                    aUsedList(5))
         End If
+
+        frmMain.statusRecords.Text = "Displaying " & lNumRecords & " Records"
         ' ==========================================================================
 
     End Sub

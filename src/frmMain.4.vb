@@ -166,6 +166,8 @@ Partial Public Class frmMain
                     frmLoadDatabase.syncCommCat()
                 Case "cqlog"
                     frmLoadDatabase.syncCQLog()
+                Case "adif file"
+                    frmLoadDatabase.syncADIFFile()
                 Case "logger32"
                     ' Logger32 has no dedicated reader and goes through the generic ADIF file
                     ' sync.

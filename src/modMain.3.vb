@@ -382,6 +382,9 @@ Partial Module modMain
         tentenvpField = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "10-10 VP Field", sErr)
         writeDebug("modMain : LoadSettings : tentenvpField -> " & tentenvpField, True)
 
+        If ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "10-10 Show Import", sErr).ToUpper = "YES" Then tentenImportMenu = True : Else tentenImportMenu = False
+        writeDebug("modMain : LoadSettings : tentenImportMenu -> " & tentenImportMenu.ToString, True)
+
         sotaField = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "SOTA Field", sErr)
         writeDebug("modMain : LoadSettings : sotaField -> " & sotaField, True)
 
