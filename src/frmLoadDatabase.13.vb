@@ -54,7 +54,7 @@ Partial Public Class frmLoadDatabase
                 nCount += 1
                 'Insert the datbase into the sqlite file
                 sSql = "INSERT INTO contacts (COL_CALL,COL_FREQ,COL_FREQ_RX,COL_MODE,COL_RST_SENT,COL_NAME,COL_EMAIL"
-                sSql &= ",COL_WEB,COL_AGE,COL_TIME_ON,COL_TIME_OFF,COL_QTH,COL_STATE,COL_CNTY,COL_COUNTRY,COL_CONT"
+                sSql &= ",COL_WEB,COL_AGE,COL_QSO_DATE,COL_TIME_ON,COL_TIME_OFF,COL_QTH,COL_STATE,COL_CNTY,COL_COUNTRY,COL_CONT"
                 sSql &= ",COL_QSLMSG,COL_DXCC,COL_IOTA,COL_GRIDSQUARE,COL_CQZ,COL_ITUZ,COL_PFX,COL_TEN_TEN"
                 sSql &= ",COL_CONTEST_ID,COL_RX_PWR,COL_TX_PWR,COL_HEADING,COL_COMMENT,COL_BAND,COL_PROP_MODE"
                 sSql &= ",COL_SAT_NAME,COL_SAT_MODE,COL_ADDRESS"
@@ -73,12 +73,13 @@ Partial Public Class frmLoadDatabase
                 sSql &= fixString(tempRDR("His_URL").ToString) & "'"
 
                 sSql &= "," & Val(tempRDR("His_Age").ToString) & ",'"
-                sSql &= convertToAdifDate(tempRDR("Time_Start").ToString) & "'"
+                sSql &= convertToAdifDate(tempRDR("Time_Start").ToString) & "','"
+                sSql &= convertToAdifTime(tempRDR("Time_Start").ToString) & "'"
 
                 If tempRDR("Time_End").ToString = vbNullString Then
-                    sSql &= ",'" & convertToAdifDate(tempRDR("Time_Start").ToString) & "'"
+                    sSql &= ",'" & convertToAdifTime(tempRDR("Time_Start").ToString) & "'"
                 Else
-                    sSql &= ",'" & convertToAdifDate(tempRDR("Time_End").ToString) & "'"
+                    sSql &= ",'" & convertToAdifTime(tempRDR("Time_End").ToString) & "'"
                 End If
 
                 sSql &= ",'" & fixString(tempRDR("QTH").ToString) & "','"

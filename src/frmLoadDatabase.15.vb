@@ -38,7 +38,7 @@ Partial Public Class frmLoadDatabase
         'Get the number of rows in the dataBase
         Dim tempCount As Integer
         writeDebug("frmLoadDatabase : syncDXBase : Execute countTempRecords", True)
-        tempCount = CInt(countTempRecords("QSO-TAB"))
+        tempCount = CInt(countTempRecords("[QSO-TAB]"))
 
         ProgressBar1.Minimum = 0
         ProgressBar1.Maximum = tempCount

@@ -185,8 +185,7 @@ Partial Public Class frmMain
             ' Runs after dataFile and the registry hold the new path.
             populateDbStatus()
 
-            ' Only the programs listed below start a sync. For "xmlog", "logger32", "swisslog" and
-            ' "qso manager" the load form is shown but no sync call is made here.
+            ' Only the programs listed below start a sync.
             If dataSync = "load" Then
 
                 Select Case logProgram
@@ -223,6 +222,18 @@ Partial Public Class frmMain
                     Case "netlogger"
                         writeDebug("frmMain : OpenToolStripMenuItem_Click : Execute -> frmLoadDatabase.syncNetLogger()", True)
                         My.Forms.frmLoadDatabase.syncNetLoggerFile()
+                    Case "xmlog"
+                        writeDebug("frmMain : OpenToolStripMenuItem_Click : Execute -> frmLoadDatabase.syncXMLog()", True)
+                        My.Forms.frmLoadDatabase.syncXMLog()
+                    Case "logger32"
+                        writeDebug("frmMain : OpenToolStripMenuItem_Click : Execute -> frmLoadDatabase.syncADIFFile()", True)
+                        My.Forms.frmLoadDatabase.syncADIFFile()
+                    Case "swisslog"
+                        writeDebug("frmMain : OpenToolStripMenuItem_Click : Execute -> frmLoadDatabase.syncSwisslog()", True)
+                        My.Forms.frmLoadDatabase.syncSwisslog()
+                    Case "qso manager"
+                        writeDebug("frmMain : OpenToolStripMenuItem_Click : Execute -> frmLoadDatabase.syncQsoManager()", True)
+                        My.Forms.frmLoadDatabase.syncQsoManager()
                 End Select
             End If
 

@@ -146,9 +146,10 @@ Partial Public Class frmMain
 
         writeDebug("frmMain : Sync data option -> " & dataSync, True)
         ' Ham Radio Deluxe is excluded here and handled in the Else branch, where dataFile is not
-        ' checked. The other programs only sync when dataFile is not "0". A logProgram value not
-        ' listed below loads nothing.
-        If dataSync = "load" And logProgram <> "ham radio deluxe" And dataFile <> "0" Then
+        ' checked. The other programs only sync when a dataFile is set (Connect_Database's
+        ' populateDbStatus has already turned "0" into Nothing). A logProgram value not listed
+        ' below loads nothing.
+        If dataSync = "load" And logProgram <> "ham radio deluxe" And dataFile <> "0" And dataFile <> Nothing Then
             frmLoadDatabase.MdiParent = Me
             frmLoadDatabase.Show()
             Me.Refresh()

@@ -339,6 +339,9 @@ Partial Module modMain
         ElseIf logProgram = "swisslog" Then
             dataFile = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastSwisslog", sErr)
 
+        ElseIf logProgram = "qso manager" Then
+            dataFile = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastQSOManager", sErr)
+
         End If
 
         ' Logged after the branch, so an unrecognised logger shows the dataFile value left over

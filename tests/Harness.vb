@@ -142,6 +142,9 @@ Public Module Ui
                 If b Is Nothing Then b = buttons.First()
                 b.PerformClick()
             ElseIf Files.Count > 0 Then
+                ' Mono's file dialog leaves its controls unnamed: its own field names the file-name box.
+                Dim owner As Object = f.GetType().GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)
+                If TypeOf owner Is FileDialog Then CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(owner), ComboBox).Name = "fileNameComboBox"
                 Dim names As ComboBox = AllControls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.Name.Contains("fileName"))
                 If names Is Nothing Then Continue For
                 names.Text = Files.Dequeue()
