@@ -48,6 +48,12 @@ Public Class frmDatabase
             WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "lastHamRadioDeluxe", lstDatabase.Items.Item(lstDatabase.SelectedIndex))
 
             Call Connect_Database()
+            ' The chosen database loads as a log file chosen with File > Open does.
+            If dataSync = "load" Then
+                frmLoadDatabase.MdiParent = frmMain
+                frmLoadDatabase.Show()
+                frmLoadDatabase.syncHamRadioDeluxe()
+            End If
         Catch ex As Exception
             writeDebug("frmDatabase : btnSelectDb_Click : Error -> " & ex.Message, True)
             MessageBox.Show("Error -> " & ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

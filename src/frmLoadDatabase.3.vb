@@ -33,7 +33,7 @@ Partial Public Class frmLoadDatabase
 
             ' Exclusive=Yes asks the provider for exclusive use of the tables, so the source
             ' should not be open elsewhere while loading.
-            Dim strCQLogFile As String = "Provider=VFPOLEDB;Data Source=C:\Amateur Radio\CQLog\data;Exclusive=Yes;Collating Sequence=machine"
+            Dim strCQLogFile As String = "Provider=VFPOLEDB;Data Source=" & cqlogPath & ";Exclusive=Yes;Collating Sequence=machine"
 
             lblLogMessage.Text = "Loading CQLog Database"
             ' The load runs on the UI thread, so the label is repainted now rather than after the

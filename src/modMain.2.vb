@@ -423,6 +423,11 @@ Partial Module modMain
             WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "ACLog QTH Field", "COL_USER_DEFINED_0")
         End If
 
+        ' The folder of CQLog's Visual FoxPro tables.
+        If ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "CQLog Path", sErr) = vbNullString Then
+            WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "CQLog Path", "C:\Amateur Radio\CQLog\data")
+        End If
+
         If ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "Logger32 Path", sErr) = vbNullString Then
             WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "Logger32 Path", "C:\Logger32")
         End If

@@ -245,6 +245,11 @@ Partial Module modMain
         writeDebug("modMain : LoadSettings : aclogPath -> " & aclogPath.ToString, True)
 
 
+        'CQLog Settings
+
+        cqlogPath = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "CQLog Path", sErr)
+        writeDebug("modMain : LoadSettings : cqlogPath -> " & cqlogPath, True)
+
         'Logger32 Settings
 
         l32Path = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "Logger32 Path", sErr)

@@ -53,8 +53,8 @@ Partial Module modMain
 
             ' This location is checked first; the HRDLLC folder is used only when it has no
             ' LogbookDatabases.xml.
-            If File.Exists(appData & "\John Sample, N0CALL\HRD Logbook\LogbookDatabases.xml") Then
-                xmlHRD.Load(appData & "\John Sample, N0CALL\HRD Logbook\LogbookDatabases.xml")
+            If File.Exists(appData & "\Simon Brown, HB9DRV\HRD Logbook\LogbookDatabases.xml") Then
+                xmlHRD.Load(appData & "\Simon Brown, HB9DRV\HRD Logbook\LogbookDatabases.xml")
             ElseIf File.Exists(appData & "\HRDLLC\HRD Logbook\LogbookDatabases.xml") Then
                 xmlHRD.Load(appData & "\HRDLLC\HRD Logbook\LogbookDatabases.xml")
             Else

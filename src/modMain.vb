@@ -109,6 +109,7 @@ Partial Module modMain
   Friend hrdCountryUrl As String = Nothing
   Friend hrdUCDBUrl As String = Nothing
   Friend hrdDataPath As String = Nothing
+  Friend cqlogPath As String = Nothing
   Friend l32Path As String = Nothing
   Friend l32Lat As String = Nothing
   Friend l32Lon As String = Nothing

@@ -2,7 +2,9 @@
 ' OleDb.vb and Odbc.vb share. An Access (.mdb) file is an SQLite file on these machines, opened
 ' through System.Data.SQLite; the Jet SQL that SQLite rejects (TOP n, #date# literals,
 ' DELETE * FROM, AUTOINCREMENT columns, positional ? parameters) is rewritten before it runs.
-' A DSN= connection is handed on to Mono's own System.Data.Odbc (unixODBC).
+' A DSN= connection is handed on to Mono's own System.Data.Odbc (unixODBC). A Visual FoxPro
+' connection (Provider=VFPOLEDB, Data Source=a folder) reads the folder's .dbf tables into an
+' in-memory SQLite database.
 Option Compare Binary
 
 Imports System.Data
@@ -81,6 +83,76 @@ Namespace JetStandIn
         End Function
     End Module
 
+    ''' <summary>Visual FoxPro (dBase) tables: each .dbf file of a folder becomes a table of its name.</summary>
+    Public Module Dbf
+        Public Sub LoadFolder(ByVal conn As DbConnection, ByVal folder As String)
+            If Not IO.Directory.Exists(folder) Then Throw New IO.DirectoryNotFoundException("Invalid path or file name: '" & folder & "'.")
+            For Each f As String In IO.Directory.GetFiles(folder)
+                If IO.Path.GetExtension(f).Equals(".dbf", StringComparison.OrdinalIgnoreCase) Then LoadTable(conn, f)
+            Next
+        End Sub
+
+        ''' <summary>Header: record count at 4, header and record length at 8 and 10, then 32-byte field descriptors up to 0x0D.</summary>
+        Private Sub LoadTable(ByVal conn As DbConnection, ByVal file As String)
+            Dim b As Byte() = IO.File.ReadAllBytes(file)
+            Dim count As Integer = BitConverter.ToInt32(b, 4)
+            Dim headerLength As Integer = BitConverter.ToInt16(b, 8)
+            Dim recordLength As Integer = BitConverter.ToInt16(b, 10)
+            Dim names As New List(Of String), types As New List(Of Char), starts As New List(Of Integer), lengths As New List(Of Integer)
+            Dim start As Integer = 1
+            For pos As Integer = 32 To headerLength - 32 Step 32
+                If b(pos) = &HD Then Exit For
+                names.Add(Encoding.ASCII.GetString(b, pos, 11).Split(ChrW(0))(0))
+                types.Add(ChrW(b(pos + 11)))
+                starts.Add(start)
+                lengths.Add(b(pos + 16))
+                start += b(pos + 16)
+            Next
+            Dim columns As New List(Of String)
+            For i As Integer = 0 To names.Count - 1
+                columns.Add("[" & names(i) & "] " & If("NFB".Contains(types(i)), "REAL", If("DT".Contains(types(i)), "DATETIME", If(types(i) = "I"c, "INTEGER", "TEXT"))))
+            Next
+            Dim table As String = IO.Path.GetFileNameWithoutExtension(file)
+            Using cmd As DbCommand = conn.CreateCommand()
+                cmd.CommandText = "CREATE TABLE [" & table & "] (" & String.Join(", ", columns) & ")"
+                cmd.ExecuteNonQuery()
+                cmd.CommandText = "INSERT INTO [" & table & "] VALUES (" & String.Join(", ", names.Select(Function(n, i) "@p" & i)) & ")"
+                For r As Integer = 0 To count - 1
+                    Dim rec As Integer = headerLength + r * recordLength
+                    If b(rec) = AscW("*"c) Then Continue For
+                    cmd.Parameters.Clear()
+                    For i As Integer = 0 To names.Count - 1
+                        Dim p As DbParameter = cmd.CreateParameter()
+                        p.ParameterName = "@p" & i
+                        p.Value = FieldValue(b, rec + starts(i), lengths(i), types(i))
+                        cmd.Parameters.Add(p)
+                    Next
+                    cmd.ExecuteNonQuery()
+                Next
+            End Using
+        End Sub
+
+        ''' <summary>As the FoxPro provider gives it: text right-trimmed, an empty number 0, an empty date 1899-12-30.</summary>
+        Private Function FieldValue(ByVal b As Byte(), ByVal at As Integer, ByVal length As Integer, ByVal type As Char) As Object
+            Dim text As String = Encoding.GetEncoding(28591).GetString(b, at, length)
+            Select Case type
+                Case "N"c, "F"c
+                    Return If(text.Trim() = "", 0.0, Double.Parse(text.Trim(), Globalization.CultureInfo.InvariantCulture))
+                Case "D"c
+                    Return If(text.Trim() = "", New DateTime(1899, 12, 30), DateTime.ParseExact(text, "yyyyMMdd", Globalization.CultureInfo.InvariantCulture))
+                Case "T"c
+                    Dim day As Integer = BitConverter.ToInt32(b, at)
+                    Return If(day = 0 OrElse text.Trim() = "", New DateTime(1899, 12, 30), New DateTime(2000, 1, 1).AddDays(day - 2451545).AddMilliseconds(BitConverter.ToInt32(b, at + 4)))
+                Case "L"c
+                    Return "TtYy".Contains(text)
+                Case "I"c
+                    Return BitConverter.ToInt32(b, at)
+                Case Else
+                    Return text.TrimEnd()
+            End Select
+        End Function
+    End Module
+
     Public Class Connection
         Implements IDisposable
 
@@ -93,6 +165,12 @@ Namespace JetStandIn
             If dsn IsNot Nothing Then
                 Dim t As Type = Type.GetType("System.Data.Odbc.OdbcConnection, System.Data, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089", True)
                 Inner = CType(Activator.CreateInstance(t, ConnectionString), DbConnection)
+            ElseIf String.Equals(KeyOf(ConnectionString, "Provider"), "VFPOLEDB", StringComparison.OrdinalIgnoreCase) Then
+                Inner = New SQLite.SQLiteConnection("Data Source=:memory:")
+                Inner.Open()
+                IsSQLite = True
+                Dbf.LoadFolder(Inner, NativePath(KeyOf(ConnectionString, "Data Source")))
+                Return
             Else
                 Dim f As String = FileOf(ConnectionString)
                 If Not IO.File.Exists(f) Then Throw New IO.FileNotFoundException("Could not find file '" & f & "'.", f)

@@ -34,6 +34,7 @@ Public Class DatabaseSyncTests
             "INSERT INTO HamLogTable (HisCall, UtcQsoDateYmd, UtcQsoTimeHm, QsoBand, QsoMode) VALUES ('JA1AAA', '2019-01-02', '11:02', '15M', 'FT8')")
         Start("Micro Log")
         OpenLog(db)
+        ' The sync writes the words QTH and COUNTRY themselves: the columns holding them are named nowhere.
         Loaded("DL1XYZ|20201231|235900|40M|CW|COUNTRY", "JA1AAA|20190102|110200|15M|FT8|COUNTRY", "K1ABC|20210307|143200|20M|SSB|COUNTRY")
     End Sub
 
@@ -99,14 +100,13 @@ Public Class DatabaseSyncTests
     End Sub
 
     <Fact>
-    Public Sub QSOManagerLoadsTQSO()
+    Public Sub QSOManagerLoadsTQSOAtStart()
         Dim db As String = NewDb("qsomanager.mdb",
             Table("t_QSO", "ID_QSO WPX Call Nomen QSLManager Address City State ZIP_Code Phone InternetAddress Band Mode Date_QSO Time_On Time_Off RST_Sent RST_Rcvd QSL_Sent QSL_Rcvd Commento QSLPrinted QSLSelected CQ_Zone ITU_Zone"),
             "INSERT INTO t_QSO (ID_QSO, Call, Band, Mode, Date_QSO, Time_On, Time_Off, CQ_Zone) VALUES (1, 'K1ABC', '20M', 'SSB', '2021-03-07', '14:32', '14:40', '5')",
             "INSERT INTO t_QSO (ID_QSO, Call, Band, Mode, Date_QSO, Time_On, Time_Off) VALUES (2, 'DL1XYZ', '40M', 'CW', '2020-12-31', '23:59', '00:05')",
             "INSERT INTO t_QSO (ID_QSO, Call, Band, Mode, Date_QSO, Time_On) VALUES (3, 'JA1AAA', '15M', 'FT8', '2019-01-02', '11:02')")
-        Start("QSO Manager")
-        OpenLog(db)
+        Start("QSO Manager", "lastQSOManager", db)
         Loaded("DL1XYZ|20201231|235900|40M|CW|", "JA1AAA|20190102|110200|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|")
     End Sub
 
@@ -141,6 +141,55 @@ Public Class DatabaseSyncTests
         Countries()
         OpenLog(db)
         Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|110200|15M|FT8|Japan", "K1ABC|20210307|143200|20M|SSB|USA")
+    End Sub
+
+    <Fact>
+    Public Sub CQLogLoadsTheFoxProTableCqLogFromTheSetFolder()
+        Directory.CreateDirectory(Path.Combine(Folder, "cqlog"))
+        Dim dbf As String = Path.Combine(Folder, "cqlog", "cq_log.dbf")
+        WriteDbf(dbf, "DATE_TIME:T:8 CALLSIGN:C:12 MODE:C:8 BAND:C:6 FREQUENCY:N:10 TIME_OFF:C:5 CQZONE:N:2 QSLSDATE:D:8 CNAME:C:20 QTH:C:20 RST_SENT:C:3 RST_RCVD:C:3 QSL_SENT:C:1 QSLSENTVIA:C:1 QSL_RCVD:C:1 QSLRDATE:D:8 QSLRCVDVIA:C:1 EQSL_SENT:C:1 EQSL_RCVD:C:1 LOTW_SENT:C:1 LOTW_RCVD:C:1 DXCC:C:4 ITUZONE:N:2 IOTA:C:6 GRIDSQUARE:C:6 NOTES:C:40 OPERATOR:C:12",
+                 {"2021-03-07 14:32", "K1ABC", "SSB", "20M", "14.25", "14:40", "5", "20210310"},
+                 {"2020-12-31 23:59", "DL1XYZ", "CW", "40M", "7.01", "00:05"},
+                 {"2019-01-02 11:02", "JA1AAA", "FT8", "15M"})
+        Start("CQLog", "CQLog Path", Path.GetDirectoryName(dbf))
+        OpenLog(dbf)
+        Loaded("DL1XYZ|20201231|235900|40M|CW|", "JA1AAA|20190102|110200|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|")
+    End Sub
+
+    ''' <summary>The database last chosen loads at start; File > Open lists LogbookDatabases.xml's databases and loads the one picked, each through its ODBC data source.</summary>
+    <Fact>
+    Public Sub HamRadioDeluxeLoadsTheDatabaseChosenInTheListThroughItsDataSource()
+        Dim hrd As String = Table("table_hrd_contacts_v01", "COL_PRIMARY_KEY:INTEGER COL_CALL COL_TIME_ON:DATETIME COL_TIME_OFF:DATETIME COL_BAND COL_MODE COL_COUNTRY COL_FREQ=0 COL_CQZ=0 COL_ITUZ=0 COL_DXCC COL_ADDRESS COL_AGE=0 COL_A_INDEX=0 COL_ANT_AZ=0 COL_ANT_EL=0 COL_ANT_PATH COL_ARRL_SECT COL_BAND_RX COL_CHECK COL_CLASS COL_CNTY COL_COMMENT COL_CONT COL_CONTACTED_OP COL_CONTEST_ID COL_DISTANCE=0 COL_EMAIL COL_EQ_CALL COL_EQSL_QSLRDATE:DATETIME COL_EQSL_QSLSDATE:DATETIME COL_EQSL_QSL_RCVD COL_EQSL_QSL_SENT COL_EQSL_STATUS COL_FORCE_INIT:INTEGER COL_FREQ_RX=0 COL_GRIDSQUARE COL_HEADING=0 COL_IOTA COL_K_INDEX=0 COL_LAT COL_LON COL_LOTW_QSLRDATE:DATETIME COL_LOTW_QSLSDATE:DATETIME COL_LOTW_QSL_RCVD COL_LOTW_QSL_SENT COL_LOTW_STATUS COL_MAX_BURSTS=0 COL_MS_SHOWER COL_MY_CITY COL_MY_CNTY COL_MY_COUNTRY COL_MY_CQ_ZONE=0 COL_MY_GRIDSQUARE COL_MY_IOTA COL_MY_ITU_ZONE=0 COL_MY_LAT COL_MY_LON COL_MY_NAME COL_MY_POSTAL_CODE COL_MY_RIG COL_MY_SIG COL_MY_SIG_INFO COL_MY_STATE COL_MY_STREET COL_NAME COL_NOTES COL_NR_BURSTS=0 COL_NR_PINGS=0 COL_OPERATOR COL_OWNER_CALLSIGN COL_PFX COL_PRECEDENCE COL_PROP_MODE COL_PUBLIC_KEY COL_QSLMSG COL_QSLRDATE:DATETIME COL_QSLSDATE:DATETIME COL_QSL_RCVD COL_QSL_RCVD_VIA COL_QSL_SENT COL_QSL_SENT_VIA COL_QSL_VIA COL_QSO_COMPLETE COL_QSO_RANDOM COL_QTH COL_RIG COL_RST_RCVD COL_RST_SENT COL_RX_PWR=0 COL_SAT_MODE COL_SAT_NAME COL_SFI=0 COL_SIG COL_SIG_INFO COL_SRX=0 COL_SRX_STRING COL_STATE COL_STATION_CALLSIGN COL_STX=0 COL_STX_STRING COL_SWL=0 COL_TEN_TEN=0 COL_TX_PWR=0 COL_WEB COL_USER_DEFINED_0 COL_USER_DEFINED_1 COL_USER_DEFINED_2 COL_USER_DEFINED_3 COL_USER_DEFINED_4 COL_USER_DEFINED_5 COL_USER_DEFINED_6 COL_USER_DEFINED_7 COL_USER_DEFINED_8 COL_USER_DEFINED_9")
+        Dim home As String = NewDb("hrd-home.db", hrd,
+            "INSERT INTO table_hrd_contacts_v01 (COL_PRIMARY_KEY, COL_CALL, COL_TIME_ON, COL_TIME_OFF, COL_BAND, COL_MODE, COL_COUNTRY, COL_FREQ) VALUES (1, 'K1ABC', '2021-03-07 14:32:00', '2021-03-07 14:40:00', '20m', 'SSB', 'United States', 14250000)")
+        Dim portable As String = NewDb("hrd-portable.db", hrd,
+            "INSERT INTO table_hrd_contacts_v01 (COL_PRIMARY_KEY, COL_CALL, COL_TIME_ON, COL_TIME_OFF, COL_BAND, COL_MODE, COL_COUNTRY, COL_FREQ, COL_CQZ, COL_QSLSDATE, COL_QSL_SENT) VALUES (1, 'DL1XYZ', '2020-12-31 23:59:00', '2021-01-01 00:05:00', '40m', 'CW', 'Germany', 7010000, 14, '2021-01-10 00:00:00', 'Y')",
+            "INSERT INTO table_hrd_contacts_v01 (COL_PRIMARY_KEY, COL_CALL, COL_TIME_ON, COL_TIME_OFF, COL_BAND, COL_MODE) VALUES (2, 'JA1AAA', '2019-01-02 11:02:00', '2019-01-02 11:02:00', '15m', 'FT8')")
+        Dim driver As String = Directory.GetDirectories("/usr/lib", "*-linux-gnu").Select(Function(d) Path.Combine(d, "odbc", "libsqlite3odbc.so")).First(AddressOf File.Exists)
+        ' unixODBC reads the user's data sources from $ODBCINI (else the passwd home's .odbc.ini).
+        Environment.SetEnvironmentVariable("ODBCINI", Path.Combine(Folder, "odbc.ini"))
+        File.WriteAllText(Path.Combine(Folder, "odbc.ini"),
+                          "[HRD Home]" & vbLf & "Driver=" & driver & vbLf & "Database=" & home & vbLf &
+                          "[HRD Portable]" & vbLf & "Driver=" & driver & vbLf & "Database=" & portable & vbLf)
+        Dim xml As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Simon Brown, HB9DRV", "HRD Logbook", "LogbookDatabases.xml")
+        Directory.CreateDirectory(Path.GetDirectoryName(xml))
+        File.WriteAllText(xml, "<HRD><Database Title=""Home"" DSN=""HRD Home"" Username="""" Password=""""/><Database Title=""Portable"" DSN=""HRD Portable"" Username="""" Password=""""/></HRD>")
+        Start("Ham Radio Deluxe", "lastHamRadioDeluxe", "Home")
+        Loaded("K1ABC|20210307|143200|20m|SSB|United States")
+        Ui.Run(Sub()
+                   Dim pick As New Timer With {.Interval = 50}
+                   AddHandler pick.Tick, Sub()
+                                             If Not Award_Tracker.My.MyProject.Forms.frmDatabase.Visible Then Return
+                                             pick.Stop()
+                                             Assert.Equal({"Home", "Portable"}, Award_Tracker.My.MyProject.Forms.frmDatabase.lstDatabase.Items.Cast(Of String)())
+                                             Award_Tracker.My.MyProject.Forms.frmDatabase.lstDatabase.SelectedIndex = 1
+                                             Award_Tracker.My.MyProject.Forms.frmDatabase.btnSelectDb.PerformClick()
+                                         End Sub
+                   pick.Start()
+                   Award_Tracker.My.MyProject.Forms.frmMain.OpenToolStripMenuItem.PerformClick()
+               End Sub)
+        Loaded("DL1XYZ|20201231|235900|40m|CW|Germany", "JA1AAA|20190102|110200|15m|FT8|")
+        Assert.Equal("Portable", Ui.Setting("lastHamRadioDeluxe"))
     End Sub
 
     ' ---- helpers ----
@@ -178,9 +227,34 @@ Public Class DatabaseSyncTests
         Return "CREATE TABLE [" & name & "] (" & String.Join(", ", defs) & ")"
     End Function
 
+    ''' <summary>A Visual FoxPro table: fields "NAME:TYPE:LENGTH"; each row gives the first fields' values (T as yyyy-MM-dd HH:mm, D as yyyyMMdd), the others stay empty.</summary>
+    Private Shared Sub WriteDbf(file As String, fields As String, ParamArray rows As String()())
+        Dim defs As String()() = fields.Split(" "c).Select(Function(f) f.Split(":"c)).ToArray()
+        Using w As New BinaryWriter(IO.File.Create(file))
+            w.Write(New Byte() {&H30, 121, 3, 7}) : w.Write(rows.Length) : w.Write(CShort(32 + 32 * defs.Length + 1 + 263)) : w.Write(CShort(1 + defs.Sum(Function(d) CInt(d(2))))) : w.Write(New Byte(19) {})
+            For Each d As String() In defs
+                w.Write(Encoding.ASCII.GetBytes(d(0).PadRight(11, ChrW(0)) & d(1))) : w.Write(New Byte(3) {}) : w.Write(CByte(d(2))) : w.Write(New Byte(14) {})
+            Next
+            w.Write(CByte(&HD)) : w.Write(New Byte(262) {})
+            For Each row As String() In rows
+                w.Write(CByte(AscW(" "c)))
+                For i As Integer = 0 To defs.Length - 1
+                    Dim v As String = If(i < row.Length, row(i), "")
+                    If defs(i)(1) = "T" AndAlso v <> "" Then
+                        Dim t As DateTime = DateTime.Parse(v, Globalization.CultureInfo.InvariantCulture)
+                        w.Write((t.Date - New DateTime(2000, 1, 1)).Days + 2451545) : w.Write(CInt(t.TimeOfDay.TotalMilliseconds))
+                    Else
+                        w.Write(Encoding.ASCII.GetBytes(If(defs(i)(1) = "N", v.PadLeft(CInt(defs(i)(2))), v.PadRight(CInt(defs(i)(2))))))
+                    End If
+                Next
+            Next
+            w.Write(CByte(&H1A))
+        End Using
+    End Sub
+
     ''' <summary>Starts the program configured for the log program, loading the log when it is opened.</summary>
     Private Shared Sub Start(program As String, ParamArray more As String())
-        Dim settings As New Dictionary(Of String, String) From {{"First Run", "No"}, {"LogProgram", program}, {"ACLog Sync", "Load"}, {"Debug", "yes"}}
+        Dim settings As New Dictionary(Of String, String) From {{"First Run", "No"}, {"LogProgram", program}, {"ACLog Sync", "Load"}}
         For i As Integer = 0 To more.Length - 1 Step 2
             settings(more(i)) = more(i + 1)
         Next
