@@ -6,7 +6,8 @@ Imports System.Data.SQLite
 ''' <summary>
 ''' Loading a log from the databases of other logging programs: each test makes the program's own
 ''' table (an SQLite file stands in for an Access .mdb), starts the program configured for it and
-''' opens the log with File > Open, then reads back contacts as call|date|time|band|mode|country.
+''' opens the log with File > Open (or lets the start-up sync load it), then reads back contacts as
+''' call|date|time|band|mode|country.
 ''' The last QSO of each log leaves the optional columns empty.
 ''' </summary>
 Public Class DatabaseSyncTests
@@ -176,18 +177,20 @@ Public Class DatabaseSyncTests
         File.WriteAllText(xml, "<HRD><Database Title=""Home"" DSN=""HRD Home"" Username="""" Password=""""/><Database Title=""Portable"" DSN=""HRD Portable"" Username="""" Password=""""/></HRD>")
         Start("Ham Radio Deluxe", "lastHamRadioDeluxe", "Home")
         Loaded("K1ABC|20210307|143200|20m|SSB|United States")
+        Dim listed As String() = Nothing
         Ui.Run(Sub()
                    Dim pick As New Timer With {.Interval = 50}
                    AddHandler pick.Tick, Sub()
                                              If Not Award_Tracker.My.MyProject.Forms.frmDatabase.Visible Then Return
                                              pick.Stop()
-                                             Assert.Equal({"Home", "Portable"}, Award_Tracker.My.MyProject.Forms.frmDatabase.lstDatabase.Items.Cast(Of String)())
+                                             listed = Award_Tracker.My.MyProject.Forms.frmDatabase.lstDatabase.Items.Cast(Of String)().ToArray()
                                              Award_Tracker.My.MyProject.Forms.frmDatabase.lstDatabase.SelectedIndex = 1
                                              Award_Tracker.My.MyProject.Forms.frmDatabase.btnSelectDb.PerformClick()
                                          End Sub
                    pick.Start()
                    Award_Tracker.My.MyProject.Forms.frmMain.OpenToolStripMenuItem.PerformClick()
                End Sub)
+        Assert.Equal({"Home", "Portable"}, listed)
         Loaded("DL1XYZ|20201231|235900|40m|CW|Germany", "JA1AAA|20190102|110200|15m|FT8|")
         Assert.Equal("Portable", Ui.Setting("lastHamRadioDeluxe"))
     End Sub
