@@ -249,6 +249,11 @@ Partial Module modMain
         writeDebug("modMain : LoadSettings : aclogPath -> " & aclogPath.ToString, True)
 
 
+        'CQLog Settings
+
+        cqlogPath = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "CQLog Path", sErr)
+        writeDebug("modMain : LoadSettings : cqlogPath -> " & cqlogPath, True)
+
         'Logger32 Settings
 
         l32Path = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "Logger32 Path", sErr)
@@ -345,6 +350,9 @@ Partial Module modMain
 
         ElseIf logProgram = "swisslog" Then
             dataFile = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastSwisslog", sErr)
+
+        ElseIf logProgram = "qso manager" Then
+            dataFile = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastQSOManager", sErr)
 
         End If
 
