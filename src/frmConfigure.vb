@@ -11,6 +11,231 @@ Partial Public Class frmConfigure
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
+    ''' Fills the lists Save reads and shows the stored settings, so that Save with no change
+    ''' writes back what is stored.
+    ''' </summary>
+    Private Sub frmConfigure_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        writeDebug("frmConfigure : frmConfigure_Load -> Started", True)
+        cmbLogProgram.Items.AddRange(New Object() {"ACLog", "log4om", "logger32", "Micro Log", "netlogger", "Ham Radio Deluxe", "PSK Express", "ADIF File", "ADIF - LOTW", "DXBase", "DXLab", "CommCat 4.x", "CQLog", "QSO Manager", "Swisslog", "XMLog"})
+        ' The column pickers share the SOTA picker's items: index n is COL_USER_DEFINED_n.
+        Dim fields() As Object = cmbSOTAField.Items.Cast(Of Object)().ToArray()
+        For Each picker As ComboBox In {cmbVPField, cmb070Field, cmbOMISSField, cmbDxlab1010, cmbYB6DXField}
+            picker.Items.AddRange(fields)
+        Next
+        cmbACLogQTHField.Items.Add("Comment")
+        cmbACLogQTHField.Items.AddRange(fields)
+        showSettings(AddressOf savedValue)
+    End Sub
+
+    ''' <summary>A stored setting; "Search Fields\Call" is the value Call under the Search Fields subkey.</summary>
+    Private Function savedValue(name As String) As String
+        Dim i As Integer = name.LastIndexOf("\")
+        Return ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker" & If(i > 0, "\" & name.Substring(0, i), ""), name.Substring(i + 1), sErr)
+    End Function
+
+    ''' <summary>COL_USER_DEFINED_n gives n, anything else -1.</summary>
+    Private Function fieldIndex(column As String) As Integer
+        If column Like "COL_USER_DEFINED_#" Then Return CInt(VB.Right(column, 1))
+        Return -1
+    End Function
+
+    ''' <summary>Sets every control from the settings value(name) gives, with the names Save writes.</summary>
+    Private Sub showSettings(value As Func(Of String, String))
+        For Each box As (control As TextBox, name As String) In {
+                (txtDebugCall, "Debug Callsign"), (txtDebugEmail, "Debug Email"), (txtOpAddress1, "Operator Address1"),
+                (txtOpCity, "Operator City"), (txtOpState, "Operator State"), (txtOpZip, "Operator ZipCode"),
+                (txtOpCountry, "Operator Country"), (textAssumePowerAmt, "Assume TX Power Amt"),
+                (textUrlInternetCheck, "url Internet Check"), (textAwardUrls, "url Award Urls File"),
+                (textCountryFile, "url Country File"), (textCountyFile, "url County File"),
+                (txtTenTenNumber, "10-10 Number"), (txtTenTenVPNumber, "10-10 VP Number"), (txtTenTenDate, "10-10 Date"),
+                (txtTenTenVPDate, "10-10 VP Date"), (txt1010VolunteersUrl, "10-10 Volunteers Url"),
+                (text070PSKGolf, "070 PSK Golf URL"), (textACLogPath, "ACLog Path"),
+                (textACLogAdifCntURL, "ACLog ADIFCnt.txt URL"), (textACLogPfxURL, "ACLog arrlpre2.txt URL"),
+                (textACLog31AdifCntURL, "ACLog3.1 ADIFCnt.txt URL"), (textACLog31PfxURL, "ACLog3.1 arrlpre2.txt URL"),
+                (textFCCUrl, "ACLog FCC Url"), (textRACUrl, "ACLog RAC Url"), (txtLogger32Path, "Logger32 Path"),
+                (txtLogger32Lat, "Logger32 Lat Field"), (txtLogger32Lon, "Logger32 Lon Field"), (txtIOTAUrl, "IOTA URL"),
+                (txtIOTABritishIslesUrl, "IOTA British Isles URL"), (txtIOTAArcticIslesUrl, "IOTA Arctic Isles URL"),
+                (txtIOTAWestIndiesUrl, "IOTA West Indies URL"), (txtIOTAAfricaUrl, "IOTA Africa URL"),
+                (txtIOTAAntarcticaUrl, "IOTA Antarctica URL"), (txtIOTAAsiaUrl, "IOTA Asia URL"),
+                (txtIOTAEuropeUrl, "IOTA Europe URL"), (txtIOTANorthAmericaUrl, "IOTA North America URL"),
+                (txtIOTAOceaniaUrl, "IOTA Oceania URL"), (txtIOTASouthAmericaUrl, "IOTA South America URL"),
+                (txtSOTAUrl, "SOTA URL"), (textAACListUrl, "AAC List Url"), (textHRDUCDBURL, "HRD UCDB URL"),
+                (textHRDCountryURL, "HRD Country Files URL")}
+            box.control.Text = value(box.name)
+        Next
+        ' The operator list is stored with "|" between its lines.
+        textDefaultOperator.Text = (value("Operator List") & "").Replace("|", vbCrLf)
+        ' The first of each pair is checked when the setting holds the value given; LoadSettings
+        ' reads any CSV Export Quotes but "NO" as quotes on.
+        For Each pair As (first As RadioButton, other As RadioButton, name As String, firstValue As String) In {
+                (optDebugYes, optDebugNo, "Debug", "YES"), (optAssumePowerYes, optAssumePowerNo, "Assume TX Power", "YES"),
+                (optBandtoFreqYes, optBandtoFreqNo, "Use Band as Freq", "YES"),
+                (optWebBrowserAwardTracker, optWebBrowserDefault, "Web Browser", "award tracker"),
+                (optShowPrintIconYes, optShowPrintIconNo, "Show Icon Print", "YES"),
+                (optShowSummariesYes, optShowSummariesNo, "Show Summaries", "YES"),
+                (radioExportCSVHeadYes, radioExportCSVHeadNo, "Export CSV Headers", "YES"),
+                (optCSVQuoteNo, optCSVQuoteYes, "CSV Export Quotes", "NO"), (optUpdateYes, optUpdateNo, "Check Updates", "YES"),
+                (radioTenTenImportYes, radioTenTenImportNo, "10-10 Show Import", "YES"),
+                (radiodataSyncLoad, radiodataSyncManual, "ACLog Sync", "Load"),
+                (radioACLogCommentAddressYes, radioACLogCommentAddressNo, "ACLog Comment as Address", "YES"),
+                (radioHRNqthCityYes, radioHRNqthCityNo, "QTH City Only", "YES")}
+            pair.first.Checked = value(pair.name) = pair.firstValue
+            pair.other.Checked = Not pair.first.Checked
+        Next
+        radioFmtFreqKhz.Checked = value("Format Frequency") = "khz"
+        radioFmtFreqMhz.Checked = value("Format Frequency") = "mhz"
+        radioFmtFreqSource.Checked = Not (radioFmtFreqKhz.Checked Or radioFmtFreqMhz.Checked)
+        optCSVTab.Checked = value("CSV Export Delimiter") = "Tab"
+        optCSVPipe.Checked = value("CSV Export Delimiter") = "Pipe"
+        optCSVComma.Checked = Not (optCSVTab.Checked Or optCSVPipe.Checked)
+        optArrlQslCard.Checked = value("ARRL Default Qsl Type") = "Card"
+        optArrlQslLotwCard.Checked = value("ARRL Default Qsl Type") = "LOTW+Card"
+        optArrlQslLOTW.Checked = Not (optArrlQslCard.Checked Or optArrlQslLotwCard.Checked)
+        For Each icon As (box As CheckBox, name As String) In {
+                (checkIconARRL, "ARRL"), (checkIconTenTen, "TenTen"), (CheckIconCQ, "CQ"), (checkIconUSACA, "USA-CA"),
+                (checkIcon070, "070"), (checkIconOMISS, "OMISS"), (checkIconEPC, "EPC"), (checkIconRAC, "RAC"),
+                (checkIconIOTA, "IOTA"), (checkIconAAC, "AAC"), (checkIconGeneral, "General"), (checkIconYb6Dx, "YB6DX"),
+                (checkIconSearch, "Search"), (checkIconSOTA, "SOTA")}
+            icon.box.Checked = value("Show Icon " & icon.name) = "YES"
+        Next
+        ' A band box is checked when its number (70 for CheckWas70cm) is in the stored list.
+        Dim bands As String = "|" & value("WAS Summary Bands") & "|"
+        For Each box As CheckBox In groupBands.Controls
+            box.Checked = box IsNot CheckWasAll AndAlso bands.Contains("|" & Val(box.Name.Substring(8)) & "|")
+        Next
+        ' The OMISS boxes are named by band (checkOMISSWAS5B10 is 10).
+        For Each group As GroupBox In {groupOMISSWAS5B, groupOMISSWAS6B}
+            bands = "|" & value(If(group Is groupOMISSWAS5B, "OMISS WAS5Band", "OMISS WAS6Band")) & "|"
+            ' All off first, so that no group holds more than its bands while they are set.
+            For Each box As CheckBox In group.Controls
+                box.Checked = False
+            Next
+            For Each box As CheckBox In group.Controls
+                box.Checked = bands.Contains("|" & box.Name.Substring(15) & "|")
+            Next
+        Next
+        ' "CommCat" is stored for the item "CommCat 4.x"; FindString matches the start of an item.
+        cmbLogProgram.SelectedIndex = cmbLogProgram.FindString(value("LogProgram"))
+        cmbVPField.SelectedIndex = fieldIndex(value("10-10 VP Field"))
+        cmb070Field.SelectedIndex = fieldIndex(value("070 Field"))
+        cmbOMISSField.SelectedIndex = fieldIndex(value("OMISS Field"))
+        cmbYB6DXField.SelectedIndex = fieldIndex(value("YB6DX Field"))
+        ' Save falls back to User Defined 0 for these three and needs an item selected; the QTH
+        ' picker's item 0 is Comment, so COL_USER_DEFINED_n is its item n + 1.
+        cmbSOTAField.SelectedIndex = Math.Max(fieldIndex(value("SOTA Field")), 0)
+        cmbDxlab1010.SelectedIndex = Math.Max(fieldIndex(value("Dxlab 1010 Field")), 0)
+        cmbACLogQTHField.SelectedIndex = If(value("ACLog QTH Field") = "COL_COMMENT", 0, Math.Max(fieldIndex(value("ACLog QTH Field")), 0) + 1)
+        ' Save writes the audit trail into logger32.ini, so the box is only open when that file is there.
+        checkLogger32EnableAudit.Checked = value("Logger32 Enable ADIF audit trail") = "Y"
+        checkLogger32EnableAudit.Enabled = File.Exists(l32IniPath)
+        showSearchFields(value)
+    End Sub
+
+    ''' <summary>
+    ''' Lists the search fields LoadSearchFields names. A checked field stores its list position
+    ''' (1 for the first) and goes back to that place; the unchecked ones fill the free places in
+    ''' their own order.
+    ''' </summary>
+    Private Sub showSearchFields(value As Func(Of String, String))
+        Dim names As List(Of String) = SearchFieldList.Where(Function(n) n <> vbNullString).ToList()
+        Dim places(names.Count - 1) As String
+        For Each name As String In names
+            Dim place As Integer = Val(value("Search Fields\" & name))
+            If place > 0 AndAlso place <= names.Count AndAlso places(place - 1) Is Nothing Then places(place - 1) = name
+        Next
+        Dim others As Queue(Of String) = New Queue(Of String)(names.Except(places))
+        chkListFields.Items.Clear()
+        For Each name As String In places
+            If name Is Nothing Then name = others.Dequeue()
+            chkListFields.Items.Add(name, Val(value("Search Fields\" & name)) > 0)
+        Next
+    End Sub
+
+    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
+        writeDebug("frmConfigure : btnCancel_Click -> Started", True)
+        Me.Close()
+    End Sub
+
+    ''' <summary>Moves the selected search field one place up or down, keeping its check.</summary>
+    Private Sub btnSearchUpDown_Click(sender As Object, e As EventArgs) Handles btnSearchUp.Click, btnSearchDown.Click
+        Dim i As Integer = chkListFields.SelectedIndex
+        Dim j As Integer = i + If(sender Is btnSearchUp, -1, 1)
+        If i < 0 Or j < 0 Or j >= chkListFields.Items.Count Then Exit Sub
+        Dim isChecked As Boolean = chkListFields.GetItemChecked(i)
+        Dim item As Object = chkListFields.Items(i)
+        chkListFields.Items.RemoveAt(i)
+        chkListFields.Items.Insert(j, item)
+        chkListFields.SetItemChecked(j, isChecked)
+        chkListFields.SelectedIndex = j
+    End Sub
+
+    ''' <summary>
+    ''' Puts the defaults checkRegistry writes on the form (nothing is saved until Save). The
+    ''' operator's own entries and the logging program keep their stored values.
+    ''' </summary>
+    Private Sub btnResetDefaults_Click(sender As Object, e As EventArgs) Handles btnResetDefaults.Click
+        writeDebug("frmConfigure : btnResetDefaults_Click -> Started", True)
+        Dim defaults As New Dictionary(Of String, String) From {
+            {"Debug", "NO"}, {"Assume TX Power", "YES"}, {"Assume TX Power Amt", "100"}, {"Use Band as Freq", "YES"},
+            {"Format Frequency", "source"}, {"url Internet Check", "http://www.evvivik.com"},
+            {"url Award Urls File", "http://www.telreno.com/awdtrk/awardurls.txt"},
+            {"url Country File", "http://country-files.com/n3fjp/ADIFCnt.txt"},
+            {"url County File", "http://www.telreno.com/awdtrk/counties.txt"}, {"Web Browser", "award tracker"},
+            {"WAS Summary Bands", "6|10|12|15|17|20|40|80|160"}, {"Show Icon YB6DX", "NO"}, {"Show Summaries", "NO"},
+            {"Export CSV Headers", "NO"}, {"CSV Export Delimiter", "Comma"}, {"CSV Export Quotes", "YES"},
+            {"Check Updates", "YES"}, {"ARRL Default Qsl Type", "LOTW"}, {"10-10 Show Import", "NO"},
+            {"10-10 Volunteers Url", "http://www.telreno.com/awdtrk/1010volunteers.txt"},
+            {"070 PSK Golf URL", "http://www.telreno.com/awdtrk/070pskgolf.txt"},
+            {"OMISS WAS5Band", "10|15|20|40|80"}, {"OMISS WAS6Band", "10|15|20|40|80|160"},
+            {"ACLog ADIFCnt.txt URL", "http://www.country-files.com/cty/ADIFCnt.txt"},
+            {"ACLog arrlpre2.txt URL", "http://www.country-files.com/cty/arrlpre2.txt"},
+            {"ACLog3.1 ADIFCnt.txt URL", "http://country-files.com/n3fjp/ADIFCnt.txt"},
+            {"ACLog3.1 arrlpre2.txt URL", "http://www.country-files.com/n3fjp/arrlpre2.txt"},
+            {"ACLog FCC Url", "http://wireless.fcc.gov/uls/data/complete/l_amat.zip"},
+            {"ACLog RAC Url", "http://apc-cap.ic.gc.ca/datafiles/amateur.zip"}, {"ACLog Sync", "Load"},
+            {"ACLog Comment as Address", "YES"}, {"ACLog QTH Field", "COL_USER_DEFINED_0"}, {"QTH City Only", "YES"},
+            {"Logger32 Path", "C:\Logger32"}, {"Logger32 Lat Field", "APP_LOGGER32_LAT"},
+            {"Logger32 Lon Field", "APP_LOGGER32_LNG"}, {"Logger32 Enable ADIF audit trail", "N"},
+            {"IOTA URL", "http://www.rsgbiota.org/api/public/listings/shortlist.csv"},
+            {"IOTA British Isles URL", "http://www.telreno.com/awdtrk/iotabritishisles.txt"},
+            {"IOTA Arctic Isles URL", "http://www.telreno.com/awdtrk/iotaarcticisles.txt"},
+            {"IOTA West Indies URL", "http://www.telreno.com/awdtrk/iotawestindies.txt"},
+            {"IOTA Africa URL", "http://www.telreno.com/awdtrk/iota-af.txt"},
+            {"IOTA Antarctica URL", "http://www.telreno.com/awdtrk/iota-an.txt"},
+            {"IOTA Asia URL", "http://www.telreno.com/awdtrk/iota-as.txt"},
+            {"IOTA Europe URL", "http://www.telreno.com/awdtrk/iota-eu.txt"},
+            {"IOTA North America URL", "http://www.telreno.com/awdtrk/iota-na.txt"},
+            {"IOTA Oceania URL", "http://www.telreno.com/awdtrk/iota-oc.txt"},
+            {"IOTA South America URL", "http://www.telreno.com/awdtrk/iota-sa.txt"},
+            {"SOTA URL", "http://www.sotadata.org.uk/summitslist.csv"}, {"SOTA Field", "COL_USER_DEFINED_0"},
+            {"AAC List Url", "http://www.telreno.com/awdtrk/aac-list.txt"}, {"Dxlab 1010 Field", "0"},
+            {"HRD UCDB URL", "https://www.ham-radio-deluxe.com/hrdxmlcountries/UniqueCallSignDatabase.xml"},
+            {"HRD Country Files URL", "https://www.ham-radio-deluxe.com/hrdxmlcountries/LogbookCountryDataEx.xml"},
+            {"Search Fields\QSO Date", "1"}, {"Search Fields\Call", "2"}, {"Search Fields\Name", "3"},
+            {"Search Fields\Country", "4"}, {"Search Fields\Mode", "5"}}
+        ' The icons default to YES (YB6DX excepted above) and the other search fields to 0.
+        showSettings(Function(name)
+                         If defaults.ContainsKey(name) Then Return defaults(name)
+                         If name.StartsWith("Show Icon ") Then Return "YES"
+                         If name.StartsWith("Search Fields\") Then Return "0"
+                         Return savedValue(name)
+                     End Function)
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the OMISS WAS 5 Band and 6 Band groups to the five and six bands those awards count:
+    ''' a box checked beyond that is unchecked again.
+    ''' </summary>
+    Private Sub checkOMISSWAS_CheckedChanged(sender As Object, e As EventArgs) Handles checkOMISSWAS5B10.CheckedChanged, checkOMISSWAS5B15.CheckedChanged, checkOMISSWAS5B17.CheckedChanged, checkOMISSWAS5B20.CheckedChanged, checkOMISSWAS5B40.CheckedChanged, checkOMISSWAS5B80.CheckedChanged, checkOMISSWAS5B160.CheckedChanged, checkOMISSWAS6B10.CheckedChanged, checkOMISSWAS6B15.CheckedChanged, checkOMISSWAS6B17.CheckedChanged, checkOMISSWAS6B20.CheckedChanged, checkOMISSWAS6B40.CheckedChanged, checkOMISSWAS6B80.CheckedChanged, checkOMISSWAS6B160.CheckedChanged
+        Dim box As CheckBox = sender
+        Dim limit As Integer = If(box.Parent Is groupOMISSWAS5B, 5, 6)
+        If box.Checked And countChecked(box.Parent) > limit Then
+            box.Checked = False
+            MessageBox.Show("The OMISS WAS " & limit & " Band award counts " & limit & " bands. Uncheck another band first.", "Award Tracker - Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Writes every option on the form under HKCU SOFTWARE\TELRENO\Award Tracker, then reloads
     ''' settings, makes sure a log data file is chosen and optionally syncs the log. Three checks
     ''' can stop the save early: debug without callsign or email, no callsign, and fewer than two
@@ -94,7 +319,7 @@ Partial Public Class frmConfigure
         Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "Operator List", Me.textDefaultOperator.Text.Replace(vbCrLf, "|"))
 
         Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "url Internet Check", textUrlInternetCheck.Text)
-        Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "url Award URLs File", textAwardUrls.Text)
+        Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "url Award Urls File", textAwardUrls.Text)
         Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "url Country File", textCountryFile.Text)
         Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "url County File", textCountyFile.Text)
 
@@ -239,6 +464,12 @@ Partial Public Class frmConfigure
             Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "CSV Export Delimiter", "Pipe")
         Else
             Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "CSV Export Delimiter", "Comma")
+        End If
+
+        If optCSVQuoteYes.Checked Then
+            Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "CSV Export Quotes", "YES")
+        Else
+            Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "CSV Export Quotes", "NO")
         End If
 
         If optUpdateYes.Checked Then
@@ -507,10 +738,10 @@ Partial Public Class frmConfigure
         Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "ACLog arrlpre2.txt URL", Me.textACLogPfxURL.Text.Trim)
 
         ' ACLog version 3.1 location.
-        Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "ACLog3.1 ADIFCnt.txt URL", Me.textACLogAdifCntURL.Text.Trim)
+        Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "ACLog3.1 ADIFCnt.txt URL", Me.textACLog31AdifCntURL.Text.Trim)
 
-        Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "ACLog FCC URL", Me.textFCCUrl.Text.Trim)
-        Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "ACLog RAC URL", Me.textRACUrl.Text.Trim)
+        Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "ACLog FCC Url", Me.textFCCUrl.Text.Trim)
+        Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "ACLog RAC Url", Me.textRACUrl.Text.Trim)
 
         ' Anything other than Load is stored as Manual.
         If radiodataSyncLoad.Checked = True Then
@@ -577,6 +808,7 @@ Partial Public Class frmConfigure
                 l32Ini.Load(l32IniPath, False)
                 l32Ini.SetKeyValue("Globals", "Adif Audit Trail", "1")
                 l32Ini.Save(l32IniPath)
+                Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "Logger32 Enable ADIF audit trail", "Y")
             Else
                 writeDebug("frmConfigure : btnSave_Click : checkLogger32EnableAudit Checked -> False", True)
                 writeDebug("frmConfigure : btnSave_Click : Save ADIF Audit Trail Value -> 0", True)
@@ -584,6 +816,7 @@ Partial Public Class frmConfigure
                 l32Ini.Load(l32IniPath, False)
                 l32Ini.SetKeyValue("Globals", "ADIF Audit Trail", "0")
                 l32Ini.Save(l32IniPath)
+                Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "Logger32 Enable ADIF audit trail", "N")
             End If
         End If
 
@@ -775,7 +1008,7 @@ Partial Public Class frmConfigure
             dataFile = ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastADIFFile", sErr)
             If dataSync = "load" Then frmLoadDatabase.syncADIFFile()
         ElseIf logProgram = "qso manager" Then
-            dataFile = ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastQSOManagerFile", sErr)
+            dataFile = ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastQSOManager", sErr)
             If dataSync = "load" Then frmLoadDatabase.syncQsoManager()
         End If
 
