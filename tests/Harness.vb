@@ -146,8 +146,6 @@ Public Module Ui
                 Dim owner As Object = f.GetType().GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)
                 If TypeOf owner Is FileDialog Then CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(owner), ComboBox).Name = "fileNameComboBox"
                 Dim names As ComboBox = AllControls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.Name.Contains("fileName"))
-                ' Mono's file dialog (a DialogForm) names none of its controls: its file name box is its one editable combo box.
-                If names Is Nothing AndAlso f.GetType().Name = "DialogForm" Then names = AllControls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                 If names Is Nothing Then Continue For
                 names.Text = Files.Dequeue()
                 AllControls(f).OfType(Of Button)().First(Function(x) x.Text.Replace("&", "") = "Open" OrElse x.Text.Replace("&", "") = "Save").PerformClick()
