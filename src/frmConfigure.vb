@@ -235,6 +235,14 @@ Partial Public Class frmConfigure
         End If
     End Sub
 
+    ''' <summary>"All" checks or clears every box of its group.</summary>
+    Private Sub checkAll_CheckedChanged(sender As Object, e As EventArgs) Handles CheckWasAll.CheckedChanged, checkIconAll.CheckedChanged
+        Dim all As CheckBox = sender
+        For Each box As CheckBox In all.Parent.Controls
+            box.Checked = all.Checked
+        Next
+    End Sub
+
     ''' <summary>
     ''' Writes every option on the form under HKCU SOFTWARE\TELRENO\Award Tracker, then reloads
     ''' settings, makes sure a log data file is chosen and optionally syncs the log. Three checks
@@ -739,6 +747,8 @@ Partial Public Class frmConfigure
 
         ' ACLog version 3.1 location.
         Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "ACLog3.1 ADIFCnt.txt URL", Me.textACLog31AdifCntURL.Text.Trim)
+        Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "ACLog3.1 arrlpre2.txt URL", Me.textACLog31PfxURL.Text.Trim)
+        Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "ACLog Path", Me.textACLogPath.Text.Trim)
 
         Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "ACLog FCC Url", Me.textFCCUrl.Text.Trim)
         Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "ACLog RAC Url", Me.textRACUrl.Text.Trim)
@@ -839,6 +849,13 @@ Partial Public Class frmConfigure
         WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "IOTA British Isles URL", Me.txtIOTABritishIslesUrl.Text)
         WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "IOTA Arctic Isles URL", Me.txtIOTAArcticIslesUrl.Text)
         WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "IOTA West Indies URL", Me.txtIOTAWestIndiesUrl.Text)
+        WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "IOTA Africa URL", Me.txtIOTAAfricaUrl.Text)
+        WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "IOTA Antarctica URL", Me.txtIOTAAntarcticaUrl.Text)
+        WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "IOTA Asia URL", Me.txtIOTAAsiaUrl.Text)
+        WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "IOTA Europe URL", Me.txtIOTAEuropeUrl.Text)
+        WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "IOTA North America URL", Me.txtIOTANorthAmericaUrl.Text)
+        WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "IOTA Oceania URL", Me.txtIOTAOceaniaUrl.Text)
+        WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "IOTA South America URL", Me.txtIOTASouthAmericaUrl.Text)
 
         WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "SOTA URL", txtSOTAUrl.Text)
         ' Unlike the index-based pickers, this one matches on item text, and any text that matches
@@ -977,8 +994,7 @@ Partial Public Class frmConfigure
         ' Load the database
         If logProgram = "micro log" Then
             ' Each logging program reads its own last-used file from the registry, replacing the
-            ' dataFile value set by the reload above. Programs with no branch here keep that value
-            ' and no sync is run for them.
+            ' dataFile value set by the reload above.
             dataFile = ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastMicroLog", sErr)
             ' The sync option is written as "Load" but matched here as "load"; Option Compare Text
             ' makes the match case-insensitive.
@@ -992,6 +1008,7 @@ Partial Public Class frmConfigure
         ElseIf logProgram = "logger32" Then
             dataFile = ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastLogger32", sErr)
             If dataSync = "load" Then frmLoadDatabase.syncLogger32()
+            If dataSync = "load" And l32AdifAudit Then frmLoadDatabase.syncLogger32AdifAudit()
         ElseIf logProgram = "log4om" Then
             dataFile = ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastLog4om", sErr)
             If dataSync = "load" Then frmLoadDatabase.syncLog4om()
@@ -1010,6 +1027,24 @@ Partial Public Class frmConfigure
         ElseIf logProgram = "qso manager" Then
             dataFile = ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastQSOManager", sErr)
             If dataSync = "load" Then frmLoadDatabase.syncQsoManager()
+        ElseIf logProgram = "adif - lotw" Then
+            dataFile = ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastLOTWFile", sErr)
+            If dataSync = "load" Then frmLoadDatabase.syncLOTWFile()
+        ElseIf logProgram = "netlogger" Then
+            dataFile = ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastNetLogger", sErr)
+            If dataSync = "load" Then frmLoadDatabase.syncNetLoggerFile()
+        ElseIf logProgram = "cqlog" Then
+            dataFile = ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastCQLog", sErr)
+            If dataSync = "load" Then frmLoadDatabase.syncCQLog()
+        ElseIf logProgram = "dxbase" Then
+            dataFile = ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastDXBase", sErr)
+            If dataSync = "load" Then frmLoadDatabase.syncDXBase()
+        ElseIf logProgram = "swisslog" Then
+            dataFile = ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastSwisslog", sErr)
+            If dataSync = "load" Then frmLoadDatabase.syncSwisslog()
+        ElseIf logProgram = "xmlog" Then
+            dataFile = ReadRegValue(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "lastXMLog", sErr)
+            If dataSync = "load" Then frmLoadDatabase.syncXMLog()
         End If
 
         ' Reset firstRun Value

@@ -109,6 +109,20 @@ Public Class AdifSyncTests
         Assert.Equal("England|7|40M", Row("G4XY", "COL_COUNTRY,COL_FREQ,COL_BAND"))
     End Sub
 
+    ''' <summary>Configure > Save syncs the chosen program's log again, NetLogger among them.</summary>
+    <Fact>
+    Public Sub ConfigureSaveLoadsTheLogAgain()
+        Dim log As String = WriteLog("<CALL:5>K1ABC <QSO_DATE:8>20230115 <BAND:3>20M <EOR>")
+        Start("NetLogger", "lastNetLogger", log, "Debug Callsign", "N0CALL")
+        Assert.Equal(1, Count())
+        File.AppendAllText(log, "<CALL:4>G4XY <QSO_DATE:8>20230116 <BAND:3>40M <EOR>" & vbCrLf)
+        Ui.Run(Sub()
+                   Award_Tracker.My.MyProject.Forms.frmMain.ConfigureToolStripMenuItem.PerformClick()
+                   Award_Tracker.My.MyProject.Forms.frmConfigure.btnSave.PerformClick()
+               End Sub)
+        Assert.Equal(2, Count())
+    End Sub
+
     ''' <summary>
     ''' Logger32 at start: user fields and the Lat/Lon fields the settings name go to their columns,
     ''' and with the ADIF audit trail on, the audit file's new QSO is added and its deleted one removed.

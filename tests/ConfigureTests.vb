@@ -108,4 +108,15 @@ Public Class ConfigureTests
         Assert.Equal(5, Ui.RunGet(Function() CInt(Award_Tracker.modMain.countChecked(Configure.groupOMISSWAS5B))))
         Assert.Contains("Award Tracker - Warning: The OMISS WAS 5 Band award counts 5 bands. Uncheck another band first.", Ui.Messages)
     End Sub
+
+    ''' <summary>"All" checks and clears every box of its group.</summary>
+    <Fact>
+    Public Sub AllChecksAndClearsItsGroup()
+        StartConfigured()
+        Ui.Run(Sub() Configure.CheckWasAll.Checked = True)
+        Assert.Equal(Ui.RunGet(Function() Configure.groupBands.Controls.Count), Ui.RunGet(Function() CInt(Award_Tracker.modMain.countChecked(Configure.groupBands))))
+        Ui.Run(Sub() Configure.checkIconAll.Checked = True)
+        Ui.Run(Sub() Configure.checkIconAll.Checked = False)
+        Assert.Equal(0, Ui.RunGet(Function() CInt(Award_Tracker.modMain.countChecked(Configure.groupIcons))))
+    End Sub
 End Class
