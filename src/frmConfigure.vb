@@ -207,7 +207,7 @@ Partial Public Class frmConfigure
             {"IOTA North America URL", "http://www.telreno.com/awdtrk/iota-na.txt"},
             {"IOTA Oceania URL", "http://www.telreno.com/awdtrk/iota-oc.txt"},
             {"IOTA South America URL", "http://www.telreno.com/awdtrk/iota-sa.txt"},
-            {"SOTA URL", "http://www.sotadata.org.uk/summitslist.csv"}, {"SOTA Field", "COL_USER_DEFINED_0"},
+            {"SOTA URL", "http://www.sotadata.org.uk/summitslist.csv"}, {"SOTA Field", "COL_USER_DEFINED_0"}, {"YB6DX Field", "COL_USER_DEFINED_0"},
             {"AAC List Url", "http://www.telreno.com/awdtrk/aac-list.txt"}, {"Dxlab 1010 Field", "0"},
             {"HRD UCDB URL", "https://www.ham-radio-deluxe.com/hrdxmlcountries/UniqueCallSignDatabase.xml"},
             {"HRD Country Files URL", "https://www.ham-radio-deluxe.com/hrdxmlcountries/LogbookCountryDataEx.xml"},

@@ -768,6 +768,10 @@ Partial Module modMain
             WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "SOTA Field", "COL_USER_DEFINED_0")
         End If
 
+        If ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "YB6DX Field", sErr) = vbNullString Then
+            WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "YB6DX Field", "COL_USER_DEFINED_0")
+        End If
+
         If ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "SOTA URL", sErr) = vbNullString Then
             WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "SOTA URL", "http://www.sotadata.org.uk/summitslist.csv")
         End If

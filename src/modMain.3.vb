@@ -409,6 +409,9 @@ Partial Module modMain
         sotaField = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "SOTA Field", sErr)
         writeDebug("modMain : LoadSettings : sotaField -> " & sotaField, True)
 
+        yb6dxField = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "YB6DX Field", sErr)
+        writeDebug("modMain : LoadSettings : yb6dxField -> " & yb6dxField, True)
+
         fieldDXLab1010 = ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "Dxlab 1010 Field", sErr)
         writeDebug("modMain : LoadSettings : fieldDXLab1010 -> " & fieldDXLab1010, True)
 

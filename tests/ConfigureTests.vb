@@ -33,7 +33,7 @@ Public Class ConfigureTests
             {"First Run", "No"}, {"Debug Callsign", "k1abc"}, {"LogProgram", "CommCat"}, {"lastCommCat", "/tmp/log.mdb"},
             {"ACLog Sync", "Manual"}, {"CSV Export Quotes", "NO"}, {"CSV Export Delimiter", "Pipe"}, {"Format Frequency", "mhz"},
             {"10-10 VP Field", "COL_USER_DEFINED_3"}, {"ACLog QTH Field", "COL_COMMENT"}, {"OMISS WAS5Band", "10|17|20|40|80"},
-            {"Operator List", "A|B"}, {"ARRL Default Qsl Type", "Card"}})
+            {"Operator List", "A|B"}, {"ARRL Default Qsl Type", "Card"}, {"YB6DX Field", "COL_USER_DEFINED_4"}})
         Ui.Run(Sub() Award_Tracker.My.MyProject.Forms.frmMain.ConfigureToolStripMenuItem.PerformClick())
     End Sub
 
@@ -71,10 +71,11 @@ Public Class ConfigureTests
         For Each setting As String In {"Debug Callsign=k1abc", "LogProgram=CommCat", "CSV Export Quotes=NO", "CSV Export Delimiter=Pipe",
                                        "Format Frequency=mhz", "10-10 VP Field=COL_USER_DEFINED_3", "ACLog QTH Field=COL_COMMENT",
                                        "OMISS WAS5Band=10|17|20|40|80", "Operator List=A|B", "ARRL Default Qsl Type=Card",
-                                       "ACLog Sync=Manual", "Search Fields\Call=1", "Search Fields\QSO Date=2"}
+                                       "ACLog Sync=Manual", "Search Fields\Call=1", "Search Fields\QSO Date=2", "YB6DX Field=COL_USER_DEFINED_4"}
             Assert.Contains(Ui.SettingsKey & "\" & setting & vbLf, saved & vbLf)
         Next
         Assert.False(Ui.RunGet(Function() Award_Tracker.modMain.csvExportQuotes))
+        Assert.Equal("COL_USER_DEFINED_4", Ui.RunGet(Function() Award_Tracker.modMain.yb6dxField))
         Ui.Run(Sub()
                    Award_Tracker.My.MyProject.Forms.frmMain.ConfigureToolStripMenuItem.PerformClick()
                    Configure.btnSave.PerformClick()
