@@ -100,6 +100,8 @@ Partial Public Class frmConfigure
         Next
         ' A band box is checked when its number (70 for CheckWas70cm) is in the stored list.
         Dim bands As String = "|" & value("WAS Summary Bands") & "|"
+        ' All off first: clearing it inside the loop would clear the boxes set before it.
+        CheckWasAll.Checked = False
         For Each box As CheckBox In groupBands.Controls
             box.Checked = box IsNot CheckWasAll AndAlso bands.Contains("|" & Val(box.Name.Substring(8)) & "|")
         Next

@@ -110,12 +110,14 @@ Public Class ConfigureTests
         Assert.Contains("Award Tracker - Warning: The OMISS WAS 5 Band award counts 5 bands. Uncheck another band first.", Ui.Messages)
     End Sub
 
-    ''' <summary>"All" checks and clears every box of its group.</summary>
+    ''' <summary>"All" checks and clears every box of its group; Reset Defaults after it checks the nine default bands.</summary>
     <Fact>
     Public Sub AllChecksAndClearsItsGroup()
         StartConfigured()
         Ui.Run(Sub() Configure.CheckWasAll.Checked = True)
         Assert.Equal(Ui.RunGet(Function() Configure.groupBands.Controls.Count), Ui.RunGet(Function() CInt(Award_Tracker.modMain.countChecked(Configure.groupBands))))
+        Ui.Run(Sub() Configure.btnResetDefaults.PerformClick())
+        Assert.Equal(9, Ui.RunGet(Function() CInt(Award_Tracker.modMain.countChecked(Configure.groupBands))))
         Ui.Run(Sub() Configure.checkIconAll.Checked = True)
         Ui.Run(Sub() Configure.checkIconAll.Checked = False)
         Assert.Equal(0, Ui.RunGet(Function() CInt(Award_Tracker.modMain.countChecked(Configure.groupIcons))))
