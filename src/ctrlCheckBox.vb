@@ -1,3 +1,5 @@
+Option Compare Text
+
 Public Class ctrlCheckBox
     Inherits CheckBox
 
