@@ -1,7 +1,6 @@
 Option Compare Text
 
 Imports System.IO
-Imports System.Collections.Generic
 
 ''' <summary>
 ''' Loads small ADIF logs of each flavour (ADIF File, ADIF - LOTW, NetLogger, Logger32) through the
@@ -13,25 +12,13 @@ Public Class AdifSyncTests
     Private Const Malformed As String = "<CALL>N0BAD <MODE>CW <EOR>"
 
     Private Function WriteLog(ParamArray records As String()) As String
-        Dim f As String = Path.Combine(Path.GetTempPath(), "at-adif-" & Guid.NewGuid().ToString("N") & ".adi")
-        File.WriteAllText(f, "Test log <ADIF_VER:5>3.1.0" & vbCrLf & "<EOH>" & vbCrLf & String.Join(vbCrLf, records) & vbCrLf)
-        Return f
-    End Function
-
-    Private Function Start(program As String, ParamArray more As String()) As Dictionary(Of String, String)
-        Dim s As New Dictionary(Of String, String) From {{"First Run", "No"}, {"LogProgram", program}, {"ACLog Sync", "Load"}}
-        For i As Integer = 0 To more.Length - 1 Step 2
-            s(more(i)) = more(i + 1)
-        Next
-        Ui.StartProgram(s)
-        Return s
+        Return Ui.WriteFile("log.adi", "Test log <ADIF_VER:5>3.1.0" & vbCrLf & "<EOH>" & vbCrLf & String.Join(vbCrLf, records) & vbCrLf)
     End Function
 
     ''' <summary>Opens the log through File > Open after writing countries.txt into the data folder.</summary>
     Private Sub OpenLog(file As String)
-        IO.File.WriteAllText(Path.Combine(Ui.DataPath, "countries.txt"), """England"",223" & vbCrLf & "Japan,339" & vbCrLf & "USA,291" & vbCrLf)
-        Ui.Files.Enqueue(file)
-        Ui.Run(Sub() Award_Tracker.My.MyProject.Forms.frmMain.OpenToolStripMenuItem.PerformClick())
+        Ui.WriteCountries()
+        Ui.OpenLog(file)
     End Sub
 
     Private Function Count() As Integer
@@ -40,21 +27,7 @@ Public Class AdifSyncTests
 
     ''' <summary>The given columns of the contact with this call, joined with "|".</summary>
     Private Function Row(callsign As String, columns As String) As String
-        Return Ui.RunGet(Function()
-                             ' The exe's own OdbcCommand (the stand-in), which has the same name as System.Data's.
-                             Dim conn As Object = Award_Tracker.modMain.odbcConn
-                             Dim cmd As Object = Activator.CreateInstance(conn.GetType().Assembly.GetType("System.Data.Odbc.OdbcCommand"), "SELECT " & columns & " FROM contacts WHERE COL_CALL = ?", conn)
-                             cmd.Parameters.AddWithValue("?", callsign)
-                             Dim r = cmd.ExecuteReader()
-                             Dim vals As New List(Of String)
-                             If r.Read() Then
-                                 For i As Integer = 0 To r.FieldCount - 1
-                                     vals.Add(r(i).ToString())
-                                 Next
-                             End If
-                             r.Close()
-                             Return String.Join("|", vals)
-                         End Function)
+        Return String.Join(vbLf, Ui.Contacts(columns, callsign))
     End Function
 
     <Fact>
@@ -63,7 +36,7 @@ Public Class AdifSyncTests
                                      Malformed,
                                      "<call:4>G4XY <qso_date:8>20230116 <band:3>40m <mode:2>CW <eor>",
                                      "<CALL:5>JA1AA <QSO_DATE:8>20230117 <TIME_ON:6>091500 <BAND:3>20M <FREQ:6>14.200 <MODE:3>SSB <APP_X:1>Z <EOR>")
-        Start("ADIF File", "lastADIFFile", log)
+        Ui.StartWithLog("ADIF File", "lastADIFFile", log)
         Assert.Equal(3, Count())
         Assert.Contains("Award Tracker - Warning: Invalid ADIF Record: CALL>N0BAD <MODE>CW <EOR>", Ui.Messages)
         Assert.Equal("20230115|0832|0840|14.074|20M|FT8", Row("K1ABC", "COL_QSO_DATE,COL_TIME_ON,COL_TIME_OFF,COL_FREQ,COL_BAND,COL_MODE"))
@@ -74,7 +47,7 @@ Public Class AdifSyncTests
     <Fact>
     Public Sub RefreshLoadsTheLogAgain()
         Dim log As String = WriteLog("<CALL:5>K1ABC <QSO_DATE:8>20230115 <BAND:3>20M <EOR>")
-        Start("ADIF File", "lastADIFFile", log)
+        Ui.StartWithLog("ADIF File", "lastADIFFile", log)
         Assert.Equal(1, Count())
         File.AppendAllText(log, "<CALL:4>G4XY <QSO_DATE:8>20230116 <BAND:3>40M <EOR>" & vbCrLf)
         Ui.Run(Sub() Award_Tracker.My.MyProject.Forms.frmMain.toolRefreshData.PerformClick())
@@ -84,7 +57,7 @@ Public Class AdifSyncTests
 
     <Fact>
     Public Sub LotwFileOpenedThroughFileOpen()
-        Start("ADIF - LOTW")
+        Ui.StartWithLog("ADIF - LOTW")
         Dim log As String = WriteLog("<CALL:5>K1ABC <QSO_DATE:8>20230115 <TIME_ON:4>1432 <FREQ:6>14.074 <DXCC:3>291 <APP_LOTW_2XQSL:1>Y <EOR>",
                                      "<CALL:4>G4XY <QSO_DATE:8>20230116 <BAND:3>40M <COUNTRY:7>England <EOR>",
                                      Malformed,
@@ -99,7 +72,7 @@ Public Class AdifSyncTests
 
     <Fact>
     Public Sub NetLoggerFileOpenedThroughFileOpenFillsTheUserDefinedColumns()
-        Start("NetLogger")
+        Ui.StartWithLog("NetLogger")
         Dim log As String = WriteLog("<CALL:5>K1ABC <QSO_DATE:8>20230115 <TIME_ON:4>0832 <TIME_OFF:4>0840 <FREQ:6>14.074 <COUNTRY:5>Japan <APP_NETLOGGER_CLUB:5>OMISS <APP_NETLOGGER_CLUBMEMBERID:4>1234 <APP_NETLOGGER_NET:4>SSBN <EOR>",
                                      Malformed,
                                      "<CALL:4>G4XY <QSO_DATE:8>20230116 <BAND:3>40M <DXCC:3>223 <EOR>")
@@ -113,7 +86,7 @@ Public Class AdifSyncTests
     <Fact>
     Public Sub ConfigureSaveLoadsTheLogAgain()
         Dim log As String = WriteLog("<CALL:5>K1ABC <QSO_DATE:8>20230115 <BAND:3>20M <EOR>")
-        Start("NetLogger", "lastNetLogger", log, "Debug Callsign", "N0CALL")
+        Ui.StartWithLog("NetLogger", "lastNetLogger", log, "Debug Callsign", "N0CALL")
         Assert.Equal(1, Count())
         File.AppendAllText(log, "<CALL:4>G4XY <QSO_DATE:8>20230116 <BAND:3>40M <EOR>" & vbCrLf)
         Ui.Run(Sub()
@@ -129,15 +102,14 @@ Public Class AdifSyncTests
     ''' </summary>
     <Fact>
     Public Sub Logger32LoadsAtStartAndAppliesTheAuditTrail()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "at-l32-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(folder)
+        Dim folder As String = Ui.NewFolder()
         Dim log As String = WriteLog("<CALL:5>K1ABC <QSO_DATE:8>20230115 <TIME_ON:4>0832 <TIME_OFF:6>084005 <FREQ:6>14.074 <APP_LOGGER32_QSO_NUMBER:1>1 <APP_LOGGER32_USER_1:5>OMISS <APP_LOGGER32_LAT:11>N040 12.000 <EOR>",
                                      Malformed,
                                      "<CALL:4>G4XY <QSO_DATE:8>20230116 <BAND:3>40M <APP_LOGGER32_QSO_NUMBER:1>2 <EOR>")
         File.WriteAllText(Path.Combine(folder, "ADIF audit trail.txt"),
                           "<CALL:5>JA1AA <QSO_DATE:8>20230117 <TIME_ON:4>0915 <BAND:3>15M <APP_LOGGER32_QSO_NUMBER:1>3 <EOR>" & vbCrLf &
                           "<CALL:4>G4XY <APP_LOGGER32_QSO_NUMBER:1>2 <APP_QSO_DELETED:1>Y <EOR>" & vbCrLf)
-        Start("Logger32", "lastLogger32", log, "Logger32 Path", folder, "Logger32 Enable ADIF audit trail", "Y")
+        Ui.StartWithLog("Logger32", "lastLogger32", log, "Logger32 Path", folder, "Logger32 Enable ADIF audit trail", "Y")
         Assert.Equal(2, Count())
         Assert.Equal("1|20230115|083200|084005|20M|OMISS|N040 12.000", Row("K1ABC", "COL_PRIMARY_KEY,COL_QSO_DATE,COL_TIME_ON,COL_TIME_OFF,COL_BAND,COL_USER_DEFINED_0,COL_LAT"))
         Assert.Equal("3|20230117|091500|15M", Row("JA1AA", "COL_PRIMARY_KEY,COL_QSO_DATE,COL_TIME_ON,COL_BAND"))

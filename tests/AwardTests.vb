@@ -62,24 +62,11 @@ Public Class AwardTests
         {"1010volunteers.txt", "2020" & vbCrLf & "KL7AA" & vbCrLf},
         {"aac-list.txt", "1,Japan,JA" & vbCrLf & "2,South Africa,ZS" & vbCrLf & "3,India,VU" & vbCrLf}}
 
-    Private Shared Sub StartLog(netLogger As Boolean, Optional more As Dictionary(Of String, String) = Nothing)
-        Dim adi As String = Path.Combine(Path.GetTempPath(), "at-award-log.adi")
-        File.WriteAllText(adi, LogText())
-        Dim settings As New Dictionary(Of String, String) From {
-            {"First Run", "No"}, {"ACLog Sync", "load"}, {"Show Summaries", "YES"}, {"Show Icon YB6DX", "YES"},
-            {"10-10 Date", "20000101"}, {"10-10 VP Date", "20000101"}, {"10-10 VP Field", "COL_USER_DEFINED_1"},
-            {"OMISS Field", "COL_USER_DEFINED_1"}, {"SOTA Field", "COL_USER_DEFINED_2"}}
-        If netLogger Then
-            settings("LogProgram") = "NetLogger" : settings("lastNetLogger") = adi
-        Else
-            settings("LogProgram") = "ADIF File" : settings("lastADIFFile") = adi
-        End If
-        If more IsNot Nothing Then
-            For Each kv In more
-                settings(kv.Key) = kv.Value
-            Next
-        End If
-        Ui.StartProgram(settings)
+    Private Shared Sub StartLog(netLogger As Boolean, ParamArray more As String())
+        Ui.StartWithLog(If(netLogger, "NetLogger", "ADIF File"),
+                        {If(netLogger, "lastNetLogger", "lastADIFFile"), Ui.WriteFile("log.adi", LogText()), "Show Summaries", "YES", "Show Icon YB6DX", "YES",
+                         "10-10 Date", "20000101", "10-10 VP Date", "20000101", "10-10 VP Field", "COL_USER_DEFINED_1",
+                         "OMISS Field", "COL_USER_DEFINED_1", "SOTA Field", "COL_USER_DEFINED_2"}.Concat(more).ToArray())
         For Each kv In SupportFiles
             File.WriteAllText(Path.Combine(Ui.DataPath, kv.Key), kv.Value)
         Next
@@ -174,15 +161,11 @@ Public Class AwardTests
 
         Dim shown As String = Nothing
         Ui.Run(Sub()
-                   Dim closer As New Timer With {.Interval = 100}
-                   AddHandler closer.Tick, Sub()
-                                               Dim more = AT.Forms.frmShowMore
-                                               If Not more.Visible Then Return
-                                               closer.Stop()
-                                               shown = more.Text & vbLf & Grid(more)
-                                               more.Close()
-                                           End Sub
-                   closer.Start()
+                   Ui.WhenShown(Function() AT.Forms.frmShowMore,
+                                Sub(more)
+                                    shown = more.Text & vbLf & Grid(more)
+                                    more.Close()
+                                End Sub)
                    ' CT is row 6 of the state list and 20M is column 3.
                    GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.Controls.Find("DataGridView1", True)(0), {New DataGridViewCellEventArgs(3, 6)})
                End Sub)
@@ -322,7 +305,7 @@ Public Class AwardTests
     ''' <summary>The OMISS form from its menu item and its toolbar button, on the member numbers the NetLogger load puts in the OMISS field.</summary>
     <Fact>
     Public Sub OmissAwards()
-        StartLog(True, New Dictionary(Of String, String) From {{"OMISS WAS7Band", "10|12|15|17|20|30|40"}})
+        StartLog(True, "OMISS WAS7Band", "10|12|15|17|20|30|40")
         Open(Function(m) m.toolOMISS, Function() AT.Forms.frmOMISS)
         Check(Open(Function(m) m.OMISSToolStripMenuItem, Function() AT.Forms.frmOMISS),
               {"OMISS Members", "1 | 5001 | K6AA | 20M | SSB | CA | 2020-01-02", "2 | 5002 | W1AW | 20M | CW | CT | 2020-01-01", "3 | 5003 | KL7AA | 10M | PSK31 | AK | 2020-01-04", "4 | 5004 | W7XX/M | 10M | CW | OR | 2020-01-03", "Summary | Required | Found | Needed |  |  | ", " |  | 4 | 0 |  |  | "},
@@ -379,7 +362,7 @@ Public Class AwardTests
     ''' <summary>Without the 10-10 date, the VP date or the OMISS field, the award shows the form's own message and opens Configure.</summary>
     <Fact>
     Public Sub EmptyRequiredInputShowsTheFormsMessage()
-        StartLog(True, New Dictionary(Of String, String) From {{"10-10 Date", ""}, {"10-10 VP Date", ""}, {"OMISS Field", ""}})
+        StartLog(True, "10-10 Date", "", "10-10 VP Date", "", "OMISS Field", "")
         Dim messages = {"Award Tracker - Notice: You must set the Ten Ten Date in the Configuration",
                         "Award Tracker - Notice: You must set the VP Date in the Configuration",
                         "Award Tracker - Notice: You must set the OMISS Field in the Configuration"}

@@ -1,6 +1,5 @@
 Option Compare Text
 
-Imports System.IO
 Imports System.Collections.Generic
 Imports Microsoft.Win32
 
@@ -41,8 +40,7 @@ Public Class ConfigureTests
     <Fact>
     Public Sub FirstRunSaveAsksForTheLogFile()
         Ui.StartProgram()
-        Dim log As String = Path.Combine(Path.GetTempPath(), "at-configure-" & Guid.NewGuid().ToString("N") & ".adi")
-        File.WriteAllText(log, "<EOH>" & vbCrLf & "<CALL:4>W1AW<QSO_DATE:8>20200101<TIME_ON:4>1200<BAND:3>20m<MODE:2>CW<EOR>" & vbCrLf)
+        Dim log As String = Ui.WriteFile("log.adi", "<EOH>" & vbCrLf & "<CALL:4>W1AW<QSO_DATE:8>20200101<TIME_ON:4>1200<BAND:3>20m<MODE:2>CW<EOR>" & vbCrLf)
         Assert.Equal(16, Ui.RunGet(Function() Configure.cmbLogProgram.Items.Count))
         Assert.Equal("Ham Radio Deluxe", Ui.RunGet(Function() Configure.cmbLogProgram.Text))
         Ui.Files.Enqueue(log)

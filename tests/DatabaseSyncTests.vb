@@ -19,8 +19,8 @@ Public Class DatabaseSyncTests
             "INSERT INTO tblContacts (fldCall, fldBand, fldMode, fldCountryWorked, fldFrequency, fldDateStr, fldTimeOnStr, fldTimeOffStr, fldCQZone, fldQSLConfByR) VALUES ('K1ABC', '20', 'SSB', 'United States', '14.250', '2021/03/07', '14:32', '14:40', '5', 'CL')",
             "INSERT INTO tblContacts (fldCall, fldBand, fldMode, fldCountryWorked, fldFrequency, fldDateStr, fldTimeOnStr, fldTimeOffStr) VALUES ('DL1XYZ', '40', 'CW', 'Germany', '7.010', '2020/12/31', '23:59', '00:05')",
             "INSERT INTO tblContacts (fldCall, fldBand, fldMode, fldDateStr, fldTimeOnStr) VALUES ('JA1AAA', '15', 'FT8', '2019/01/02', '11:02')")
-        Start("ACLog")
-        OpenLog(db)
+        Ui.StartWithLog("ACLog")
+        Ui.OpenLog(db)
         Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|110200|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|United States")
     End Sub
 
@@ -33,8 +33,8 @@ Public Class DatabaseSyncTests
             "INSERT INTO HamLogTable (HisCall, UtcQsoDateYmd, UtcQsoTimeHm, QsoBand, QsoFreq, QsoMode, CqWazZoneXmtrLoc, LatitudeXmtrLoc, LongitudeXmtrLoc) VALUES ('K1ABC', '2021-03-07', '14:32', '20M', '14.250', 'SSB', '5', '33.5S', '97.2W')",
             "INSERT INTO HamLogTable (HisCall, UtcQsoDateYmd, UtcQsoTimeHm, QsoBand, QsoFreq, QsoMode) VALUES ('DL1XYZ', '2020-12-31', '23:59', '40M', '7.010', 'CW')",
             "INSERT INTO HamLogTable (HisCall, UtcQsoDateYmd, UtcQsoTimeHm, QsoBand, QsoMode) VALUES ('JA1AAA', '2019-01-02', '11:02', '15M', 'FT8')")
-        Start("Micro Log")
-        OpenLog(db)
+        Ui.StartWithLog("Micro Log")
+        Ui.OpenLog(db)
         ' The sync writes the words QTH and COUNTRY themselves: the columns holding them are named nowhere.
         Loaded("DL1XYZ|20201231|235900|40M|CW|COUNTRY", "JA1AAA|20190102|110200|15M|FT8|COUNTRY", "K1ABC|20210307|143200|20M|SSB|COUNTRY")
     End Sub
@@ -46,9 +46,9 @@ Public Class DatabaseSyncTests
             "INSERT INTO QSOs (Call, Band, Mode, DXCCId, Freq, QSO_Begin, QSO_End, CQZ, ITUZ, QSLSDATE, LAT, LON, APP_DXKeeper_LotW_QSL_SENT) VALUES ('K1ABC', '20M', 'SSB', '291', '14.250', '2021-03-07 14:32:00', '2021-03-07 14:40:00', '5', '8', '2021-03-10', '41 43 N', '72 44 W', 'Y')",
             "INSERT INTO QSOs (Call, Band, Mode, DXCCId, Freq, QSO_Begin, QSO_End) VALUES ('DL1XYZ', '40M', 'CW', '230', '7.010', '2020-12-31 23:59:00', '2021-01-01 00:05:00')",
             "INSERT INTO QSOs (Call, Band, Mode, DXCCId, QSO_Begin) VALUES ('JA1AAA', '15M', 'FT8', '339', '2019-01-02 11:02:00')")
-        Start("DXLab")
-        Countries()
-        OpenLog(db)
+        Ui.StartWithLog("DXLab")
+        Ui.WriteCountries()
+        Ui.OpenLog(db)
         Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|110200|15M|FT8|Japan", "K1ABC|20210307|143200|20M|SSB|USA")
     End Sub
 
@@ -59,8 +59,8 @@ Public Class DatabaseSyncTests
             "INSERT INTO Logbook (Pkey, date_time, Callsign, Band, Mode, Country, RSTRCV, RSTSNT, QSLSent, QSLSentDate) VALUES (1, '2021-03-07 14:32:00', 'K1ABC', '20M', 'PSK31', 'Germany', '599', '579', '1', '2021-03-10')",
             "INSERT INTO Logbook (Pkey, date_time, Callsign, Band, Mode, Country) VALUES (2, '2020-12-31 23:59:00', 'DL1XYZ', '40M', 'PSK63', 'Germany')",
             "INSERT INTO Logbook (Pkey, date_time, Callsign, Band, Mode) VALUES (3, '2019-01-02 11:02:00', 'W2XX', '15M', 'PSK31')")
-        Start("PSK Express")
-        OpenLog(db)
+        Ui.StartWithLog("PSK Express")
+        Ui.OpenLog(db)
         Loaded("DL1XYZ|20201231|235900|40M|PSK63|Germany", "K1ABC|20210307|143200|20M|PSK31|Germany", "W2XX|20190102|110200|15M|PSK31|United States")
     End Sub
 
@@ -71,8 +71,8 @@ Public Class DatabaseSyncTests
             "INSERT INTO Log (QsoId, Call, Band, Mode, Country, Freq, QsoDate, TimeOn, TimeOff, Cqz, Dxcc) VALUES (1, 'K1ABC', '20m', 'SSB', 'United States', '14.250', '2021-03-07', '14:32:00', '14:40:00', '5', '291')",
             "INSERT INTO Log (QsoId, Call, Band, Mode, Country, Freq, QsoDate, TimeOn, TimeOff) VALUES (2, 'DL1XYZ', '40m', 'CW', 'Germany', '7.010', '2020-12-31', '23:59:00', '00:05:00')",
             "INSERT INTO Log (QsoId, Call, Band, Mode, QsoDate, TimeOn) VALUES (3, 'JA1AAA', '15m', 'FT8', '2019-01-02', '11:02:00')")
-        Start("Log4OM")
-        OpenLog(db)
+        Ui.StartWithLog("Log4OM")
+        Ui.OpenLog(db)
         Loaded("DL1XYZ|20201231|235900|40m|CW|Germany", "JA1AAA|20190102|110200|15m|FT8|", "K1ABC|20210307|143200|20m|SSB|United States")
     End Sub
 
@@ -83,8 +83,8 @@ Public Class DatabaseSyncTests
             "INSERT INTO MainLog (Call, Band, Mode, Country, Tx_Frequency, Time_Start, Time_End, CQZone, QSL_Received, QSL_Received_Via) VALUES ('K1ABC', '20M', 'SSB', 'United States', '14.250', '2021-03-07 14:32:00', '2021-03-07 14:40:00', '5', 'Y', 'LoTW')",
             "INSERT INTO MainLog (Call, Band, Mode, Country, Tx_Frequency, Time_Start, Time_End) VALUES ('DL1XYZ', '40M', 'CW', 'Germany', '7.010', '2020-12-31 23:59:00', '2021-01-01 00:05:00')",
             "INSERT INTO MainLog (Call, Band, Mode, Time_Start) VALUES ('JA1AAA', '15M', 'FT8', '2019-01-02 11:02:00')")
-        Start("CommCat")
-        OpenLog(db)
+        Ui.StartWithLog("CommCat")
+        Ui.OpenLog(db)
         Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|110200|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|United States")
     End Sub
 
@@ -95,8 +95,8 @@ Public Class DatabaseSyncTests
             "INSERT INTO MLog (Date, Time, Call, Mode, Country, Frequency, TimeOff, QSLSent) VALUES ('20210307', '1432', 'K1ABC', 'SSB', 'United States', 14.25, '1440', 20210310)",
             "INSERT INTO MLog (Date, Time, Call, Mode, Country, Frequency, TimeOff) VALUES ('20201231', '2359', 'DL1XYZ', 'CW', 'Germany', 7.01, '0005')",
             "INSERT INTO MLog (Date, Time, Call, Mode, Frequency) VALUES ('20190102', '1102', 'JA1AAA', 'FT8', 21.074)")
-        Start("XMLog")
-        OpenLog(db)
+        Ui.StartWithLog("XMLog")
+        Ui.OpenLog(db)
         Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|110200|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|United States")
     End Sub
 
@@ -107,7 +107,7 @@ Public Class DatabaseSyncTests
             "INSERT INTO t_QSO (ID_QSO, Call, Band, Mode, Date_QSO, Time_On, Time_Off, CQ_Zone) VALUES (1, 'K1ABC', '20M', 'SSB', '2021-03-07', '14:32', '14:40', '5')",
             "INSERT INTO t_QSO (ID_QSO, Call, Band, Mode, Date_QSO, Time_On, Time_Off) VALUES (2, 'DL1XYZ', '40M', 'CW', '2020-12-31', '23:59', '00:05')",
             "INSERT INTO t_QSO (ID_QSO, Call, Band, Mode, Date_QSO, Time_On) VALUES (3, 'JA1AAA', '15M', 'FT8', '2019-01-02', '11:02')")
-        Start("QSO Manager", "lastQSOManager", db)
+        Ui.StartWithLog("QSO Manager", "lastQSOManager", db)
         Loaded("DL1XYZ|20201231|235900|40M|CW|", "JA1AAA|20190102|110200|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|")
     End Sub
 
@@ -118,8 +118,8 @@ Public Class DatabaseSyncTests
             "INSERT INTO [QSO-TAB] ([QSO-NUMBER], [QSO-DATE], [QSO-TIME], [QSO-CALL], [QSO-MODE], [QSO-FREQ], [QSO-CQ-ZONE]) VALUES (1, '20210307', '1432', 'K1ABC', 'SSB', '14.250', '5')",
             "INSERT INTO [QSO-TAB] ([QSO-NUMBER], [QSO-DATE], [QSO-TIME], [QSO-CALL], [QSO-MODE], [QSO-FREQ]) VALUES (2, '20201231', '2359', 'DL1XYZ', 'CW', '7.010')",
             "INSERT INTO [QSO-TAB] ([QSO-NUMBER], [QSO-DATE], [QSO-TIME], [QSO-CALL], [QSO-MODE], [QSO-FREQ]) VALUES (3, '20190102', '1102', 'JA1AAA', 'FT8', '21.074')")
-        Start("DXBase")
-        OpenLog(db)
+        Ui.StartWithLog("DXBase")
+        Ui.OpenLog(db)
         Loaded("DL1XYZ|20201231|2359|40M|CW|", "JA1AAA|20190102|1102|15M|FT8|", "K1ABC|20210307|1432|20M|SSB|")
     End Sub
 
@@ -138,9 +138,9 @@ Public Class DatabaseSyncTests
             "INSERT INTO LOGBOOK (L_MODEID, L_BANDID, L_QTHID, L_MyQTHID, L_CALL, L_DATE, L_TIME, L_QRG, L_QSL_Send_date) VALUES (1, 1, 1, 1, 'K1ABC', '2021-03-07', '14:32', '14.250', '2021-03-10')",
             "INSERT INTO LOGBOOK (L_MODEID, L_BANDID, L_QTHID, L_MyQTHID, L_CALL, L_DATE, L_TIME, L_QRG) VALUES (2, 2, 2, 1, 'DL1XYZ', '2020-12-31', '23:59', '7.010')",
             "INSERT INTO LOGBOOK (L_MODEID, L_BANDID, L_QTHID, L_MyQTHID, L_CALL, L_DATE, L_TIME) VALUES (3, 3, 3, 1, 'JA1AAA', '2019-01-02', '11:02')")
-        Start("Swisslog")
-        Countries()
-        OpenLog(db)
+        Ui.StartWithLog("Swisslog")
+        Ui.WriteCountries()
+        Ui.OpenLog(db)
         Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|110200|15M|FT8|Japan", "K1ABC|20210307|143200|20M|SSB|USA")
     End Sub
 
@@ -152,8 +152,8 @@ Public Class DatabaseSyncTests
                  {"2021-03-07 14:32", "K1ABC", "SSB", "20M", "14.25", "14:40", "5", "20210310"},
                  {"2020-12-31 23:59", "DL1XYZ", "CW", "40M", "7.01", "00:05"},
                  {"2019-01-02 11:02", "JA1AAA", "FT8", "15M"})
-        Start("CQLog", "CQLog Path", Path.GetDirectoryName(dbf))
-        OpenLog(dbf)
+        Ui.StartWithLog("CQLog", "CQLog Path", Path.GetDirectoryName(dbf))
+        Ui.OpenLog(dbf)
         Loaded("DL1XYZ|20201231|235900|40M|CW|", "JA1AAA|20190102|110200|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|")
     End Sub
 
@@ -175,19 +175,16 @@ Public Class DatabaseSyncTests
         Dim xml As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Simon Brown, HB9DRV", "HRD Logbook", "LogbookDatabases.xml")
         Directory.CreateDirectory(Path.GetDirectoryName(xml))
         File.WriteAllText(xml, "<HRD><Database Title=""Home"" DSN=""HRD Home"" Username="""" Password=""""/><Database Title=""Portable"" DSN=""HRD Portable"" Username="""" Password=""""/></HRD>")
-        Start("Ham Radio Deluxe", "lastHamRadioDeluxe", "Home")
+        Ui.StartWithLog("Ham Radio Deluxe", "lastHamRadioDeluxe", "Home")
         Loaded("K1ABC|20210307|143200|20m|SSB|United States")
         Dim listed As String() = Nothing
         Ui.Run(Sub()
-                   Dim pick As New Timer With {.Interval = 50}
-                   AddHandler pick.Tick, Sub()
-                                             If Not Award_Tracker.My.MyProject.Forms.frmDatabase.Visible Then Return
-                                             pick.Stop()
-                                             listed = Award_Tracker.My.MyProject.Forms.frmDatabase.lstDatabase.Items.Cast(Of String)().ToArray()
-                                             Award_Tracker.My.MyProject.Forms.frmDatabase.lstDatabase.SelectedIndex = 1
-                                             Award_Tracker.My.MyProject.Forms.frmDatabase.btnSelectDb.PerformClick()
-                                         End Sub
-                   pick.Start()
+                   Ui.WhenShown(Function() Award_Tracker.My.MyProject.Forms.frmDatabase,
+                                Sub(db)
+                                    listed = db.lstDatabase.Items.Cast(Of String)().ToArray()
+                                    db.lstDatabase.SelectedIndex = 1
+                                    db.btnSelectDb.PerformClick()
+                                End Sub)
                    Award_Tracker.My.MyProject.Forms.frmMain.OpenToolStripMenuItem.PerformClick()
                End Sub)
         Assert.Equal({"Home", "Portable"}, listed)
@@ -197,11 +194,10 @@ Public Class DatabaseSyncTests
 
     ' ---- helpers ----
 
-    Private Shared ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "at-sync-" & Guid.NewGuid().ToString("N"))
+    Private Shared ReadOnly Folder As String = Ui.NewFolder()
 
     ''' <summary>A new SQLite file (what an Access file is on these machines) made by the given statements.</summary>
     Private Shared Function NewDb(name As String, ParamArray sql As String()) As String
-        Directory.CreateDirectory(Folder)
         Dim f As String = Path.Combine(Folder, name)
         If File.Exists(f) Then File.Delete(f)
         Using conn As New SQLiteConnection("Data Source=" & f)
@@ -255,40 +251,9 @@ Public Class DatabaseSyncTests
         End Using
     End Sub
 
-    ''' <summary>Starts the program configured for the log program, loading the log when it is opened.</summary>
-    Private Shared Sub Start(program As String, ParamArray more As String())
-        Dim settings As New Dictionary(Of String, String) From {{"First Run", "No"}, {"LogProgram", program}, {"ACLog Sync", "Load"}}
-        For i As Integer = 0 To more.Length - 1 Step 2
-            settings(more(i)) = more(i + 1)
-        Next
-        Ui.StartProgram(settings)
-    End Sub
-
-    ''' <summary>The support file that getCountry/getDXCC read.</summary>
-    Private Shared Sub Countries()
-        File.WriteAllText(Path.Combine(Ui.DataPath, "countries.txt"), """USA"",291" & vbCrLf & """Germany"",230" & vbCrLf & """Japan"",339" & vbCrLf)
-    End Sub
-
-    ''' <summary>File > Open, choosing the file in the open dialog.</summary>
-    Private Shared Sub OpenLog(file As String)
-        Ui.Files.Enqueue(file)
-        Ui.Run(Sub() Award_Tracker.My.MyProject.Forms.frmMain.OpenToolStripMenuItem.PerformClick())
-    End Sub
-
     ''' <summary>contacts holds exactly these rows (call|date|time|band|mode|country, by call) and no message was shown.</summary>
     Private Shared Sub Loaded(ParamArray expected As String())
-        Dim rows As New List(Of String)
-        Using conn As New SQLiteConnection("Data Source=" & Path.Combine(Ui.DataPath, "tempdb.mdb"))
-            conn.Open()
-            Using cmd As New SQLiteCommand("SELECT COL_CALL, COL_QSO_DATE, COL_TIME_ON, COL_BAND, COL_MODE, COL_COUNTRY FROM contacts ORDER BY COL_CALL", conn)
-                Using r As SQLiteDataReader = cmd.ExecuteReader()
-                    While r.Read()
-                        rows.Add(String.Join("|", r(0), r(1), r(2), r(3), r(4), r(5)))
-                    End While
-                End Using
-            End Using
-        End Using
-        Assert.Equal(expected, rows.ToArray())
+        Assert.Equal(expected, Ui.Contacts("COL_CALL, COL_QSO_DATE, COL_TIME_ON, COL_BAND, COL_MODE, COL_COUNTRY"))
         Assert.Empty(Ui.Messages)
     End Sub
 End Class

@@ -8,21 +8,18 @@ Imports Award_Tracker.My.MyProject
 
 ''' <summary>File › Export, Print and Backup Award Tracker on the result of an award run.</summary>
 Public Class ExportTests
-    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "at-export-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly dir As String = Ui.NewFolder()
 
     ''' <summary>
     ''' Loads an 80-QSO log, one prefix each, through the start-up ADIF File sync, opens 10-10 (its Bar
     ''' award sets a fixed-width header) and then runs General › WPX twice.
     ''' </summary>
     Private Sub RunWpxAward()
-        Directory.CreateDirectory(dir)
-        Dim log As String = Path.Combine(dir, "log.adi")
         Dim sb As New Text.StringBuilder("test log" & vbCrLf & "<eoh>" & vbCrLf)
         For i As Integer = 1 To 80
             sb.Append($"<call:{("K" & i & "AB").Length}>K{i}AB<pfx:{("K" & i).Length}>K{i}<band:3>20m<mode:2>CW<qso_date:8>20200101<time_on:4>1200<name:6>Jo, Jr<eor>" & vbCrLf)
         Next
-        File.WriteAllText(log, sb.ToString())
-        Ui.StartProgram(New Dictionary(Of String, String) From {{"First Run", "No"}, {"LogProgram", "ADIF File"}, {"lastADIFFile", log}, {"ACLog Sync", "Load"}, {"Export CSV Headers", "YES"}})
+        Ui.StartWithAdif(sb.ToString(), "Export CSV Headers", "YES")
         Ui.Run(Sub()
                    Forms.frmMain.Tool1010.PerformClick()
                    Forms.frmMain.toolGeneral.PerformClick()
@@ -116,7 +113,6 @@ Public Class ExportTests
     ''' </summary>
     <Fact>
     Public Sub BackupZipsTheDataFolderAndTheSettings()
-        Directory.CreateDirectory(dir)
         Ui.StartProgram(New Dictionary(Of String, String) From {{"First Run", "No"}, {"LogProgram", "ADIF File"}})
         Dim zip As String = Nothing
         For i As Integer = 1 To 2

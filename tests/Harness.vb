@@ -5,6 +5,7 @@ Imports System.Threading
 Imports System.Reflection
 Imports System.Collections.Generic
 Imports Microsoft.Win32
+Imports System.Data.SQLite
 
 ''' <summary>
 ''' Runs the program in this process as its own start does (frmMain as the main form) on one UI
@@ -126,6 +127,83 @@ Public Module Ui
     Public Function Setting(name As String) As String
         Return Award_Tracker.modMain.ReadRegValue(RegistryHive.CurrentUser, SettingsKey, name)
     End Function
+
+    Private runFolder As String
+
+    ''' <summary>A new empty folder for a test's own files, under one folder of this run that is removed when the run ends.</summary>
+    Public Function NewFolder() As String
+        If runFolder Is Nothing Then
+            runFolder = Path.Combine(Path.GetTempPath(), "at-tests-" & Guid.NewGuid().ToString("N"))
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Directory.Delete(runFolder, True)
+        End If
+        Return Directory.CreateDirectory(Path.Combine(runFolder, Guid.NewGuid().ToString("N"))).FullName
+    End Function
+
+    ''' <summary>Writes the text to a file of this name in a new folder and returns its path.</summary>
+    Public Function WriteFile(name As String, text As String) As String
+        Dim f As String = Path.Combine(NewFolder(), name)
+        File.WriteAllText(f, text)
+        Return f
+    End Function
+
+    ''' <summary>Starts the program set to this log program, which its syncs load ("ACLog Sync" Load), with further settings given as name, value, name, value...</summary>
+    Public Sub StartWithLog(program As String, ParamArray more As String())
+        Dim settings As New Dictionary(Of String, String) From {{"First Run", "No"}, {"LogProgram", program}, {"ACLog Sync", "Load"}}
+        For i As Integer = 0 To more.Length - 1 Step 2
+            settings(more(i)) = more(i + 1)
+        Next
+        StartProgram(settings)
+    End Sub
+
+    ''' <summary>Writes the ADIF text to a file and starts the program with it as the ADIF File log, which the start-up sync loads; returns the file.</summary>
+    Public Function StartWithAdif(text As String, ParamArray more As String()) As String
+        Dim log As String = WriteFile("log.adi", text)
+        StartWithLog("ADIF File", {"lastADIFFile", log}.Concat(more).ToArray())
+        Return log
+    End Function
+
+    ''' <summary>File > Open, choosing the file in the open dialog.</summary>
+    Public Sub OpenLog(file As String)
+        Files.Enqueue(file)
+        Run(Sub() Award_Tracker.My.MyProject.Forms.frmMain.OpenToolStripMenuItem.PerformClick())
+    End Sub
+
+    ''' <summary>The support file that getCountry and getDXCC read (names quoted or not).</summary>
+    Public Sub WriteCountries()
+        File.WriteAllText(Path.Combine(DataPath, "countries.txt"), """England"",223" & vbCrLf & "Japan,339" & vbCrLf & "USA,291" & vbCrLf & """Germany"",230" & vbCrLf)
+    End Sub
+
+    ''' <summary>The given columns of each contact in tempdb.mdb (only those with this call, when one is given), joined with "|", ordered by call.</summary>
+    Public Function Contacts(columns As String, Optional callsign As String = Nothing) As String()
+        Dim rows As New List(Of String)
+        Using conn As New SQLiteConnection("Data Source=" & Path.Combine(DataPath, "tempdb.mdb"))
+            conn.Open()
+            Using cmd As New SQLiteCommand("SELECT " & columns & " FROM contacts WHERE @call IS NULL OR COL_CALL = @call ORDER BY COL_CALL", conn)
+                cmd.Parameters.AddWithValue("@call", If(CObj(callsign), DBNull.Value))
+                Using r As SQLiteDataReader = cmd.ExecuteReader()
+                    While r.Read()
+                        rows.Add(String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(i) r(i).ToString())))
+                    End While
+                End Using
+            End Using
+        End Using
+        Return rows.ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Call on the UI thread before the click that shows a form: the first time find() gives a
+    ''' visible form, act runs on it (a modal form's own message loop keeps the timer going).
+    ''' </summary>
+    Public Sub WhenShown(Of T As Form)(find As Func(Of T), act As Action(Of T))
+        Dim poll As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler poll.Tick, Sub()
+                                  Dim f As T = find()
+                                  If f Is Nothing OrElse Not f.Visible Then Return
+                                  poll.Dispose()
+                                  act(f)
+                              End Sub
+        poll.Start()
+    End Sub
 
     Private Sub AnswerDialogs()
         For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())

@@ -1,4 +1,3 @@
-Imports System.IO
 Imports System.Collections.Generic
 Imports Microsoft.Win32
 
@@ -11,14 +10,11 @@ Public Class SearchTests
 
     ''' <summary>Starts with four contacts loaded by the start-up sync and Band and Mode chosen as search fields.</summary>
     Private Shared Sub StartWithLog()
-        Dim adif As String = Path.Combine(Path.GetTempPath(), "at-search-" & Guid.NewGuid().ToString("N") & ".adi")
-        File.WriteAllText(adif, "Test log <EOH>" & vbCrLf &
+        Ui.StartWithAdif("Test log <EOH>" & vbCrLf &
             "<CALL:4>W1AW<BAND:3>20M<MODE:2>CW<QSO_DATE:8>20240101<TIME_ON:4>1200<EOR>" & vbCrLf &
             "<CALL:5>K1ABC<BAND:3>20M<MODE:3>SSB<QSO_DATE:8>20240102<TIME_ON:4>1300<EOR>" & vbCrLf &
             "<CALL:5>N0XYZ<BAND:3>40M<MODE:2>CW<QSO_DATE:8>20240103<TIME_ON:4>1400<EOR>" & vbCrLf &
             "<CALL:5>G4ABC<BAND:3>20M<MODE:2>CW<QSO_DATE:8>20240104<TIME_ON:4>1500<EOR>" & vbCrLf)
-        Ui.StartProgram(New Dictionary(Of String, String) From {
-            {"First Run", "No"}, {"LogProgram", "ADIF File"}, {"lastADIFFile", adif}, {"ACLog Sync", "Load"}})
         Ui.Run(Sub()
                    Award_Tracker.modMain.WriteToRegistry(RegistryHive.CurrentUser, Ui.SettingsKey & "\Search Fields", "Band", "8")
                    Award_Tracker.modMain.WriteToRegistry(RegistryHive.CurrentUser, Ui.SettingsKey & "\Search Fields", "Mode", "40")
@@ -52,20 +48,15 @@ Public Class SearchTests
     Private Shared Function SaveAs(save As Action, name As String, url As String) As Boolean
         Return Ui.RunGet(Function()
                              Dim stayed As Boolean = False
-                             Dim t As New Timer With {.Interval = 50}
-                             AddHandler t.Tick, Sub()
-                                                    Dim dlg As Award_Tracker.dialogSearchSave = Award_Tracker.My.MyProject.Forms.dialogSearchSave
-                                                    If Not dlg.Visible Then Return
-                                                    t.Stop()
-                                                    dlg.textName.Text = name
-                                                    dlg.textURL.Text = url
-                                                    dlg.btnSave.PerformClick()
-                                                    stayed = dlg.DialogResult = DialogResult.None
-                                                    If stayed Then dlg.btnCancel.PerformClick()
-                                                End Sub
-                             t.Start()
+                             Ui.WhenShown(Function() Award_Tracker.My.MyProject.Forms.dialogSearchSave,
+                                          Sub(dlg)
+                                              dlg.textName.Text = name
+                                              dlg.textURL.Text = url
+                                              dlg.btnSave.PerformClick()
+                                              stayed = dlg.DialogResult = DialogResult.None
+                                              If stayed Then dlg.btnCancel.PerformClick()
+                                          End Sub)
                              save()
-                             t.Dispose()
                              Return stayed
                          End Function)
     End Function

@@ -5,8 +5,7 @@ Public Class StartTests
     ''' <summary>The README's start command on a fresh HOME reaches the first-run configuration screen.</summary>
     <Fact>
     Public Sub FirstStartCreatesTheDatabasesAndOpensConfigure()
-        Dim home As String = Path.Combine(Path.GetTempPath(), "at-start-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(home)
+        Dim home As String = Ui.NewFolder()
         Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Award Tracker.exe")
         Dim psi As New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False}
         psi.EnvironmentVariables("HOME") = home
@@ -21,6 +20,7 @@ Public Class StartTests
             Next
             Dim alive As Boolean = Not p.HasExited
             If alive Then p.Kill()
+            p.WaitForExit()
             Assert.True(alive)
             Assert.True(File.Exists(Path.Combine(data, "awardtracker.mdb")))
             Assert.True(File.Exists(Path.Combine(data, "tempdb.mdb")))

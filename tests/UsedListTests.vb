@@ -1,7 +1,6 @@
 Option Compare Text
 
 Imports System.IO
-Imports System.Collections.Generic
 Imports Award_Tracker.My.MyProject
 
 ''' <summary>The 10-10 and AAC used lists in awardtracker.mdb, driven through the program's menus.</summary>
@@ -12,21 +11,13 @@ Public Class UsedListTests
     ''' them in Asian-African Conference countries.
     ''' </summary>
     Private Sub StartWithLog(ParamArray extra As String())
-        Dim adif As String = Path.Combine(Path.GetTempPath(), "at-used-" & Guid.NewGuid().ToString("N") & ".adi")
         Dim log As String = "Award Tracker test log<EOH>" & vbCrLf
         For Each q As String() In {({"K1AA", "101", "United States"}), ({"JA1BB", "102", "Japan"}), ({"5N1CC", "103", "Nigeria"}),
                                    ({"W2DD", "104", "United States"}), ({"VE3EE", "105", "Canada"})}
             log &= "<CALL:" & q(0).Length & ">" & q(0) & "<TEN_TEN:3>" & q(1) & "<COUNTRY:" & q(2).Length & ">" & q(2) &
                 "<BAND:3>10M<MODE:3>SSB<QSO_DATE:8>20200105<TIME_ON:4>1200<EOR>" & vbCrLf
         Next
-        File.WriteAllText(adif, log)
-        Dim settings As New Dictionary(Of String, String) From {
-            {"First Run", "No"}, {"LogProgram", "ADIF File"}, {"lastADIFFile", adif}, {"ACLog Sync", "Load"},
-            {"10-10 Date", "20000101"}, {"10-10 Number", "99999"}}
-        For i As Integer = 0 To extra.Length - 1 Step 2
-            settings(extra(i)) = extra(i + 1)
-        Next
-        Ui.StartProgram(settings)
+        Ui.StartWithAdif(log, {"10-10 Date", "20000101", "10-10 Number", "99999"}.Concat(extra).ToArray())
         Assert.Equal(5.0, Ui.RunGet(Function() CDbl(Award_Tracker.modMain.countRecords())))
     End Sub
 
@@ -39,25 +30,13 @@ Public Class UsedListTests
         Return Ui.RunGet(Function() Forms.frmMain.statusRecords.Text)
     End Function
 
-    ''' <summary>
-    ''' Types the text into the next modal form's input (an input box, or a file dialog's file-name
-    ''' box, which Ui.Files does not find under Mono) and presses its OK, Open or Save button.
-    ''' Call on the UI thread before the click that opens the form.
-    ''' </summary>
-    Private Sub TypeIntoNextDialog(text As String)
-        Dim t As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If Not f.Modal OrElse f.GetType().Name = "MessageBoxForm" Then Continue For
-                                   Dim box As Control = f.Controls.OfType(Of TextBox)().Cast(Of Control)().Concat(
-                                       f.Controls.OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)).FirstOrDefault()
-                                   If box Is Nothing Then Continue For
-                                   t.Stop()
-                                   box.Text = text
-                                   f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK" OrElse b.Text = "Open" OrElse b.Text = "Save").PerformClick()
-                               Next
-                           End Sub
-        t.Start()
+    ''' <summary>Types the text into the next input box and presses its OK. Call on the UI thread before the click that opens it.</summary>
+    Private Sub TypeIntoInputBox(text As String)
+        Ui.WhenShown(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal AndAlso f.GetType().Name <> "MessageBoxForm" AndAlso f.Controls.OfType(Of TextBox)().Any()),
+                     Sub(f)
+                         f.Controls.OfType(Of TextBox)().First().Text = text
+                         f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                     End Sub)
     End Sub
 
     ''' <summary>
@@ -83,11 +62,9 @@ Public Class UsedListTests
         Assert.Equal("Displaying 5 Records", Status())
         Assert.Equal("101", Column(grid, 0))
         Assert.Equal("105", Column(grid, 4))
-        Dim csv As String = Path.Combine(Path.GetTempPath(), "at-used-" & Guid.NewGuid().ToString("N") & ".csv")
-        Ui.Run(Sub()
-                   TypeIntoNextDialog(csv)
-                   Forms.frmMain.ExportUsedListToolStripMenuItem.PerformClick()
-               End Sub)
+        Dim csv As String = Path.Combine(Ui.NewFolder(), "used.csv")
+        Ui.Files.Enqueue(csv)
+        Ui.Run(Sub() Forms.frmMain.ExportUsedListToolStripMenuItem.PerformClick())
         Assert.Contains("""101"",""102"",""103"",""104"",""105""", File.ReadAllText(csv))
 
         Ui.Run(Sub() Forms.frm1010.btnProcess.PerformClick())
@@ -150,12 +127,12 @@ Public Class UsedListTests
         StartWithLog("10-10 Show Import", "YES")
         Ui.Run(Sub() Forms.frmMain.AwardsToolStripMenuItem.PerformClick())
         Assert.True(Ui.RunGet(Function() Forms.frmMain.ImportToolStripMenuItem.Available))
-        Dim list As String = Path.Combine(Path.GetTempPath(), "at-used-" & Guid.NewGuid().ToString("N") & ".txt")
+        Dim list As String = Path.Combine(Ui.NewFolder(), "list.txt")
         File.WriteAllLines(list, {"102", "104"})
+        Ui.Files.Enqueue(list)
         Ui.Run(Sub()
                    Forms.frmMain.ImportAwardTrackerV1xFilesToolStripMenuItem.PerformClick()
                    Forms.frmImport.cmbList.SelectedIndex = 0
-                   TypeIntoNextDialog(list)
                    Forms.frmImport.btnImport.PerformClick()
                End Sub)
         Assert.Contains("Award Tracker - Notice: 2 entries have been added to the 10-10 Bar Awards used list", Ui.Messages)
@@ -174,14 +151,14 @@ Public Class UsedListTests
         Ui.Run(Sub()
                    Forms.frmMain.AwardsToolStripMenuItem.PerformClick()
                    Forms.frmMain.TenTenViewUsedListToolStripMenuItem.PerformClick()
-                   TypeIntoNextDialog("abc")
+                   TypeIntoInputBox("abc")
                    Forms.frm1010.AddToolStripMenuItem.PerformClick()
                End Sub)
         Assert.Contains("Notice!: Invalid 10-10 number!", Ui.Messages)
         Assert.Equal(0, Ui.RunGet(Function() Award_Tracker.modMain.countUsed("BAR")))
 
         Ui.Run(Sub()
-                   TypeIntoNextDialog("107")
+                   TypeIntoInputBox("107")
                    Forms.frm1010.AddToolStripMenuItem.PerformClick()
                End Sub)
         Dim grid As DataGridView = Ui.RunGet(Function() Forms.frm1010.DataGridView1)
