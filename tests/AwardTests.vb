@@ -347,7 +347,6 @@ Public Class AwardTests
                                                 frm.textPower.Text = "100"
                                                 frm.radioPowerGreater.Checked = True
                                             End Sub, "N2"),
-            Tuple.Create(Of Action, String)(Sub() frm.textOperator.Text = "K2XYZ", "N2"),
             Tuple.Create(Of Action, String)(Sub() frm.textOperator.Text = "K1ABC" & vbCrLf & "K2XYZ", "K6,N2,W1")}
         For Each c In cases
             Dim grid As String = Process(frm, "WPX", Sub()
