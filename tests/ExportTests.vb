@@ -100,7 +100,7 @@ Public Class ExportTests
         click.Start()
         Assert.True(began.WaitOne(60000))
         ' Mono's preview then reports that no printer is installed.
-        SpinWait.SpinUntil(Function() Ui.Messages.Count > 0, 5000)
+        SpinWait.SpinUntil(Function() Ui.Messages.Count > 0, 60000)
         preview.BeginInvoke(Sub() preview.Close())
         click.Join()
         Assert.Same(document, preview.Document)
