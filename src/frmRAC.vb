@@ -92,7 +92,7 @@ Public Class frmRAC
                 DataGridView1.Columns.Add("band", "Band")
                 DataGridView1.Columns.Add("mode", "Mode")
 
-                ' processProvincialCapitals writes to these rows by fixed index 0 to 5, so the
+                ' processProvincialCapitals writes to these rows by fixed index 0 to 9, so the
                 ' order of the rows must not change.
                 DataGridView1.Rows.Add("St. John's, NL", "", "", "", "")
                 DataGridView1.Rows.Add("Charlottetown, PE", "", "", "", "")
