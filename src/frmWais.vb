@@ -1,3 +1,5 @@
+Option Compare Text
+
 Public Class frmWais
     Inherits System.Windows.Forms.Form
 End Class
