@@ -99,7 +99,7 @@ Public Class frmDownload
             Application.Exit()
         Catch ex As Exception
             writeDebug("frmDownload : updateAwardTracker : Error -> " & ex.Message, True)
-            MessageBox.Show("Unable to start the installer " & installer & vbCrLf & ex.Message, "Award Tracker Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Unable to start the installer " & installer & vbCrLf & ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -130,7 +130,7 @@ Public Class frmDownload
             Return True
         Catch ex As Exception
             writeDebug("frmDownload : downloadFile : Error -> " & ex.Message, True)
-            MessageBox.Show("Unable to download " & address & vbCrLf & ex.Message, "Award Tracker Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Unable to download " & address & vbCrLf & ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
     End Function

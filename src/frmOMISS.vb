@@ -248,7 +248,7 @@ Public Class frmOMISS
         If checkedBand <> "ERR" Then
             textBand.Text = checkedBand
         Else
-            MessageBox.Show("Invalid band entry '" & textBand.Text & "'", "Award Tracker Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Invalid band entry '" & textBand.Text & "'", "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
     End Sub
 

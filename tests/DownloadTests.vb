@@ -215,7 +215,7 @@ Public Class DownloadTests
 
         Assert.True(File.Exists(Path.Combine(hrd, "LogbookCountryDataEx.xml")))
         Assert.Contains("Award Tracker Error: The remote server returned an error: (404) Not Found.", Ui.Messages)
-        Assert.Contains("Award Tracker Error: Unable to download " & site.Url & "/awdtrk/aac-list.txt" & vbCrLf & "The remote server returned an error: (404) Not Found.", Ui.Messages)
+        Assert.Contains("Award Tracker - Error: Unable to download " & site.Url & "/awdtrk/aac-list.txt" & vbCrLf & "The remote server returned an error: (404) Not Found.", Ui.Messages)
         Assert.False(File.Exists(Path.Combine(Ui.DataPath, "adif-fields.txt")))
         Assert.Equal("0", Ui.Setting("Support Files Version"))
     End Sub
