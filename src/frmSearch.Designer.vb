@@ -30,7 +30,6 @@ Partial Class frmSearch
         Me.cmbSavedQueries = New System.Windows.Forms.ComboBox()
         Me.btnAwardUrl = New System.Windows.Forms.Button()
         Me.btnSearch = New System.Windows.Forms.Button()
-        Me.btnSave = New System.Windows.Forms.Button()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.panelTop.SuspendLayout()
@@ -57,7 +56,6 @@ Partial Class frmSearch
         Me.panelTop.Controls.Add(Me.cmbSavedQueries)
         Me.panelTop.Controls.Add(Me.btnAwardUrl)
         Me.panelTop.Controls.Add(Me.btnSearch)
-        Me.panelTop.Controls.Add(Me.btnSave)
         Me.panelTop.Dock = System.Windows.Forms.DockStyle.Top
         Me.panelTop.Name = "panelTop"
         Me.panelTop.Size = New System.Drawing.Size(800, 40)
@@ -99,14 +97,6 @@ Partial Class frmSearch
         Me.btnSearch.TabIndex = 2
         Me.btnSearch.Text = "Search"
         '
-        'btnSave
-        '
-        Me.btnSave.Location = New System.Drawing.Point(470, 9)
-        Me.btnSave.Name = "btnSave"
-        Me.btnSave.Size = New System.Drawing.Size(75, 23)
-        Me.btnSave.TabIndex = 3
-        Me.btnSave.Text = "Save"
-        '
         'frmSearch
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -132,6 +122,5 @@ Partial Class frmSearch
     Friend WithEvents cmbSavedQueries As ComboBox
     Friend WithEvents btnAwardUrl As Button
     Friend WithEvents btnSearch As Button
-    Friend WithEvents btnSave As Button
     Friend WithEvents ToolTip1 As ToolTip
 End Class

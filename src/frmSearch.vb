@@ -95,10 +95,6 @@ Public Class frmSearch
         dialogSearchSave.ShowDialog()
     End Sub
 
-    Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
-        saveSearch()
-    End Sub
-
     Public Sub populateSavedQueries()
         writeDebug("frmSearch : populateSavedQueries -> Started", True)
 

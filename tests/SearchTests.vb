@@ -45,11 +45,11 @@ Public Class SearchTests
     End Function
 
     ''' <summary>
-    ''' Runs save (a button or menu item that opens dialogSearchSave modally), types name and
-    ''' address into the dialog and presses its Save; returns True when the dialog stayed open
-    ''' (it is then cancelled).
+    ''' Clicks Save Search Query (it opens dialogSearchSave modally), types name and address into
+    ''' the dialog and presses its Save; returns True when the dialog stayed open (it is then
+    ''' cancelled).
     ''' </summary>
-    Private Shared Function SaveAs(save As Action, name As String, url As String) As Boolean
+    Private Shared Function SaveAs(name As String, url As String) As Boolean
         Return Ui.RunGet(Function()
                              Dim stayed As Boolean = False
                              Dim t As New Timer With {.Interval = 50}
@@ -64,7 +64,7 @@ Public Class SearchTests
                                                     If stayed Then dlg.btnCancel.PerformClick()
                                                 End Sub
                              t.Start()
-                             save()
+                             Award_Tracker.My.MyProject.Forms.frmMain.SaveSearchQueryToolStripMenuItem.PerformClick()
                              t.Dispose()
                              Return stayed
                          End Function)
@@ -79,7 +79,7 @@ Public Class SearchTests
         Assert.True(Ui.RunGet(Function() Award_Tracker.modMain.printDataGridView Is Search().DataGridView1))
 
         Assert.Equal("W1AW,G4ABC", SearchFor("20m", "cw"))
-        Assert.False(SaveAs(Sub() Search().btnSave.PerformClick(), "20m CW", "http://127.0.0.1/20mcw"))
+        Assert.False(SaveAs("20m CW", "http://127.0.0.1/20mcw"))
         Assert.Equal({"20m CW"}, Ui.RunGet(Function() Search().cmbSavedQueries.Items.Cast(Of String)().ToArray()))
 
         Ui.Run(Sub() Award_Tracker.My.MyProject.Forms.frmMain.ToolSearch.PerformClick())
@@ -98,16 +98,15 @@ Public Class SearchTests
         StartWithLog()
         Ui.Run(Sub() Award_Tracker.My.MyProject.Forms.frmMain.ToolSearch.PerformClick())
         SearchFor("20m", "")
-        Dim menu As Action = Sub() Award_Tracker.My.MyProject.Forms.frmMain.SaveSearchQueryToolStripMenuItem.PerformClick()
         Assert.True(Ui.RunGet(Function() Award_Tracker.My.MyProject.Forms.frmMain.SaveSearchQueryToolStripMenuItem.Enabled))
 
-        Assert.True(SaveAs(menu, "  ", ""))
+        Assert.True(SaveAs("  ", ""))
         Assert.Equal(0, Ui.RunGet(Function() Search().cmbSavedQueries.Items.Count))
 
-        Assert.False(SaveAs(menu, "Band", ""))
+        Assert.False(SaveAs("Band", ""))
         SearchFor("40m", "")
         Ui.Answers.Enqueue("Yes")
-        Assert.False(SaveAs(menu, "Band", ""))
+        Assert.False(SaveAs("Band", ""))
         Assert.Equal({"Confirm Query Modification: A Query named Band already exists and will be overwritten." & vbCrLf & "Do you want to continue?",
                       "Award Tracker - Notice: Query has been saved"}, Ui.Messages)
         Ui.Run(Sub() Search().cmbSavedQueries.SelectedIndex = 0)
