@@ -154,8 +154,6 @@ Namespace JetStandIn
     End Module
 
     Public Class Connection
-        Implements IDisposable
-
         Public Property ConnectionString As String
         Friend Inner As DbConnection
         Friend IsSQLite As Boolean
@@ -187,12 +185,6 @@ Namespace JetStandIn
             End If
         End Sub
 
-        Public ReadOnly Property State As ConnectionState
-            Get
-                Return If(Inner Is Nothing, ConnectionState.Closed, Inner.State)
-            End Get
-        End Property
-
         ''' <summary>The "Tables" collection: one row a table, restricted by name (restrictions(2)).</summary>
         Public Function GetSchema(ByVal collectionName As String, ByVal restrictions As String()) As DataTable
             Dim dt As New DataTable(collectionName)
@@ -212,10 +204,6 @@ Namespace JetStandIn
             End Using
             Return dt
         End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Close()
-        End Sub
     End Class
 
     Public Class Parameters
@@ -225,10 +213,6 @@ Namespace JetStandIn
             Values.Add(value)
             Return value
         End Function
-
-        Public Sub Clear()
-            Values.Clear()
-        End Sub
     End Class
 
     Public Class Command
@@ -258,19 +242,11 @@ Namespace JetStandIn
             End Using
         End Function
 
-        Public Function ExecuteScalar() As Object
-            Using cmd As DbCommand = Prepare()
-                Return cmd.ExecuteScalar()
-            End Using
-        End Function
-
         Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
     End Class
 
     Public Class Reader
-        Implements IDisposable
-
         Protected ReadOnly cmd As DbCommand
         Protected ReadOnly r As DbDataReader
 
@@ -295,41 +271,15 @@ Namespace JetStandIn
             End Get
         End Property
 
-        Public ReadOnly Property HasRows As Boolean
-            Get
-                Return r.HasRows
-            End Get
-        End Property
-
         Public ReadOnly Property FieldCount As Integer
             Get
                 Return r.FieldCount
             End Get
         End Property
 
-        Public Function GetName(ByVal i As Integer) As String
-            Return r.GetName(i)
-        End Function
-
-        Public Function GetValue(ByVal i As Integer) As Object
-            Return r.GetValue(i)
-        End Function
-
-        Public Function GetString(ByVal i As Integer) As String
-            Return Convert.ToString(r.GetValue(i))
-        End Function
-
-        Public Function IsDBNull(ByVal i As Integer) As Boolean
-            Return r.IsDBNull(i)
-        End Function
-
         Public Sub Close()
             r.Close()
             cmd.Dispose()
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Close()
         End Sub
     End Class
 End Namespace

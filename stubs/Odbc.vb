@@ -5,9 +5,6 @@ Namespace Global.System.Data.Odbc
     Public Class OdbcConnection
         Inherits Global.Award_Tracker.JetStandIn.Connection
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(ByVal connectionString As String)
             Me.ConnectionString = connectionString
         End Sub

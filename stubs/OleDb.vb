@@ -4,9 +4,6 @@ Namespace Global.System.Data.OleDb
     Public Class OleDbConnection
         Inherits Global.Award_Tracker.JetStandIn.Connection
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(ByVal connectionString As String)
             Me.ConnectionString = connectionString
         End Sub
