@@ -59,7 +59,7 @@ Partial Public Class frmLoadDatabase
                 sSql &= ",COL_CONTEST_ID,COL_RX_PWR,COL_TX_PWR,COL_HEADING,COL_COMMENT,COL_BAND,COL_PROP_MODE"
                 sSql &= ",COL_SAT_NAME,COL_SAT_MODE,COL_ADDRESS"
                 sSql &= ",COL_QSL_RCVD,COL_QSL_SENT,COL_LOTW_QSL_RCVD, COL_LOTW_QSL_SENT"
-                sSql &= ",COL_EQSL_QSL_SENT,COL_EQSL_QSL_RCVD"
+                sSql &= ",COL_EQSL_QSL_RCVD,COL_EQSL_QSL_SENT"
                 sSql &= ") VALUES ("
                 sSql &= "'" & fixString(tempRDR("Call").ToString) & "',"
                 sSql &= "" & fixFrequency(tempRDR("Tx_Frequency").ToString) & ","

@@ -83,7 +83,7 @@ Partial Public Class frmLoadDatabase
                     sqlBuilder = sqlBuilder & ") VALUES ("
                     sqlBuilder = sqlBuilder & "?," 'Date Data comes in as yyyy-mm-dd hh:mm:ss
                     sqlParams.Add(convertToAdifDate(convertADIFDate(mlReader.Item("Date").ToString)))
-                    sqlBuilder = sqlBuilder & convertToAdifTime(fixTime(mlReader.Item("Time").ToString)) & ",'" 'Time
+                    sqlBuilder = sqlBuilder & "'" & convertToAdifTime(fixTime(mlReader.Item("Time").ToString)) & "','" 'Time
                     sqlBuilder = sqlBuilder & mlReader.Item("Call").ToString.Trim.ToUpper.Replace("'", "''") & "','"  'Call
                     sqlBuilder = sqlBuilder & mlReader.Item("RSTOut").ToString.Trim.ToUpper.Replace("'", "''") & "'" 'Report Sent
                     sqlBuilder = sqlBuilder & ",'" & mlReader.Item("RSTIn").ToString.Trim.ToUpper.Replace("'", "''") & "','" 'Report Received
@@ -104,7 +104,7 @@ Partial Public Class frmLoadDatabase
                     sqlBuilder = sqlBuilder & mlReader.Item("County").ToString.Trim.Replace("'", "''") & "'" 'County
                     sqlBuilder = sqlBuilder & ",'" & mlReader.Item("State").ToString.Trim.Replace("'", "''") & "'" 'State
 
-                    sqlBuilder = sqlBuilder & "," & convertToAdifTime(fixTime(mlReader.Item("TimeOff").ToString)) & ",'" 'Time Off
+                    sqlBuilder = sqlBuilder & ",'" & convertToAdifTime(fixTime(mlReader.Item("TimeOff").ToString)) & "','" 'Time Off
                     sqlBuilder = sqlBuilder & mlReader.Item("SatelliteName").ToString.Trim.Replace("'", "''") & "'" 'Sat Name
                     sqlBuilder = sqlBuilder & ",'" & mlReader.Item("SatelliteMode").ToString.Replace("'", "''") & "'" 'Sat Mode
 

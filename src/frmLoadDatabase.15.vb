@@ -68,7 +68,7 @@ Partial Public Class frmLoadDatabase
 
                 tempInsertString &= numbersOnly(CStr(tempReader("QSO-NUMBER"))) & "," _
                                 & numbersOnly(tempReader("QSO-DATE").ToString) & "," _
-                                & numbersOnly(tempReader("QSO-TIME").ToString) & ",'" _
+                                & "'" & numbersOnly(tempReader("QSO-TIME").ToString) & "','" _
                                 & fixString(tempReader("QSO-CALL").ToString) & "','" _
                                 & fixString(tempReader("QSO-RSTS").ToString) & "','" _
                                 & fixString(tempReader("QSO-RSTR").ToString) & "','" _

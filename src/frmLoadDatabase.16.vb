@@ -88,7 +88,7 @@ Partial Public Class frmLoadDatabase
                 ' add no parameter, and each helper's result must be a complete SQL value on its
                 ' own.
                 sql1 += "," & convertToAdifDate(tempReader("L_DATE").ToString)   'strQsoDate
-                sql1 += "," & convertToAdifTime(tempReader("L_TIME").ToString)   'strTimeOn
+                sql1 += ",'" & convertToAdifTime(tempReader("L_TIME").ToString) & "'"   'strTimeOn
                 sql1 += ",?" : insValues.Add(tempReader("L_OPERATOR").ToString)  'strOperator
                 sql1 += ",?" : insValues.Add(tempReader("L_RSTS").ToString)
                 sql1 += ",?" : insValues.Add(tempReader("L_RSTR").ToString)   'strRstRcvd

@@ -144,7 +144,7 @@ Partial Public Class frmLoadDatabase
                 SQLString = SQLString & ",'" & fixString(tempReader("fldContinent").ToString()) & "','" & fixString(tempReader("fldCountryDXCC").ToString()) & "'"
                 SQLString = SQLString & ",'" & fixString(tempReader("fldCountryWorked").ToString()) & "','" & fixString(tempReader("fldCountyR").ToString()) & "'"
                 SQLString = SQLString & ",'" & fixString(tempReader("fldCountyS").ToString()) & "','" & fixCqZone(tempReader("fldCQZone").ToString()) & "'"
-                SQLString = SQLString & ",'" & numbersOnly(tempReader("fldFists").ToString()) & "'," & bandToFreq(tempReader("fldBand").ToString(), fixFrequency(tempReader("fldFrequency").ToString()))
+                SQLString = SQLString & ",'" & numbersOnly(tempReader("fldFists").ToString()) & "'," & bandToFreq(fixFrequency(tempReader("fldFrequency").ToString()), tempReader("fldBand").ToString())
                 SQLString = SQLString & ",'" & fixString(tempReader("fldGridR").ToString()) & "','" & fixString(tempReader("fldGridS").ToString()) & "'"
                 SQLString = SQLString & ",'" & fixString(tempReader("fldIOTA").ToString()) & "','" & fixItuZone(tempReader("fldITUZone").ToString()) & "'"
                 SQLString = SQLString & ",'" & fixString(tempReader("fldMode").ToString()) & "'"

@@ -237,6 +237,7 @@ Partial Public Class frmLoadDatabase
             End While
 
             conOLEDB.Close()
+            Me.Close()
 
         End If
 

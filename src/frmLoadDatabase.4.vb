@@ -76,7 +76,7 @@ Partial Public Class frmLoadDatabase
 					strInsert = strInsert & ")VALUES (?," ' Call
 					insertValues.Add(rdrSql.Item("HisCall").ToString.Trim)
 					strInsert = strInsert & convertToAdifDate(rdrSql.Item("UtcQsoDateYmd").ToString.Trim & " " & rdrSql.Item("UtcQsoTimeHm").ToString.Trim) & "," ' QsoDate
-					strInsert = strInsert & convertToAdifTime(rdrSql.Item("UtcQsoDateYmd").ToString.Trim & " " & rdrSql.Item("UtcQsoTimeHm").ToString.Trim) & ",?," ' QsoTime
+					strInsert = strInsert & "'" & convertToAdifTime(rdrSql.Item("UtcQsoDateYmd").ToString.Trim & " " & rdrSql.Item("UtcQsoTimeHm").ToString.Trim) & "',?," ' QsoTime
 					insertValues.Add(rdrSql.Item("FirstName").ToString.Trim & " " & rdrSql.Item("LastName").ToString.Trim) ' First Name Last Name
 					strInsert = strInsert & "?,?,?,'" ' OpAge
 					insertValues.Add(rdrSql.Item("Age"))

@@ -73,8 +73,8 @@ Partial Public Class frmLoadDatabase
                         "','" & convertToAdifDate(odbcReader1.Item("QSLSDATE")) & "'" & _
                         "," & convertToAdifDate(odbcReader1.Item("QSLRDATE")) & _
                         "," & fixPower(numbersOnly(odbcReader1.Item("TX_Power"))) & _
-                        "," & convertToAdifTime(odbcReader1.Item("QSO_Begin")) & _
-                        "," & convertToAdifTime(odbcReader1.Item("QSO_End")) & _
+                        ",'" & convertToAdifTime(odbcReader1.Item("QSO_Begin")) & "'" & _
+                        ",'" & convertToAdifTime(odbcReader1.Item("QSO_End")) & "'" & _
                         ",'" & fixString(odbcReader1.Item("QSLMsg")) & _
                         "','" & fixString(odbcReader1.Item("CONT").ToString()) & "'," & _
                         fixItuZone(odbcReader1.Item("ITUZ")) & "," & _
@@ -94,7 +94,7 @@ Partial Public Class frmLoadDatabase
                         ",'" & fixString(odbcReader1.Item("APP_DXKeeper_EQSL_QSL_RCVD").ToString) & _
                         "'," & convertToAdifDate(odbcReader1.Item("APP_DXKeeper_EQSL_QSLSDATE")) & "," & _
                         convertToAdifDate(odbcReader1.Item("APP_DXKeeper_EQSL_QSLRDATE")) & _
-                        "," & convertToAdifDate(odbcReader1.Item("APP_DXKeeper_LotW_QSL_SENT")) & _
+                        ",'" & fixString(odbcReader1.Item("APP_DXKeeper_LotW_QSL_SENT")) & "'" & _
                         ",'" & fixString(odbcReader1.Item("APP_DXKeeper_LotW_QSL_RCVD").ToString) & "'," & _
                         convertToAdifDate(odbcReader1.Item("APP_DXKeeper_LotW_QSLSDATE")) & "," & _
                         convertToAdifDate(odbcReader1.Item("APP_DXKeeper_LotW_QSLRDATE")) & _

@@ -95,7 +95,7 @@ Partial Public Class frmLoadDatabase
 
                 ' Text values are wrapped in single quotes with embedded quotes doubled. Numeric
                 ' values go in unquoted through Val, which gives 0 for empty or non-numeric text.
-                sqlStr = sqlStr & "'" & Convert.ToString(reader("Callsign")).Trim.Replace("'", "''") & "'," & convertToAdifTime(reader("date_time"))
+                sqlStr = sqlStr & "'" & Convert.ToString(reader("Callsign")).Trim.Replace("'", "''") & "','" & convertToAdifTime(reader("date_time")) & "'"
                 sqlStr = sqlStr & ",'" & Convert.ToString(reader("Name")).Trim.Replace("'", "''") & "'," & Val(Convert.ToString(reader("RSTRCV")).Trim) & "," & Val(Convert.ToString(reader("RSTSNT")).Trim) & ",'" & Convert.ToString(reader("Band")).Trim.Replace("'", "''") & "'"
                 sqlStr = sqlStr & ",'" & Convert.ToString(reader("Mode")).Trim.Replace("'", "''") & "'"
                 ' Under VB rules an empty string equals Nothing, so a blank country becomes United

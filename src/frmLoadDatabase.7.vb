@@ -185,10 +185,10 @@ Partial Public Class frmLoadDatabase
 
                 sql = sql & "," & numbersOnly(sdr.Item("Stx"))
                 sql = sql & ",'" & fixString(sdr.Item("StxString")) & "'"
-                sql = sql & ",'" & fixString(sdr.Item("Swl")) & "',"
-                sql = sql & convertToAdifTime(sdr.Item("TimeOff"))
+                sql = sql & ",'" & fixString(sdr.Item("Swl")) & "','"
+                sql = sql & convertToAdifTime(sdr.Item("TimeOff")) & "'"
 
-                sql = sql & "," & convertToAdifTime(sdr.Item("TimeOn"))
+                sql = sql & ",'" & convertToAdifTime(sdr.Item("TimeOn")) & "'"
                 sql = sql & ",'" & fixString(sdr.Item("Cnty")) & "'"
 
                 sql = sql & ",'" & fixString(sdr.Item("AntPath")) & "'"

@@ -280,7 +280,7 @@ Partial Public Class frmLoadDatabase
                             newSql = newSql & (convertADIFTime(sqlReader("COL_TIME_ON")) & ",")
                         End If
                     Else
-                        newSql = newSql & (convertToAdifTime(sqlReader("COL_TIME_OFF")) & ",")
+                        newSql = newSql & ("'" & convertToAdifTime(sqlReader("COL_TIME_OFF")) & "',")
                     End If
 
 
@@ -288,7 +288,7 @@ Partial Public Class frmLoadDatabase
                     If IsDBNull(sqlReader("COL_TIME_ON")) = True Then
                         newSql = newSql + "0,"
                     Else
-                        newSql = newSql & (convertToAdifTime(sqlReader("COL_TIME_ON")) & ",")
+                        newSql = newSql & ("'" & convertToAdifTime(sqlReader("COL_TIME_ON")) & "',")
                     End If
 
                     ' CInt rounds to the nearest whole number, sending halves to the even

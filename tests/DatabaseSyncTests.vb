@@ -16,12 +16,13 @@ Public Class DatabaseSyncTests
     Public Sub ACLogLoadsTblContacts()
         Dim db As String = NewDb("aclog.mdb",
             Table("tblContacts", "fldCall fldAge fldBand fldCheck fldComments fldClass fldContestID fldContinent fldCountryDXCC fldCountryWorked fldCountyR fldCountyS fldCQZone fldFists fldFrequency fldGridR fldGridS fldIOTA fldITUZone fldMode fldNameR fldNameS fldOther1 fldOther2 fldOther3 fldOther4 fldOther5 fldOther6 fldOther7 fldOther8 fldPower fldPrecedence fldPrefix fldPropMode fldSatName fldState fldTenTen fldDateStr fldTimeOnStr fldTimeOffStr fldQSLConfByR fldQSLConfByS"),
-            "INSERT INTO tblContacts (fldCall, fldBand, fldMode, fldCountryWorked, fldFrequency, fldDateStr, fldTimeOnStr, fldTimeOffStr, fldCQZone, fldQSLConfByR) VALUES ('K1ABC', '20', 'SSB', 'United States', '14.250', '2021/03/07', '14:32', '14:40', '5', 'CL')",
+            "INSERT INTO tblContacts (fldCall, fldBand, fldMode, fldCountryWorked, fldFrequency, fldDateStr, fldTimeOnStr, fldTimeOffStr, fldCQZone, fldQSLConfByR) VALUES ('K1ABC', '20', 'SSB', 'United States', '14.074', '2021/03/07', '14:32', '14:40', '5', 'CL')",
             "INSERT INTO tblContacts (fldCall, fldBand, fldMode, fldCountryWorked, fldFrequency, fldDateStr, fldTimeOnStr, fldTimeOffStr) VALUES ('DL1XYZ', '40', 'CW', 'Germany', '7.010', '2020/12/31', '23:59', '00:05')",
-            "INSERT INTO tblContacts (fldCall, fldBand, fldMode, fldDateStr, fldTimeOnStr) VALUES ('JA1AAA', '15', 'FT8', '2019/01/02', '11:02')")
+            "INSERT INTO tblContacts (fldCall, fldBand, fldMode, fldDateStr, fldTimeOnStr) VALUES ('JA1AAA', '15', 'FT8', '2019/01/02', '09:05')")
         Ui.StartWithLog("ACLog")
         Ui.OpenLog(db)
-        Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|110200|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|United States")
+        Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|090500|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|United States")
+        Assert.Equal({"14.074"}, Ui.Contacts("COL_FREQ", "K1ABC"))
     End Sub
 
     <Fact>
@@ -32,11 +33,11 @@ Public Class DatabaseSyncTests
             "INSERT INTO LogDefaultsTable VALUES ('W1AW', '41.71N', '72.73W', 'IC-7300', 'Dipole', '100')",
             "INSERT INTO HamLogTable (HisCall, UtcQsoDateYmd, UtcQsoTimeHm, QsoBand, QsoFreq, QsoMode, CqWazZoneXmtrLoc, LatitudeXmtrLoc, LongitudeXmtrLoc) VALUES ('K1ABC', '2021-03-07', '14:32', '20M', '14.250', 'SSB', '5', '33.5S', '97.2W')",
             "INSERT INTO HamLogTable (HisCall, UtcQsoDateYmd, UtcQsoTimeHm, QsoBand, QsoFreq, QsoMode) VALUES ('DL1XYZ', '2020-12-31', '23:59', '40M', '7.010', 'CW')",
-            "INSERT INTO HamLogTable (HisCall, UtcQsoDateYmd, UtcQsoTimeHm, QsoBand, QsoMode) VALUES ('JA1AAA', '2019-01-02', '11:02', '15M', 'FT8')")
+            "INSERT INTO HamLogTable (HisCall, UtcQsoDateYmd, UtcQsoTimeHm, QsoBand, QsoMode) VALUES ('JA1AAA', '2019-01-02', '09:05', '15M', 'FT8')")
         Ui.StartWithLog("Micro Log")
         Ui.OpenLog(db)
         ' The sync writes the words QTH and COUNTRY themselves: the columns holding them are named nowhere.
-        Loaded("DL1XYZ|20201231|235900|40M|CW|COUNTRY", "JA1AAA|20190102|110200|15M|FT8|COUNTRY", "K1ABC|20210307|143200|20M|SSB|COUNTRY")
+        Loaded("DL1XYZ|20201231|235900|40M|CW|COUNTRY", "JA1AAA|20190102|090500|15M|FT8|COUNTRY", "K1ABC|20210307|143200|20M|SSB|COUNTRY")
     End Sub
 
     <Fact>
@@ -45,11 +46,12 @@ Public Class DatabaseSyncTests
             Table("QSOs", "Band Call DXCCId Freq Mode Name Operator QSL_Rcvd QSL_Sent QSL_Via Comment QTH RST_Rcvd RST_Sent State QSLSDATE QSLRDATE TX_Power QSO_Begin QSO_End QSLMsg CONT ITUZ CQZ IOTA CNTY CONTEST_ID GRIDSQUARE SRX STX ADDRESS SAT_NAME SAT_MODE PFX BAND_RX FREQ_RX PROP_MODE APP_DXKeeper_EQSL_QSL_SENT APP_DXKeeper_EQSL_QSL_RCVD APP_DXKeeper_EQSL_QSLSDATE APP_DXKeeper_EQSL_QSLRDATE APP_DXKeeper_LotW_QSL_SENT APP_DXKeeper_LotW_QSL_RCVD APP_DXKeeper_LotW_QSLSDATE APP_DXKeeper_LotW_QSLRDATE ARRL_SECT STATION_CALLSIGN OWNER_CALLSIGN QSO_COMPLETE DISTANCE QSO_RANDOM SRX_STRING STX_STRING AGE EQ_CALL LAT LON RIG RX_PWR SIG SIG_INFO EMAIL WEB SFI A_INDEX K_INDEX QSL_SENT_VIA QSL_RCVD_VIA ANT_AZ ANT_EL FORCE_INIT MAX_BURSTS MS_SHOWER NR_BURSTS NR_PINGS ANT_PATH APP_DXKeeper_USER_DEFINED_0 APP_DXKeeper_USER_DEFINED_1 APP_DXKeeper_USER_DEFINED_2 APP_DXKeeper_USER_DEFINED_3 APP_DXKeeper_USER_DEFINED_4 APP_DXKeeper_USER_DEFINED_5 APP_DXKeeper_USER_DEFINED_6 APP_DXKeeper_USER_DEFINED_7"),
             "INSERT INTO QSOs (Call, Band, Mode, DXCCId, Freq, QSO_Begin, QSO_End, CQZ, ITUZ, QSLSDATE, LAT, LON, APP_DXKeeper_LotW_QSL_SENT) VALUES ('K1ABC', '20M', 'SSB', '291', '14.250', '2021-03-07 14:32:00', '2021-03-07 14:40:00', '5', '8', '2021-03-10', '41 43 N', '72 44 W', 'Y')",
             "INSERT INTO QSOs (Call, Band, Mode, DXCCId, Freq, QSO_Begin, QSO_End) VALUES ('DL1XYZ', '40M', 'CW', '230', '7.010', '2020-12-31 23:59:00', '2021-01-01 00:05:00')",
-            "INSERT INTO QSOs (Call, Band, Mode, DXCCId, QSO_Begin) VALUES ('JA1AAA', '15M', 'FT8', '339', '2019-01-02 11:02:00')")
+            "INSERT INTO QSOs (Call, Band, Mode, DXCCId, QSO_Begin) VALUES ('JA1AAA', '15M', 'FT8', '339', '2019-01-02 09:05:00')")
         Ui.StartWithLog("DXLab")
         Ui.WriteCountries()
         Ui.OpenLog(db)
-        Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|110200|15M|FT8|Japan", "K1ABC|20210307|143200|20M|SSB|USA")
+        Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|090500|15M|FT8|Japan", "K1ABC|20210307|143200|20M|SSB|USA")
+        Assert.Equal({"Y"}, Ui.Contacts("COL_LOTW_QSL_SENT", "K1ABC"))
     End Sub
 
     <Fact>
@@ -58,10 +60,10 @@ Public Class DatabaseSyncTests
             Table("Logbook", "Pkey:INTEGER date_time:DATETIME Callsign Name RSTRCV RSTSNT Band Mode Country State County Grid TenTen Comments QSLSent QSLSentDate QSLRcvd QSLRcvdDate EQSLSent EQSLSentDate EQSLRcvd EQSLRcvdDate LOTWSent LOTWSentDate LOTWRcvd LOTWRcvdDate VP EPC P070"),
             "INSERT INTO Logbook (Pkey, date_time, Callsign, Band, Mode, Country, RSTRCV, RSTSNT, QSLSent, QSLSentDate) VALUES (1, '2021-03-07 14:32:00', 'K1ABC', '20M', 'PSK31', 'Germany', '599', '579', '1', '2021-03-10')",
             "INSERT INTO Logbook (Pkey, date_time, Callsign, Band, Mode, Country) VALUES (2, '2020-12-31 23:59:00', 'DL1XYZ', '40M', 'PSK63', 'Germany')",
-            "INSERT INTO Logbook (Pkey, date_time, Callsign, Band, Mode) VALUES (3, '2019-01-02 11:02:00', 'W2XX', '15M', 'PSK31')")
+            "INSERT INTO Logbook (Pkey, date_time, Callsign, Band, Mode) VALUES (3, '2019-01-02 09:05:00', 'W2XX', '15M', 'PSK31')")
         Ui.StartWithLog("PSK Express")
         Ui.OpenLog(db)
-        Loaded("DL1XYZ|20201231|235900|40M|PSK63|Germany", "K1ABC|20210307|143200|20M|PSK31|Germany", "W2XX|20190102|110200|15M|PSK31|United States")
+        Loaded("DL1XYZ|20201231|235900|40M|PSK63|Germany", "K1ABC|20210307|143200|20M|PSK31|Germany", "W2XX|20190102|090500|15M|PSK31|United States")
     End Sub
 
     <Fact>
@@ -70,22 +72,23 @@ Public Class DatabaseSyncTests
             Table("Log", "QsoId:INTEGER Call Address Age AIndex AntAz=0 AntEl=0 Band Comment Cont ContactedOp ContestID Country Cqz Distance Dxcc Eqcall Email EqslQslRDate EqslQslSDate EqslQslRcvd ForceInit Freq FreqRX Gridsquare Iota IotaIslandId Ituz Kindex Lat Lon MaxBursts MsShower Mode MyCity MyCnty MyCountry MyCQZone MyGridSquare Myiota MyIotaIslandId MyItuZone MyName MyPostalCode MyRig MySig MySigInfo MyState MyStreet Name Notes NrBursts NrPings Pfx TheOperator OwnerCallsign Precedence PropMode PublicKey QslMsg QslRDate QslSDate QslRcvd QslRcvdVia QslSent QslSentVia QslVia QsoComplete QsoDate QsoDateOff QsoRandom Qth Rig Sfi RstRcvd RstSent SatMode SatName Sig SigInfo Srx SrxString State StationCallsign Stx StxString Swl TimeOff TimeOn Cnty AntPath ArrlSect ArrlCheck TheClass TenTen Fists FistsCc MyFists LotwQslRcvd LotwQslSent LotwQslRDate LotwQslSDate"),
             "INSERT INTO Log (QsoId, Call, Band, Mode, Country, Freq, QsoDate, TimeOn, TimeOff, Cqz, Dxcc) VALUES (1, 'K1ABC', '20m', 'SSB', 'United States', '14.250', '2021-03-07', '14:32:00', '14:40:00', '5', '291')",
             "INSERT INTO Log (QsoId, Call, Band, Mode, Country, Freq, QsoDate, TimeOn, TimeOff) VALUES (2, 'DL1XYZ', '40m', 'CW', 'Germany', '7.010', '2020-12-31', '23:59:00', '00:05:00')",
-            "INSERT INTO Log (QsoId, Call, Band, Mode, QsoDate, TimeOn) VALUES (3, 'JA1AAA', '15m', 'FT8', '2019-01-02', '11:02:00')")
+            "INSERT INTO Log (QsoId, Call, Band, Mode, QsoDate, TimeOn) VALUES (3, 'JA1AAA', '15m', 'FT8', '2019-01-02', '09:05:00')")
         Ui.StartWithLog("Log4OM")
         Ui.OpenLog(db)
-        Loaded("DL1XYZ|20201231|235900|40m|CW|Germany", "JA1AAA|20190102|110200|15m|FT8|", "K1ABC|20210307|143200|20m|SSB|United States")
+        Loaded("DL1XYZ|20201231|235900|40m|CW|Germany", "JA1AAA|20190102|090500|15m|FT8|", "K1ABC|20210307|143200|20m|SSB|United States")
     End Sub
 
     <Fact>
     Public Sub CommCatLoadsMainLog()
         Dim db As String = NewDb("commcat.mdb",
             Table("MainLog", "Call Tx_Frequency Rx_Frequency Mode His_RST His_Name His_Email His_URL His_Age Time_Start Time_End QTH State County Country Continent QSL_Note DXCC IOTA Gridsquare CQZone ITUZone WPX_Prefix ten_ten Contest_ID His_Power TX_Power Beam_Heading Comment Band Propagation_Mode Sat_Name Sat_Mode QSL_Address QSL_Received QSL_Sent QSL_Received_Via QSL_Sent_Via"),
-            "INSERT INTO MainLog (Call, Band, Mode, Country, Tx_Frequency, Time_Start, Time_End, CQZone, QSL_Received, QSL_Received_Via) VALUES ('K1ABC', '20M', 'SSB', 'United States', '14.250', '2021-03-07 14:32:00', '2021-03-07 14:40:00', '5', 'Y', 'LoTW')",
+            "INSERT INTO MainLog (Call, Band, Mode, Country, Tx_Frequency, Time_Start, Time_End, CQZone, QSL_Received, QSL_Received_Via, QSL_Sent_Via) VALUES ('K1ABC', '20M', 'SSB', 'United States', '14.250', '2021-03-07 14:32:00', '2021-03-07 14:40:00', '5', 'Y', 'LoTW', 'eQSL')",
             "INSERT INTO MainLog (Call, Band, Mode, Country, Tx_Frequency, Time_Start, Time_End) VALUES ('DL1XYZ', '40M', 'CW', 'Germany', '7.010', '2020-12-31 23:59:00', '2021-01-01 00:05:00')",
-            "INSERT INTO MainLog (Call, Band, Mode, Time_Start) VALUES ('JA1AAA', '15M', 'FT8', '2019-01-02 11:02:00')")
+            "INSERT INTO MainLog (Call, Band, Mode, Time_Start) VALUES ('JA1AAA', '15M', 'FT8', '2019-01-02 09:05:00')")
         Ui.StartWithLog("CommCat")
         Ui.OpenLog(db)
-        Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|110200|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|United States")
+        Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|090500|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|United States")
+        Assert.Equal({"Y|N"}, Ui.Contacts("COL_EQSL_QSL_SENT, COL_EQSL_QSL_RCVD", "K1ABC"))
     End Sub
 
     <Fact>
@@ -94,10 +97,10 @@ Public Class DatabaseSyncTests
             Table("MLog", "Date Time Call RSTOut RSTIn Mode Power QTH Prefix Country QSLVia QSLSent=0 QSLRcvd=0 Name Notes Grid IOTA County State TimeOff SatelliteName SatelliteMode LOTWSent LOTWRCVD eQSLSent eQSLRcvd Frequency"),
             "INSERT INTO MLog (Date, Time, Call, Mode, Country, Frequency, TimeOff, QSLSent) VALUES ('20210307', '1432', 'K1ABC', 'SSB', 'United States', 14.25, '1440', 20210310)",
             "INSERT INTO MLog (Date, Time, Call, Mode, Country, Frequency, TimeOff) VALUES ('20201231', '2359', 'DL1XYZ', 'CW', 'Germany', 7.01, '0005')",
-            "INSERT INTO MLog (Date, Time, Call, Mode, Frequency) VALUES ('20190102', '1102', 'JA1AAA', 'FT8', 21.074)")
+            "INSERT INTO MLog (Date, Time, Call, Mode, Frequency) VALUES ('20190102', '0905', 'JA1AAA', 'FT8', 21.074)")
         Ui.StartWithLog("XMLog")
         Ui.OpenLog(db)
-        Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|110200|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|United States")
+        Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|090500|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|United States")
     End Sub
 
     <Fact>
@@ -117,10 +120,10 @@ Public Class DatabaseSyncTests
             Table("QSO-TAB", "QSO-NUMBER QSO-DATE QSO-TIME QSO-CALL QSO-RSTS QSO-RSTR QSO-NAME QSO-QTH QSO-NOTE QSO-CQ-ZONE QSO-ITU-ZONE QSO-MODE QSO-FREQ QSO-WPX QSO-STATE QSO-COUNTY QSO-IOTA QSO-GRID QSO-TEN-TEN QSO-QSLS QSO-QSL-SENT QSO-QSL-VIA QSO-SAT QSO-OPRCALL QSO-QSLRDATE QSO-POWER QSO-LOTWREC QSO-ENDTIME QSO-SATMODE"),
             "INSERT INTO [QSO-TAB] ([QSO-NUMBER], [QSO-DATE], [QSO-TIME], [QSO-CALL], [QSO-MODE], [QSO-FREQ], [QSO-CQ-ZONE]) VALUES (1, '20210307', '1432', 'K1ABC', 'SSB', '14.250', '5')",
             "INSERT INTO [QSO-TAB] ([QSO-NUMBER], [QSO-DATE], [QSO-TIME], [QSO-CALL], [QSO-MODE], [QSO-FREQ]) VALUES (2, '20201231', '2359', 'DL1XYZ', 'CW', '7.010')",
-            "INSERT INTO [QSO-TAB] ([QSO-NUMBER], [QSO-DATE], [QSO-TIME], [QSO-CALL], [QSO-MODE], [QSO-FREQ]) VALUES (3, '20190102', '1102', 'JA1AAA', 'FT8', '21.074')")
+            "INSERT INTO [QSO-TAB] ([QSO-NUMBER], [QSO-DATE], [QSO-TIME], [QSO-CALL], [QSO-MODE], [QSO-FREQ]) VALUES (3, '20190102', '0905', 'JA1AAA', 'FT8', '21.074')")
         Ui.StartWithLog("DXBase")
         Ui.OpenLog(db)
-        Loaded("DL1XYZ|20201231|2359|40M|CW|", "JA1AAA|20190102|1102|15M|FT8|", "K1ABC|20210307|1432|20M|SSB|")
+        Loaded("DL1XYZ|20201231|2359|40M|CW|", "JA1AAA|20190102|0905|15M|FT8|", "K1ABC|20210307|1432|20M|SSB|")
     End Sub
 
     <Fact>
@@ -137,11 +140,11 @@ Public Class DatabaseSyncTests
             "INSERT INTO MYQTH (MY_QTHID, MY_OPERATOR) VALUES (1, 'HB9XYZ')",
             "INSERT INTO LOGBOOK (L_MODEID, L_BANDID, L_QTHID, L_MyQTHID, L_CALL, L_DATE, L_TIME, L_QRG, L_QSL_Send_date) VALUES (1, 1, 1, 1, 'K1ABC', '2021-03-07', '14:32', '14.250', '2021-03-10')",
             "INSERT INTO LOGBOOK (L_MODEID, L_BANDID, L_QTHID, L_MyQTHID, L_CALL, L_DATE, L_TIME, L_QRG) VALUES (2, 2, 2, 1, 'DL1XYZ', '2020-12-31', '23:59', '7.010')",
-            "INSERT INTO LOGBOOK (L_MODEID, L_BANDID, L_QTHID, L_MyQTHID, L_CALL, L_DATE, L_TIME) VALUES (3, 3, 3, 1, 'JA1AAA', '2019-01-02', '11:02')")
+            "INSERT INTO LOGBOOK (L_MODEID, L_BANDID, L_QTHID, L_MyQTHID, L_CALL, L_DATE, L_TIME) VALUES (3, 3, 3, 1, 'JA1AAA', '2019-01-02', '09:05')")
         Ui.StartWithLog("Swisslog")
         Ui.WriteCountries()
         Ui.OpenLog(db)
-        Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|110200|15M|FT8|Japan", "K1ABC|20210307|143200|20M|SSB|USA")
+        Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|090500|15M|FT8|Japan", "K1ABC|20210307|143200|20M|SSB|USA")
     End Sub
 
     <Fact>
@@ -155,6 +158,7 @@ Public Class DatabaseSyncTests
         Ui.StartWithLog("CQLog", "CQLog Path", Path.GetDirectoryName(dbf))
         Ui.OpenLog(dbf)
         Loaded("DL1XYZ|20201231|235900|40M|CW|", "JA1AAA|20190102|110200|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|")
+        Assert.DoesNotContain("frmLoadDatabase", Ui.RunGet(Function() Application.OpenForms.Cast(Of Form)().Select(Function(f) f.Name).ToArray()))
     End Sub
 
     ''' <summary>The database last chosen loads at start; File > Open lists LogbookDatabases.xml's databases and loads the one picked, each through its ODBC data source.</summary>
@@ -165,7 +169,7 @@ Public Class DatabaseSyncTests
             "INSERT INTO table_hrd_contacts_v01 (COL_PRIMARY_KEY, COL_CALL, COL_TIME_ON, COL_TIME_OFF, COL_BAND, COL_MODE, COL_COUNTRY, COL_FREQ) VALUES (1, 'K1ABC', '2021-03-07 14:32:00', '2021-03-07 14:40:00', '20m', 'SSB', 'United States', 14250000)")
         Dim portable As String = NewDb("hrd-portable.db", hrd,
             "INSERT INTO table_hrd_contacts_v01 (COL_PRIMARY_KEY, COL_CALL, COL_TIME_ON, COL_TIME_OFF, COL_BAND, COL_MODE, COL_COUNTRY, COL_FREQ, COL_CQZ, COL_QSLSDATE, COL_QSL_SENT) VALUES (1, 'DL1XYZ', '2020-12-31 23:59:00', '2021-01-01 00:05:00', '40m', 'CW', 'Germany', 7010000, 14, '2021-01-10 00:00:00', 'Y')",
-            "INSERT INTO table_hrd_contacts_v01 (COL_PRIMARY_KEY, COL_CALL, COL_TIME_ON, COL_TIME_OFF, COL_BAND, COL_MODE) VALUES (2, 'JA1AAA', '2019-01-02 11:02:00', '2019-01-02 11:02:00', '15m', 'FT8')")
+            "INSERT INTO table_hrd_contacts_v01 (COL_PRIMARY_KEY, COL_CALL, COL_TIME_ON, COL_TIME_OFF, COL_BAND, COL_MODE) VALUES (2, 'JA1AAA', '2019-01-02 09:05:00', '2019-01-02 09:05:00', '15m', 'FT8')")
         Dim driver As String = Directory.GetDirectories("/usr/lib", "*-linux-gnu").Select(Function(d) Path.Combine(d, "odbc", "libsqlite3odbc.so")).First(AddressOf File.Exists)
         ' unixODBC reads the user's data sources from $ODBCINI (else the passwd home's .odbc.ini).
         Environment.SetEnvironmentVariable("ODBCINI", Path.Combine(Folder, "odbc.ini"))
@@ -188,7 +192,7 @@ Public Class DatabaseSyncTests
                    Award_Tracker.My.MyProject.Forms.frmMain.OpenToolStripMenuItem.PerformClick()
                End Sub)
         Assert.Equal({"Home", "Portable"}, listed)
-        Loaded("DL1XYZ|20201231|235900|40m|CW|Germany", "JA1AAA|20190102|110200|15m|FT8|")
+        Loaded("DL1XYZ|20201231|235900|40m|CW|Germany", "JA1AAA|20190102|090500|15m|FT8|")
         Assert.Equal("Portable", Ui.Setting("lastHamRadioDeluxe"))
     End Sub
 
