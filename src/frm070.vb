@@ -2554,7 +2554,7 @@ END_FUNCTION:
             writeDebug("frm070 : textBand_LostFocus : Setting textBand value -> " & sResult, True)
         Else
             writeDebug("frm070 : textBand_LostFocus : Invalid Band Entered -> " & sResult, True)
-            MessageBox.Show("Invalid band entry '" & sResult & "'", "Award Tracker Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Invalid band entry '" & textBand.Text & "'", "Award Tracker Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
     End Sub
 

@@ -106,6 +106,7 @@ Public Class frmAAC
         '   ' ========     ==========  ====  ====  ====
         '
 
+        showUsedList = False
         DataGridView1.Columns.Clear()
         DataGridView1.Refresh()
 

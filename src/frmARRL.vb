@@ -544,7 +544,7 @@ Public Class frmARRL
             End If
         Next
         frmMain.statusRecords.Text = "Displaying " & rCount.ToString & " Records"
-        addSummary(DataGridView1, 5.ToString, rCount.ToString)
+        addSummary(DataGridView1, 6.ToString, rCount.ToString)
 
         writeDebug("frmARRL : processARRLWAC -> Complete", True)
     End Sub

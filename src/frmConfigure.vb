@@ -711,7 +711,7 @@ Partial Public Class frmConfigure
             tListField = tListField & "160" & "|"
         End If
         ' Drops the trailing pipe: 10 and 20 checked gives "10|20|", stored as "10|20".
-        tListField = tListField.Substring(0, tListField.Length - 1)
+        If tListField <> Nothing Then tListField = tListField.Substring(0, tListField.Length - 1)
         Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "OMISS WAS5Band", tListField)
 
         tListField = Nothing
@@ -737,7 +737,7 @@ Partial Public Class frmConfigure
             tListField = tListField & "160" & "|"
         End If
         ' Same trailing-pipe trim as the 5-band list: 15 and 40 checked gives "15|40".
-        tListField = tListField.Substring(0, tListField.Length - 1)
+        If tListField <> Nothing Then tListField = tListField.Substring(0, tListField.Length - 1)
         Call WriteToRegistry(RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "OMISS WAS6Band", tListField)
 
         ' ACLog data load location.  This is required so that we are able to read the

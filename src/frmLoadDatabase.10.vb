@@ -339,7 +339,7 @@ Partial Public Class frmLoadDatabase
                     End If
 
                     Application.DoEvents() ' Easy on the pedal...
-                Loop While pbarIndex < ProgressBar1.Maximum ' Next record
+                Loop Until sr.EndOfStream ' Next record
                 sr.Close()
             Catch ex As Exception
                 writeDebug("frmLoadDatabase : syncNetLoggerFile : Error -> " & ex.Message, True)

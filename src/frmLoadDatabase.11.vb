@@ -54,8 +54,6 @@ Partial Public Class frmLoadDatabase
                         ' For example, a 30-character line advances the total by 32.
                         currentTotal = currentTotal + adifRecord.Length + 2
                     Else
-                        ' After end of file ReadLine keeps returning Nothing, and these extra 2s
-                        ' still push currentTotal up to the Maximum, which ends the loop.
                         currentTotal = currentTotal + 2
                     End If
                     ' Lines are collected until a full record is in the buffer, because one ADIF
@@ -329,7 +327,7 @@ Partial Public Class frmLoadDatabase
                     End If
 
                     Application.DoEvents()
-                Loop Until currentTotal >= ProgressBar1.Maximum
+                Loop Until objReader.EndOfStream
 
                 objReader.Close()
             Catch ex As Exception

@@ -397,7 +397,7 @@ Partial Public Class frmLoadDatabase
 
                         Application.DoEvents()
 
-                    Loop Until currentOffset >= ProgressBar1.Maximum
+                    Loop Until dataStream.EndOfStream
 
                     dataStream.Close()
 

@@ -317,7 +317,7 @@ Partial Public Class frmLoadDatabase
                     Application.DoEvents()
 
 
-                Loop Until intFSize >= ProgressBar1.Maximum
+                Loop Until objReader.EndOfStream
 
                 objReader.Close()
 

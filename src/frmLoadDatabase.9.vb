@@ -63,9 +63,7 @@ Partial Public Class frmLoadDatabase
                     tmpFileRecord = sr.ReadLine()
 
                     If tmpFileRecord <> Nothing Then
-                        ' Progress is estimated as line length plus two bytes for a CR/LF pair. At
-                        ' end of file ReadLine returns Nothing, and each further pass still adds
-                        ' 2, so the loop below always reaches Maximum and ends.
+                        ' Progress is estimated as line length plus two bytes for a CR/LF pair.
                         totalData += tmpFileRecord.Length + 2
                     Else
                         totalData += 2
@@ -330,7 +328,7 @@ Partial Public Class frmLoadDatabase
                         lblPercent.Text = Math.Round((totalData / ProgressBar1.Maximum) * 100).ToString & "%"
                     End If
                     Application.DoEvents()
-                Loop Until totalData >= ProgressBar1.Maximum
+                Loop Until sr.EndOfStream
                 sr.Close()
 
             Catch ex As Exception

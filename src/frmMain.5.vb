@@ -511,6 +511,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub AACAddToUsedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AACAddToUsedToolStripMenuItem.Click
         writeDebug("frmMain : AACAddToUsedToolStripMenuItem_Click -> Started", True)
+        If showUsedList = True Then Exit Sub
         frmAAC.addToUsed()
         writeDebug("frmMain : AACAddToUsedToolStripMenuItem_Click -> Complete", True)
     End Sub

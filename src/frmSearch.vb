@@ -38,7 +38,7 @@ Public Class frmSearch
 
     ''' <summary>The values entered on screen, as the text a saved query keeps.</summary>
     Private Function searchQuery() As String
-        Dim query As String = Nothing
+        Dim query As String = ""
         For Each groupField As Control In panelFields.Controls
             If groupField.Controls(0).Text.Trim <> Nothing Then query &= "|" & groupField.Controls(0).Name & "=" & groupField.Controls(0).Text.Trim
         Next

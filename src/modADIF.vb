@@ -757,14 +757,14 @@ Module modADIF
     End Function
     ''' <summary>
     ''' Returns the loaded fixed width for the field whose index is recorded. 10 is returned
-    ''' whenever the recorded index stays at 0.
+    ''' when no field matches.
     ''' </summary>
     Public Function adifGetFixedWidthLength(ByVal fieldName As String)
         writeDebug("modADIF : adifGetFixedWidthLength -> Started", True)
         writeDebug("modADIF : adifGetFixedWidthLength : Variable fieldName value -> " & fieldName, True)
         fieldName = fieldName.ToLower
         writeDebug("modADIF : adifGetFixedWidthLength : Variable fieldName tolower value -> " & fieldName, True)
-        Dim adifField_index As Short = 0
+        Dim adifField_index As Short = -1
         Dim i As Short
         For i = 0 To adifField.Length
             writeDebug("modADIF : adifGetFixedWidthLength : Variable i -> " & i.ToString, True)
@@ -777,7 +777,7 @@ Module modADIF
             End If
         Next
 
-        If adifField_index > 0 Then
+        If adifField_index >= 0 Then
             Return adifFieldFixedWidth(adifField_index)
         End If
         Return 10

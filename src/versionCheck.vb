@@ -65,10 +65,10 @@ Public Class versionCheck
         'The website should always contain the most current versions, though they can increase
         'incorrectly, I have taken from the development stage where I increased the major
         'and minor versions as builds and changes increased.
-        If Not IsNumeric(atLatest(0).Replace(".", "")) Then
+        If atLatest(0) = Nothing OrElse Not IsNumeric(atLatest(0).Replace(".", "")) Then
             'If errors occur then check for updates after startup is false and stop this subroutine.
             With frmSplash
-                ' Reached when the downloaded program version, with dots removed, is not numeric.
+                ' Reached when no program version was read, or it is not numeric with dots removed.
                 .lblUpdate.ForeColor = Color.DarkOrange
                 .lblUpdate.Text = "Unable to determine if update is available." & vbNewLine
                 .panelUpdate.Visible = True

@@ -82,6 +82,18 @@ Public Class AdifSyncTests
         Assert.Equal("England|7|40M", Row("G4XY", "COL_COUNTRY,COL_FREQ,COL_BAND"))
     End Sub
 
+    ''' <summary>An LF-ended log with one field a line loads to its last record in each ADIF reader.</summary>
+    <Theory>
+    <InlineData("ADIF File", "lastADIFFile")>
+    <InlineData("ADIF - LOTW", "lastLOTWFile")>
+    <InlineData("NetLogger", "lastNetLogger")>
+    <InlineData("Logger32", "lastLogger32")>
+    Public Sub LfEndedLogLoadsEveryRecord(program As String, setting As String)
+        Dim records As String = String.Concat(Enumerable.Range(1, 5).Select(Function(i) "<CALL:4>K" & i & "AB" & vbLf & "<QSO_DATE:8>2023011" & i & vbLf & "<BAND:3>20M" & vbLf & "<APP_LOGGER32_QSO_NUMBER:1>" & i & vbLf & "<EOR>" & vbLf))
+        Ui.StartWithLog(program, setting, Ui.WriteFile("log.adi", "Test log" & vbLf & "<EOH>" & vbLf & records))
+        Assert.Equal(5, Count())
+    End Sub
+
     ''' <summary>Configure > Save syncs the chosen program's log again, NetLogger among them.</summary>
     <Fact>
     Public Sub ConfigureSaveLoadsTheLogAgain()
@@ -98,7 +110,7 @@ Public Class AdifSyncTests
 
     ''' <summary>
     ''' Logger32 at start: user fields and the Lat/Lon fields the settings name go to their columns,
-    ''' and with the ADIF audit trail on, the audit file's new QSO is added and its deleted one removed.
+    ''' and with the ADIF audit trail on (LF-ended, one field a line), the audit file's new QSO is added and its deleted one removed.
     ''' </summary>
     <Fact>
     Public Sub Logger32LoadsAtStartAndAppliesTheAuditTrail()
@@ -107,8 +119,8 @@ Public Class AdifSyncTests
                                      Malformed,
                                      "<CALL:4>G4XY <QSO_DATE:8>20230116 <BAND:3>40M <APP_LOGGER32_QSO_NUMBER:1>2 <EOR>")
         File.WriteAllText(Path.Combine(folder, "ADIF audit trail.txt"),
-                          "<CALL:5>JA1AA <QSO_DATE:8>20230117 <TIME_ON:4>0915 <BAND:3>15M <APP_LOGGER32_QSO_NUMBER:1>3 <EOR>" & vbCrLf &
-                          "<CALL:4>G4XY <APP_LOGGER32_QSO_NUMBER:1>2 <APP_QSO_DELETED:1>Y <EOR>" & vbCrLf)
+                          ("<CALL:5>JA1AA <QSO_DATE:8>20230117 <TIME_ON:4>0915 <BAND:3>15M <APP_LOGGER32_QSO_NUMBER:1>3 <EOR> " &
+                          "<CALL:4>G4XY <APP_LOGGER32_QSO_NUMBER:1>2 <APP_QSO_DELETED:1>Y <EOR> ").Replace(" <", vbLf & "<").Replace("> ", ">" & vbLf))
         Ui.StartWithLog("Logger32", "lastLogger32", log, "Logger32 Path", folder, "Logger32 Enable ADIF audit trail", "Y")
         Assert.Equal(2, Count())
         Assert.Equal("1|20230115|083200|084005|20M|OMISS|N040 12.000", Row("K1ABC", "COL_PRIMARY_KEY,COL_QSO_DATE,COL_TIME_ON,COL_TIME_OFF,COL_BAND,COL_USER_DEFINED_0,COL_LAT"))

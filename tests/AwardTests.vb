@@ -22,7 +22,7 @@ Public Class AwardTests
             Q({"CALL", "W1AW", "BAND", "20M", "MODE", "CW", "QSO_DATE", "20200101", "TIME_ON", "1200", "STATE", "CT", "CNTY", "Hartford", "CQZ", "5", "ITUZ", "8", "GRIDSQUARE", "FN31pr", "PFX", "W1", "TX_PWR", "100", "QSL_SENT", "Y", "QSLSDATE", "20200201", "OPERATOR", "K1ABC", "NAME", "Hiram", "APP_NETLOGGER_CLUB", "OMISS", "APP_NETLOGGER_CLUBMEMBERID", "5002"}.Concat(us).Concat(ok).ToArray()) &
             Q({"CALL", "K6AA", "BAND", "20M", "MODE", "SSB", "QSO_DATE", "20200102", "TIME_ON", "1300", "STATE", "CA", "CNTY", "Los Angeles", "CQZ", "3", "ITUZ", "6", "GRIDSQUARE", "DM04", "PFX", "K6", "TX_PWR", "5", "OPERATOR", "K1ABC", "APP_NETLOGGER_CLUB", "OMISS", "APP_NETLOGGER_CLUBMEMBERID", "5001"}.Concat(us).Concat(ok).ToArray()) &
             Q({"CALL", "W7XX/M", "BAND", "10M", "MODE", "CW", "QSO_DATE", "20200103", "TIME_ON", "1400", "STATE", "OR", "CNTY", "Multnomah", "CQZ", "3", "ITUZ", "6", "GRIDSQUARE", "CN85", "PFX", "W7", "TEN_TEN", "3003", "TX_PWR", "100", "APP_NETLOGGER_CLUBMEMBERID", "5004", "APP_NETLOGGER_NET", "W7O/CN-001"}.Concat(us).Concat(ok).ToArray()) &
-            Q({"CALL", "KL7AA", "BAND", "10M", "MODE", "PSK31", "QSO_DATE", "20200104", "TIME_ON", "1500", "STATE", "AK", "DXCC", "6", "COUNTRY", "Alaska", "CONT", "NA", "CQZ", "1", "ITUZ", "1", "GRIDSQUARE", "BP51", "PFX", "KL7", "TEN_TEN", "4004", "TX_PWR", "50", "APP_NETLOGGER_CLUB", "OMISS", "APP_NETLOGGER_CLUBMEMBERID", "5003"}.Concat(ok).ToArray()) &
+            Q({"CALL", "KL7AA", "BAND", "10M", "MODE", "PSK31", "QSO_DATE", "20200104", "TIME_ON", "1500", "STATE", "AK", "DXCC", "6", "COUNTRY", "Alaska", "CONT", "NA", "CQZ", "1", "ITUZ", "1", "GRIDSQUARE", "BP51", "PFX", "KL7", "TEN_TEN", "44", "TX_PWR", "50", "APP_NETLOGGER_CLUB", "OMISS", "APP_NETLOGGER_CLUBMEMBERID", "5003"}.Concat(ok).ToArray()) &
             Q({"CALL", "KH6BB", "BAND", "15M", "MODE", "PSK31", "QSO_DATE", "20200105", "TIME_ON", "1600", "STATE", "HI", "DXCC", "110", "COUNTRY", "Hawaii", "CONT", "OC", "CQZ", "31", "ITUZ", "61", "GRIDSQUARE", "BL01", "PFX", "KH6", "IOTA", "OC-019", "TX_PWR", "100"}.Concat(ok).ToArray()) &
             Q({"CALL", "VE3XX", "BAND", "40M", "MODE", "SSB", "QSO_DATE", "20200106", "TIME_ON", "1700", "STATE", "ON", "QTH", "Toronto", "DXCC", "1", "COUNTRY", "Canada", "CONT", "NA", "CQZ", "4", "ITUZ", "4", "GRIDSQUARE", "FN03", "PFX", "VE3", "TX_PWR", "100"}.Concat(ok).ToArray()) &
             Q({"CALL", "VE7YY", "BAND", "20M", "MODE", "PSK31", "QSO_DATE", "20200107", "TIME_ON", "1800", "STATE", "BC", "QTH", "Victoria", "DXCC", "1", "COUNTRY", "Canada", "CONT", "NA", "CQZ", "3", "ITUZ", "2", "GRIDSQUARE", "CN88", "PFX", "VE7", "TX_PWR", "5"}.Concat(ok).ToArray()) &
@@ -153,7 +153,7 @@ Public Class AwardTests
         Check(frm,
               {"Worked All States", "AK | 2020-01-04 | KL7AA | 10M | PSK31", "CA | 2020-01-02 | K6AA | 20M | SSB", "CT | 2020-01-01 | W1AW | 20M | CW", "FL | 2020-01-18 | W4PSK | 20M | PSK31", "HI | 2020-01-05 | KH6BB | 15M | PSK31", "OR | 2020-01-03 | W7XX/M | 10M | CW", "TX | 2020-01-17 | W5ZZ | 6M | SSB", "Summary | Required | Found | Needed | ", " | 50 | 7 | 43 | "},
               {"WAS Triple Play", "AK |  |  | KL7AA", "CA | K6AA |  | ", "CT |  | W1AW | ", "FL |  |  | W4PSK", "HI |  |  | KH6BB", "OR |  | W7XX/M | ", "TX | W5ZZ |  | "},
-              {"Worked All Continents", "Africa | ZS6AA |  | South Africa | 2020-01-10", "Asia | JA1ZZ |  | Japan | 2020-01-09", "Europe | G3XYZ |  | England | 2020-01-08", "North America | W1AW | Hiram | United States | 2020-01-01", "Oceania | KH6BB |  | Hawaii | 2020-01-05", "South America | LU1AA |  | Argentina | 2020-01-11", "Summary | Required | Found | Needed | ", " | 5 | 6 | 0 | "},
+              {"Worked All Continents", "Africa | ZS6AA |  | South Africa | 2020-01-10", "Asia | JA1ZZ |  | Japan | 2020-01-09", "Europe | G3XYZ |  | England | 2020-01-08", "North America | W1AW | Hiram | United States | 2020-01-01", "Oceania | KH6BB |  | Hawaii | 2020-01-05", "South America | LU1AA |  | Argentina | 2020-01-11", "Summary | Required | Found | Needed | ", " | 6 | 6 | 0 | "},
               {"DX Century Club", "#15", "1 | Canada | VE3XX | 40M | SSB | 2020-01-06", "291 | United States | W1AW | 20M | CW | 2020-01-01", " | 100 | 13 | 87 |  | "},
               {"VHF/UHF Century Club", "EM10 | W5ZZ | 6M | SSB | 2020-01-17", "Summary | Required | Found | Needed | ", " | 100 | 1 | 99 | "},
               {"Fred Fish Memorial Award", "EM10 | 2020-01-17 | W5ZZ | 6M | SSB", "Summary | Required | Found | Needed | ", " | 2 | 1 | 1 | "},
@@ -222,19 +222,19 @@ Public Class AwardTests
         StartLog(True)
         Dim ann As String = Anniversary & "-06-15", num As String = (Anniversary - 1963) & "77"
         Check(Open(Function(m) m.Tool1010, Function() AT.Forms.frm1010),
-              {"Bar Awards", "1 | 3003 | W7XX/M |  | OR | 2020-01-03", "2 | 4004 | KL7AA |  | AK | 2020-01-04", "3 | " & num & " | N0ANN |  | United States | " & ann, "Summary | Required | Found | Needed |  | ", " | 100 | 3 | 97 |  | "},
-              {"Continents Award", "North America | 3003 | W7XX/M |  | United States | 2020-01-03", "Summary | Required | Found | Needed |  | ", " | 5 | 1 | 4 |  | "},
+              {"Bar Awards", "1 | 44 | KL7AA |  | AK | 2020-01-04", "2 | 3003 | W7XX/M |  | OR | 2020-01-03", "3 | " & num & " | N0ANN |  | United States | " & ann, "Summary | Required | Found | Needed |  | ", " | 100 | 3 | 97 |  | "},
+              {"Continents Award", "North America | 44 | KL7AA |  | Alaska | 2020-01-04", "Summary | Required | Found | Needed |  | ", " | 5 | 1 | 4 |  | "},
               {"Counties Award", "1 | W7XX/M | 3003 |  | OR, MULTNOMAH | 2020-01-03", "Summary | Required | Found | Needed |  | ", " | 100 | 1 | 99 |  | "},
-              {"Countries Award", "1 | W7XX/M |  | United States | 2020-01-03 | 3003", "2 | KL7AA |  | Alaska | 2020-01-04 | 4004", "Summary | Required | Found | Needed |  | ", " | 25 | 2 | 23 |  | "},
+              {"Countries Award", "1 | KL7AA |  | Alaska | 2020-01-04 | 44", "2 | W7XX/M |  | United States | 2020-01-03 | 3003", "Summary | Required | Found | Needed |  | ", " | 25 | 2 | 23 |  | "},
               {"CW Award", "1 | W7XX/M | 3003 |  | OR | 2020-01-03", "Summary | Required | Found | Needed |  | ", " | 25 | 1 | 24 |  | "},
-              {"Digital Award", "1 | KL7AA | 4004 |  | AK, Alaska | 2020-01-04 | PSK31", "Summary | Required | Found | Needed |  |  | ", " | 25 | 1 | 24 |  |  | "},
+              {"Digital Award", "1 | KL7AA | 44 |  | AK, Alaska | 2020-01-04 | PSK31", "Summary | Required | Found | Needed |  |  | ", " | 25 | 1 | 24 |  |  | "},
               {"Mobile Contact Award", "1 | 3003 | W7XX/M |  | OR | 2020-01-03", "Summary | Required | Found | Needed |  | ", " | 25 | 1 | 24 |  | "},
               {"Mobile WAS Award", "OR | W7XX/M | 3003 | , OR, USA | 2020-01-03", "Summary | Required | Found | Needed | ", " | 50 | 1 | 49 | "},
-              {"WPX (Prefix) Award", "1 | KL7AA | 4004 | Alaska | 2020-01-04 | KL7", "2 | N0ANN | " & num & " | United States | " & ann & " | N0", "3 | W7XX/M | 3003 | United States | 2020-01-03 | W7", "Summary | Required | Found | Needed |  | ", " | 100 | 3 | 97 |  | "},
-              {"VP Contact Award", "1 | 5003 | 4004 | KL7AA |  | AK | 2020-01-04", "2 | 5004 | 3003 | W7XX/M |  | OR | 2020-01-03", "Summary | Required | Found | Needed |  |  | ", " | 100 | 2 | 98 |  |  | "},
-              {"VP Worked All States (WAS) Award", "AK | 5003 | 4004 | KL7AA |  | 2020-01-04", "OR | 5004 | 3003 | W7XX/M |  | 2020-01-03", "Summary | Required | Found | Needed |  | ", " | 50 | 2 | 48 |  | "},
-              {"Worked All States (WAS) Award", "AK | KL7AA | 4004 | , AK, USA | 2020-01-04", "OR | W7XX/M | 3003 | , OR, USA | 2020-01-03", "Summary | Required | Found | Needed | ", " | 50 | 2 | 48 | "},
-              {"Meet the Volunteers", "1 | 4004 | KL7AA |  | AK | 2020-01-04", "Summary | Required | Found | Needed |  | ", " | 1 | 1 | 0 |  | "},
+              {"WPX (Prefix) Award", "1 | KL7AA | 44 | Alaska | 2020-01-04 | KL7", "2 | N0ANN | " & num & " | United States | " & ann & " | N0", "3 | W7XX/M | 3003 | United States | 2020-01-03 | W7", "Summary | Required | Found | Needed |  | ", " | 100 | 3 | 97 |  | "},
+              {"VP Contact Award", "1 | 5003 | 44 | KL7AA |  | AK | 2020-01-04", "2 | 5004 | 3003 | W7XX/M |  | OR | 2020-01-03", "Summary | Required | Found | Needed |  |  | ", " | 100 | 2 | 98 |  |  | "},
+              {"VP Worked All States (WAS) Award", "AK | 5003 | 44 | KL7AA |  | 2020-01-04", "OR | 5004 | 3003 | W7XX/M |  | 2020-01-03", "Summary | Required | Found | Needed |  | ", " | 50 | 2 | 48 |  | "},
+              {"Worked All States (WAS) Award", "AK | KL7AA | 44 | , AK, USA | 2020-01-04", "OR | W7XX/M | 3003 | , OR, USA | 2020-01-03", "Summary | Required | Found | Needed | ", " | 50 | 2 | 48 | "},
+              {"Meet the Volunteers", "1 | 44 | KL7AA |  | AK | 2020-01-04", "Summary | Required | Found | Needed |  | ", " | 1 | 1 | 0 |  | "},
               {"Anniversary QSO Party", "1 | " & num & " | N0ANN |  | United States | " & ann, "Summary | Required | Found | Needed |  | ", " |  | 1 | 0 |  | "})
     End Sub
 

@@ -140,7 +140,7 @@ Public Class DownloadTests
 
     ''' <summary>
     ''' With every support file in place the start checks the served version file: a newer
-    ''' program, newer support files, or neither.
+    ''' program, newer support files, or neither; without the file it can't tell.
     ''' </summary>
     <Fact>
     Public Sub StartUpCheckReportsNewerProgramOrSupportFilesFromTheVersionFile()
@@ -162,6 +162,14 @@ Public Class DownloadTests
         site.WriteVersionFile(current, "1")
         Restart()
         Assert.Equal("You are using the latest version of Award Tracker", SplashText())
+
+        ' A first check, with no version read before, while the site lacks the file: the start goes on.
+        File.Delete(Path.Combine(site.Root, "awdtrk/atversion"))
+        File.Delete(Path.Combine(Path.GetTempPath(), "atversion.txt"))
+        Array.Clear(Award_Tracker.modMain.atLatest, 0, Award_Tracker.modMain.atLatest.Length)
+        Restart()
+        Assert.Equal("Unable to determine if update is available." & vbNewLine, SplashText())
+        Assert.True(Ui.RunGet(Function() MyProject.Forms.frmMain.Visible))
     End Sub
 
     ''' <summary>Help › Debug › Upload Debug Log posts debug.log with the call and e-mail added.</summary>

@@ -64,12 +64,12 @@ Public Class ExportTests
         Assert.Equal("""WPX #"",""Call Sign"",""Band"",""Mode"",""State,Country"",""Date"",""PFX""", shown(0))
         Assert.Equal("""80"",""K9AB"",""20M"",""CW"","""",""2020-01-01"",""K9""", shown(80))
 
-        File.WriteAllText(Path.Combine(Ui.DataPath, "adif-fields.txt"), "ADDRESS|String||40" & vbCrLf & "CALL|String||12" & vbCrLf)
+        File.WriteAllText(Path.Combine(Ui.DataPath, "adif-fields.txt"), "CALL|String||13" & vbCrLf & "BAND|Enumeration||6" & vbCrLf)
         Ui.Run(Sub() Award_Tracker.modADIF.adifLoadFields())
         Dim fixedWidth As String() = Export(Function() Forms.frmMain.FixedWidthDisplayedFieldsToolStripMenuItem, "wpx.txt")
         Assert.Equal(80, fixedWidth.Length)
-        Assert.All(fixedWidth, Sub(line) Assert.Equal(7 * 12, line.Length))
-        Assert.Equal("80          K9AB        20M         CW                      2020-01-01  K9          ", fixedWidth(79))
+        Assert.All(fixedWidth, Sub(line) Assert.Equal(7 * 13, line.Length))
+        Assert.Equal("80           K9AB         20M          CW                        2020-01-01   K9           ", fixedWidth(79))
 
         ' WAS - Summary leaves cells of its spacer and summary rows empty.
         Ui.Run(Sub()
