@@ -15,6 +15,11 @@ Public Class AdifSyncTests
         Return Ui.WriteFile("log.adi", "Test log <ADIF_VER:5>3.1.0" & vbCrLf & "<EOH>" & vbCrLf & String.Join(vbCrLf, records) & vbCrLf)
     End Function
 
+    ''' <summary>The records, their fields parted by spaces, as LF-ended lines of one field each.</summary>
+    Private Function OneFieldALine(ParamArray records As String()) As String
+        Return String.Concat(records.Select(Function(r) r.Replace(" <", vbLf & "<") & vbLf))
+    End Function
+
     ''' <summary>Opens the log through File > Open after writing countries.txt into the data folder.</summary>
     Private Sub OpenLog(file As String)
         Ui.WriteCountries()
@@ -89,8 +94,8 @@ Public Class AdifSyncTests
     <InlineData("NetLogger", "lastNetLogger")>
     <InlineData("Logger32", "lastLogger32")>
     Public Sub LfEndedLogLoadsEveryRecord(program As String, setting As String)
-        Dim records As String = String.Concat(Enumerable.Range(1, 5).Select(Function(i) "<CALL:4>K" & i & "AB" & vbLf & "<QSO_DATE:8>2023011" & i & vbLf & "<BAND:3>20M" & vbLf & "<APP_LOGGER32_QSO_NUMBER:1>" & i & vbLf & "<EOR>" & vbLf))
-        Ui.StartWithLog(program, setting, Ui.WriteFile("log.adi", "Test log" & vbLf & "<EOH>" & vbLf & records))
+        Dim records As String() = Enumerable.Range(1, 5).Select(Function(i) "<CALL:4>K" & i & "AB <QSO_DATE:8>2023011" & i & " <BAND:3>20M <APP_LOGGER32_QSO_NUMBER:1>" & i & " <EOR>").ToArray()
+        Ui.StartWithLog(program, setting, Ui.WriteFile("log.adi", "Test log" & vbLf & "<EOH>" & vbLf & OneFieldALine(records)))
         Assert.Equal(5, Count())
     End Sub
 
@@ -119,8 +124,8 @@ Public Class AdifSyncTests
                                      Malformed,
                                      "<CALL:4>G4XY <QSO_DATE:8>20230116 <BAND:3>40M <APP_LOGGER32_QSO_NUMBER:1>2 <EOR>")
         File.WriteAllText(Path.Combine(folder, "ADIF audit trail.txt"),
-                          ("<CALL:5>JA1AA <QSO_DATE:8>20230117 <TIME_ON:4>0915 <BAND:3>15M <APP_LOGGER32_QSO_NUMBER:1>3 <EOR> " &
-                          "<CALL:4>G4XY <APP_LOGGER32_QSO_NUMBER:1>2 <APP_QSO_DELETED:1>Y <EOR> ").Replace(" <", vbLf & "<").Replace("> ", ">" & vbLf))
+                          OneFieldALine("<CALL:5>JA1AA <QSO_DATE:8>20230117 <TIME_ON:4>0915 <BAND:3>15M <APP_LOGGER32_QSO_NUMBER:1>3 <EOR>",
+                                        "<CALL:4>G4XY <APP_LOGGER32_QSO_NUMBER:1>2 <APP_QSO_DELETED:1>Y <EOR>"))
         Ui.StartWithLog("Logger32", "lastLogger32", log, "Logger32 Path", folder, "Logger32 Enable ADIF audit trail", "Y")
         Assert.Equal(2, Count())
         Assert.Equal("1|20230115|083200|084005|20M|OMISS|N040 12.000", Row("K1ABC", "COL_PRIMARY_KEY,COL_QSO_DATE,COL_TIME_ON,COL_TIME_OFF,COL_BAND,COL_USER_DEFINED_0,COL_LAT"))
