@@ -277,7 +277,7 @@ Partial Public Class frmLoadDatabase
                         If IsDBNull(sqlReader("COL_TIME_ON")) = True Then
                             newSql = newSql + "0,"
                         Else
-                            newSql = newSql & (convertADIFTime(sqlReader("COL_TIME_ON")) & ",")
+                            newSql = newSql & ("'" & convertToAdifTime(sqlReader("COL_TIME_ON")) & "',")
                         End If
                     Else
                         newSql = newSql & ("'" & convertToAdifTime(sqlReader("COL_TIME_OFF")) & "',")
@@ -309,8 +309,8 @@ Partial Public Class frmLoadDatabase
 
                     ' The date columns are built from the same TIME_ON and TIME_OFF timestamps as
                     ' the time columns above.
-                    newSql = newSql & ("," & convertToAdifDate(sqlReader("COL_TIME_ON")))
-                    newSql = newSql & ("," & convertToAdifDate(sqlReader("COL_TIME_OFF")))
+                    newSql = newSql & ("," & convertToAdifDate(sqlReader("COL_TIME_ON").ToString))
+                    newSql = newSql & ("," & convertToAdifDate(sqlReader("COL_TIME_OFF").ToString))
 
                     ' COL_SUBMODE is filled from the source mode field, not from a submode column.
                     newSql = newSql & (",'" & adifConvertSubmodeToMode(sqlReader("COL_MODE").ToString()) & "'") &

@@ -169,7 +169,7 @@ Public Class DatabaseSyncTests
             "INSERT INTO table_hrd_contacts_v01 (COL_PRIMARY_KEY, COL_CALL, COL_TIME_ON, COL_TIME_OFF, COL_BAND, COL_MODE, COL_COUNTRY, COL_FREQ) VALUES (1, 'K1ABC', '2021-03-07 14:32:00', '2021-03-07 14:40:00', '20m', 'SSB', 'United States', 14250000)")
         Dim portable As String = NewDb("hrd-portable.db", hrd,
             "INSERT INTO table_hrd_contacts_v01 (COL_PRIMARY_KEY, COL_CALL, COL_TIME_ON, COL_TIME_OFF, COL_BAND, COL_MODE, COL_COUNTRY, COL_FREQ, COL_CQZ, COL_QSLSDATE, COL_QSL_SENT) VALUES (1, 'DL1XYZ', '2020-12-31 23:59:00', '2021-01-01 00:05:00', '40m', 'CW', 'Germany', 7010000, 14, '2021-01-10 00:00:00', 'Y')",
-            "INSERT INTO table_hrd_contacts_v01 (COL_PRIMARY_KEY, COL_CALL, COL_TIME_ON, COL_TIME_OFF, COL_BAND, COL_MODE) VALUES (2, 'JA1AAA', '2019-01-02 09:05:00', '2019-01-02 09:05:00', '15m', 'FT8')")
+            "INSERT INTO table_hrd_contacts_v01 (COL_PRIMARY_KEY, COL_CALL, COL_TIME_ON, COL_BAND, COL_MODE) VALUES (2, 'JA1AAA', '2019-01-02 09:05:00', '15m', 'FT8')")
         Dim driver As String = Directory.GetDirectories("/usr/lib", "*-linux-gnu").Select(Function(d) Path.Combine(d, "odbc", "libsqlite3odbc.so")).First(AddressOf File.Exists)
         ' unixODBC reads the user's data sources from $ODBCINI (else the passwd home's .odbc.ini).
         Environment.SetEnvironmentVariable("ODBCINI", Path.Combine(Folder, "odbc.ini"))
@@ -194,6 +194,9 @@ Public Class DatabaseSyncTests
         Assert.Equal({"Home", "Portable"}, listed)
         Loaded("DL1XYZ|20201231|235900|40m|CW|Germany", "JA1AAA|20190102|090500|15m|FT8|")
         Assert.Equal("Portable", Ui.Setting("lastHamRadioDeluxe"))
+        ' A contact with no end time takes its start time there.
+        Assert.Equal({"090500"}, Ui.Contacts("COL_TIME_OFF", "JA1AAA"))
+        Assert.Empty(Ui.Messages)
     End Sub
 
     ' ---- helpers ----
