@@ -36,9 +36,13 @@ Public Class dialogSearchSave
                 queryReader = queryCmd.ExecuteReader()
                 ' If no row matches, Read returns False and reading "url" throws. The error is
                 ' logged and the address box stays empty.
-                queryReader.Read()
+                Try
+                    queryReader.Read()
 
-                textURL.Text = queryReader("url").ToString
+                    textURL.Text = queryReader("url").ToString
+                Finally
+                    queryReader.Close()
+                End Try
 
                 queryCmd.Dispose()
             Catch ex As Exception
@@ -103,7 +107,7 @@ Public Class dialogSearchSave
 
             Dim queryInsert As OleDbCommand
             queryInsert = New OleDbCommand(sqlQuery, usedConn)
-            queryInsert.Parameters.AddWithValue("@title", textName.Text)
+            queryInsert.Parameters.AddWithValue("@title", textName.Text.Trim)
             queryInsert.Parameters.AddWithValue("@query", If(thisQuery, ""))
             queryInsert.Parameters.AddWithValue("@url", textURL.Text)
             queryInsert.ExecuteNonQuery()
