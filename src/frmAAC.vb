@@ -361,7 +361,7 @@ Public Class frmAAC
                 If txtRecords.Text <> Nothing Then
                     ' Val gives 0 for text that is not a number, and a value of 0 turns the limit
                     ' off.
-                    If Val(txtRecords.Text) > 0 And DataGridView1.Rows.Count > Val(txtRecords.Text) Then Exit Do
+                    If Val(txtRecords.Text) > 0 And lNumAdded >= Val(txtRecords.Text) Then Exit Do
                 End If
                 lRecordCtr += 1
                 ' Progress is the share of records read so far, for example 250 of 1000 gives 25.
@@ -875,7 +875,7 @@ Public Class frmAAC
                        True)
         End If
 
-        Dim tr As StreamReader
+        Dim tr As StreamReader = Nothing
         Try
             ' A line with fewer than three fields throws here; the Catch logs it and the lines
             ' after it are not added.
@@ -905,6 +905,8 @@ Public Class frmAAC
         Catch ex As Exception
             writeDebug("modMain : addAACCountries : Error -> " & ex.Message,
                        True)
+        Finally
+            If tr IsNot Nothing Then tr.Close()
         End Try
 
     End Sub
