@@ -2613,7 +2613,7 @@ Partial Class frmConfigure
         Me.txtLogger32Path.Name = "txtLogger32Path"
         Me.txtLogger32Path.Size = New System.Drawing.Size(275, 20)
         Me.txtLogger32Path.TabIndex = 16
-        Me.txtLogger32Path.Text = ChrW(&H202A) & "C:\Logger32"
+        Me.txtLogger32Path.Text = "C:\Logger32"
         '
         'GroupBox15
         '
