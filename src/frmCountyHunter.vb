@@ -217,6 +217,7 @@ Public Class frmCountyHunter
         Dim iPercent As Long = 0
         Dim iCount As Long = 0
         Dim theState_St As String = Nothing
+        Dim iFilled As Long = 0
         Dim objReader As OdbcDataReader
         Dim addRecord As Boolean = False
         ' Build the SQL
@@ -249,6 +250,7 @@ Public Class frmCountyHunter
                         ' under Option Compare Text, so addCounties must write column 0 in that
                         ' same form.
                         If DataGridView1(0, i).Value.ToString.Trim = theState_St Then
+                            If String.IsNullOrEmpty(Convert.ToString(DataGridView1(1, i).Value)) Then iFilled += 1
                             DataGridView1(1, i).Value = objReader("COL_CALL").ToString.Trim
                             DataGridView1(2, i).Value = convertADIFDate(objReader("COL_QSO_DATE").ToString)
                             DataGridView1(3, i).Value = objReader("COL_BAND").ToString.Trim
@@ -261,10 +263,10 @@ Public Class frmCountyHunter
                 End If
                 'Bail out if we have displayed the number of records that we wanted to see
                 If txtRecords.Text <> Nothing Then
-                    ' Here Rows.Count already holds every county row from addCounties, so the
-                    ' limit is compared with the number of counties listed, not with the number
-                    ' filled in.
-                    If Val(txtRecords.Text) > 0 And DataGridView1.Rows.Count > Val(txtRecords.Text) Then
+                    ' Rows.Count already holds every county row from addCounties, so the limit
+                    ' is compared with the number of counties filled in, not with the number
+                    ' listed.
+                    If Val(txtRecords.Text) > 0 And iFilled >= Val(txtRecords.Text) Then
                         Exit Do
                     End If
                 End If
