@@ -36,6 +36,7 @@ Public Class frmDatabase
             Next
         Catch ex As Exception
             writeDebug("frmDatabase : frmDatabase_Load : Error -> " & ex.Message, True)
+            MessageBox.Show("Error reading the Ham Radio Deluxe database list -> " & ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
