@@ -715,8 +715,8 @@ Public Class frmEPC
         Dim cmdContact As New Odbc.OdbcCommand(strSQL, odbcConn)
         Dim drContact As Odbc.OdbcDataReader = cmdContact.ExecuteReader()
 
-        ' Any exception ends the whole pass. Rows filled so far stay, and the error goes only to
-        ' the debug log.
+        ' Any exception ends the whole pass. Rows filled so far stay, and the error goes to the
+        ' debug log and is shown to the user.
         Try
 
             ' Read Records one at a time - We have to read all records
@@ -755,6 +755,7 @@ Public Class frmEPC
 
         Catch ex As Exception
             writeDebug("frmEPC : processEpcEspana : Error -> " & ex.Message, True)
+            MessageBox.Show(ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Finally
             drContact.Close()
@@ -828,6 +829,7 @@ Public Class frmEPC
 
         Catch ex As Exception
             writeDebug("frmEPC : processEpcEspana : Error -> " & ex.Message, True)
+            MessageBox.Show(ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Finally
             drContact.Close()
