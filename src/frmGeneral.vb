@@ -60,58 +60,65 @@ Public Class frmGeneral
         ' Option Compare Text makes these Case matches ignore letter case. The labels must
         ' otherwise match the item text added in Populate_Awards and the cases in configureGrid.
         Dim sSelected As Object = cmbAwards.Items(cmbAwards.SelectedIndex)
-        Select Case sSelected
-            Case "WAS - Summary"
-                Call processWASSummary()
-            Case "Counties (US)"
-                DataGridView1.Rows.Clear()
-                Call processCounties()
-            Case "ITU Zone"
-                DataGridView1.Rows.Clear()
-                Call processITUZone()
-            Case "WPX"
-                DataGridView1.Rows.Clear()
-                Call processWPX()
-            Case "Grid"
-                DataGridView1.Rows.Clear()
-                Call processGrid()
-            Case "Unique Calls - Card Sent"
-                DataGridView1.Rows.Clear()
-                Call processUniqueCalls(True)
-            Case "Unique Calls - Card Not Sent"
-                DataGridView1.Rows.Clear()
-                Call processUniqueCalls(False)
-            Case "User Defined 0"
-                DataGridView1.Rows.Clear()
-                Call processGeneric("COL_USER_DEFINED_0")
-            Case "User Defined 1"
-                DataGridView1.Rows.Clear()
-                Call processGeneric("COL_USER_DEFINED_1")
-            Case "User Defined 2"
-                DataGridView1.Rows.Clear()
-                Call processGeneric("COL_USER_DEFINED_2")
-            Case "User Defined 3"
-                DataGridView1.Rows.Clear()
-                Call processGeneric("COL_USER_DEFINED_3")
-            Case "User Defined 4"
-                DataGridView1.Rows.Clear()
-                Call processGeneric("COL_USER_DEFINED_4")
-            Case "User Defined 5"
-                DataGridView1.Rows.Clear()
-                Call processGeneric("COL_USER_DEFINED_5")
-            Case "User Defined 6"
-                DataGridView1.Rows.Clear()
-                Call processGeneric("COL_USER_DEFINED_6")
-            Case "User Defined 7"
-                DataGridView1.Rows.Clear()
-                Call processGeneric("COL_USER_DEFINED_7")
-            Case "User Defined 8"
-                DataGridView1.Rows.Clear()
-                Call processGeneric("COL_USER_DEFINED_8")
-            Case "User Defined 9"
-                DataGridView1.Rows.Clear()
-                Call processGeneric("COL_USER_DEFINED_9")
-        End Select
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            Select Case sSelected
+                Case "WAS - Summary"
+                    Call processWASSummary()
+                Case "Counties (US)"
+                    DataGridView1.Rows.Clear()
+                    Call processCounties()
+                Case "ITU Zone"
+                    DataGridView1.Rows.Clear()
+                    Call processITUZone()
+                Case "WPX"
+                    DataGridView1.Rows.Clear()
+                    Call processWPX()
+                Case "Grid"
+                    DataGridView1.Rows.Clear()
+                    Call processGrid()
+                Case "Unique Calls - Card Sent"
+                    DataGridView1.Rows.Clear()
+                    Call processUniqueCalls(True)
+                Case "Unique Calls - Card Not Sent"
+                    DataGridView1.Rows.Clear()
+                    Call processUniqueCalls(False)
+                Case "User Defined 0"
+                    DataGridView1.Rows.Clear()
+                    Call processGeneric("COL_USER_DEFINED_0")
+                Case "User Defined 1"
+                    DataGridView1.Rows.Clear()
+                    Call processGeneric("COL_USER_DEFINED_1")
+                Case "User Defined 2"
+                    DataGridView1.Rows.Clear()
+                    Call processGeneric("COL_USER_DEFINED_2")
+                Case "User Defined 3"
+                    DataGridView1.Rows.Clear()
+                    Call processGeneric("COL_USER_DEFINED_3")
+                Case "User Defined 4"
+                    DataGridView1.Rows.Clear()
+                    Call processGeneric("COL_USER_DEFINED_4")
+                Case "User Defined 5"
+                    DataGridView1.Rows.Clear()
+                    Call processGeneric("COL_USER_DEFINED_5")
+                Case "User Defined 6"
+                    DataGridView1.Rows.Clear()
+                    Call processGeneric("COL_USER_DEFINED_6")
+                Case "User Defined 7"
+                    DataGridView1.Rows.Clear()
+                    Call processGeneric("COL_USER_DEFINED_7")
+                Case "User Defined 8"
+                    DataGridView1.Rows.Clear()
+                    Call processGeneric("COL_USER_DEFINED_8")
+                Case "User Defined 9"
+                    DataGridView1.Rows.Clear()
+                    Call processGeneric("COL_USER_DEFINED_9")
+            End Select
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
     End Sub
 
     Private Sub cmbAwards_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbAwards.SelectedIndexChanged
@@ -720,9 +727,9 @@ Public Class frmGeneral
                 frmMain.statusRecords.Text = "Displaying " & rowCount.ToString.PadLeft(5) & " Records"
                 Application.DoEvents()
                 If txtRecords.Text <> vbNullString Then
-                    ' Rows.Count here includes the fixed state and summary rows, not only filled
-                    ' cells.
-                    If Val(txtRecords.Text) > 0 And DataGridView1.Rows.Count > Val(txtRecords.Text) Then Exit While
+                    ' rowCount counts filled cells, so the fixed state and summary rows do not
+                    ' count toward the limit.
+                    If Val(txtRecords.Text) > 0 And rowCount >= Val(txtRecords.Text) Then Exit While
                 End If
 
                 recordCount += 1
