@@ -48,29 +48,29 @@ Partial Public Class frmLoadDatabase
 
         writeDebug("frmLoadDatabase : syncXMLog : Loaded Database file -> OK", True)
 
-        writeDebug("frmLoadDatabase : syncXMLog -> Counting number of records to import", True)
-        Dim tempCount As Integer = CInt(countTempRecords("MLog"))
-
-        'Setup Progress barr
-        ProgressBar1.Minimum = 0
-        ProgressBar1.Maximum = tempCount
-
-        'Setup status bar progress
-        frmMain.statusPBar.Minimum = 0
-        frmMain.statusPBar.Maximum = tempCount
-
-        writeDebug("frmLoadDatabase : syncXMLog : Number of Records -> " & tempCount.ToString, True)
-
-        'Empty the contents of the Contacts table
-        emptyTempDatabase()
-
-        writeDebug("frmLoadDatabase : syncXMLog : Executing query -> SELECT * FROM MLog", True)
-
-        'Query MLog table
-        Dim mlCmd As OdbcCommand = New OdbcCommand("SELECT * FROM MLog", tempConn)
-        Dim mlReader As OdbcDataReader = mlCmd.ExecuteReader
-
         Try
+            writeDebug("frmLoadDatabase : syncXMLog -> Counting number of records to import", True)
+            Dim tempCount As Integer = CInt(countTempRecords("MLog"))
+
+            'Setup Progress barr
+            ProgressBar1.Minimum = 0
+            ProgressBar1.Maximum = tempCount
+
+            'Setup status bar progress
+            frmMain.statusPBar.Minimum = 0
+            frmMain.statusPBar.Maximum = tempCount
+
+            writeDebug("frmLoadDatabase : syncXMLog : Number of Records -> " & tempCount.ToString, True)
+
+            'Empty the contents of the Contacts table
+            emptyTempDatabase()
+
+            writeDebug("frmLoadDatabase : syncXMLog : Executing query -> SELECT * FROM MLog", True)
+
+            'Query MLog table
+            Dim mlCmd As OdbcCommand = New OdbcCommand("SELECT * FROM MLog", tempConn)
+            Dim mlReader As OdbcDataReader = mlCmd.ExecuteReader
+
             While mlReader.Read = True
                 'Increment the record counter
                 recCounter += 1
@@ -118,13 +118,13 @@ Partial Public Class frmLoadDatabase
                     sqlParams.Add(convertToAdifDate(convertADIFDate(mlReader.Item("eQSLRcvd").ToString) & " 00:00"))
                     sqlBuilder = sqlBuilder & "?"   'Frequency
                     sqlParams.Add(mlReader.Item("Frequency"))
-                    If mlReader.Item("QSLRcvd") > 0 Then
+                    If Val(mlReader.Item("QSLRcvd").ToString) > 0 Then
                         sqlBuilder = sqlBuilder & ",'Y'"
                     Else
                         sqlBuilder = sqlBuilder & ",'N'"
                     End If
 
-                    If mlReader.Item("QSLSent") > 0 Then
+                    If Val(mlReader.Item("QSLSent").ToString) > 0 Then
                         sqlBuilder = sqlBuilder & ",'Y'"
                     Else
                         sqlBuilder = sqlBuilder & ",'N'"
@@ -198,6 +198,10 @@ Partial Public Class frmLoadDatabase
         'Validate the file before we attempt to open it
         If Not File.Exists(dataFile) Then
             writeDebug("frmLoadDatabase : syncQSOManager : Check if database file exists -> NO", True)
+            MessageBox.Show("Unable to open QSO Manager data file -> " & dataFile, "Award Tracker - Error")
+
+            'Close Form
+            Me.Close()
 
         Else
             writeDebug("frmLoadDatabase : syncQSOManager : Check if database file exists -> YES", True)
@@ -238,6 +242,10 @@ Partial Public Class frmLoadDatabase
                 writeDebug("frmLoadDatabase : syncQSOManager : Error deleting records -> " & ex.Message, True)
 
                 MessageBox.Show(ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                tempConn.Close()
+
+                'Close Form
+                Me.Close()
                 Exit Sub
             End Try
             'Query t_QSO table
