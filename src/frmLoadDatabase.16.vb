@@ -21,16 +21,21 @@ Partial Public Class frmLoadDatabase
         Dim recordNumber As Integer = 0
         lblLogMessage.Text = $"Loading Swisslog Database"
         lblLogMessage.Refresh()
-        ' The contacts table is emptied here, before the source file is opened, so a file that
-        ' then fails to open leaves the table empty.
-        emptyTempDatabase()
-
         'Open the MDB file
         writeDebug($"frmLoadDatabase : syncSwisslog : Load Database file -> {dataFile}", True)
         ' The file path is concatenated into DBQ. The driver name must match the one registered
         ' with ODBC on the machine.
         tempConn = New OdbcConnection("Driver={Microsoft Access Driver (*.mdb)};DBQ=" & dataFile & ";")
-        tempConn.Open()
+        Try
+            tempConn.Open()
+        Catch ex As Exception
+            writeDebug($"frmLoadDatabase : syncSwisslog : Error opening database -> {ex.Message}", True)
+            MessageBox.Show(ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            tempConn.Dispose()
+            Exit Sub
+        End Try
+        ' The contacts table is emptied here, after the source file has opened.
+        emptyTempDatabase()
 
         'Setup to count the number of records 
         writeDebug($"frmLoadDatabase : syncSwisslog : Execute countTempRecords", True)
@@ -65,7 +70,15 @@ Partial Public Class frmLoadDatabase
         sql1 = Nothing
         Dim tempCmd As OdbcCommand = New OdbcCommand(strSql, tempConn)
         writeDebug($"frmLoadDatabase : syncSwisslog : strSql -> {strSql}", True)
-        tempReader = tempCmd.ExecuteReader()
+        Try
+            tempReader = tempCmd.ExecuteReader()
+        Catch ex As Exception
+            writeDebug($"frmLoadDatabase : syncSwisslog : Error -> {ex.Message}", True)
+            MessageBox.Show(ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            tempCmd.Dispose()
+            tempConn.Close()
+            Exit Sub
+        End Try
         Try
             While tempReader.Read
                 Dim thisBand As String = getSwisslogBand(tempReader("L_BANDID").ToString)

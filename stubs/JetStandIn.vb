@@ -154,6 +154,8 @@ Namespace JetStandIn
     End Module
 
     Public Class Connection
+        Implements IDisposable
+
         Public Property ConnectionString As String
         Friend Inner As DbConnection
         Friend IsSQLite As Boolean
@@ -183,6 +185,10 @@ Namespace JetStandIn
                 Inner.Dispose()
                 Inner = Nothing
             End If
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Close()
         End Sub
 
         ''' <summary>The "Tables" collection: one row a table, restricted by name (restrictions(2)).</summary>
