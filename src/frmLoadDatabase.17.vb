@@ -21,7 +21,7 @@ Partial Public Class frmLoadDatabase
             ' ODBC binds ? placeholders by position, so the parameter name is not used for
             ' matching.
             cmd.Parameters.AddWithValue("qthID", qthID)
-            Dim dr As OdbcDataReader = cmd.ExecuteReader()
+            Using dr As OdbcDataReader = cmd.ExecuteReader()
 
             ' If no row matches, the field reads below throw, the error is shown, and Nothing is
             ' returned.
@@ -30,6 +30,7 @@ Partial Public Class frmLoadDatabase
             thisMyQTH = "'" & fixString(dr("MY_OPERATOR").ToString()) & "','" & fixString(dr("MY_LATITUDE").ToString()) & "','" & fixString(dr("MY_LONGITUDE").ToString()) & "','" & fixString(dr("MY_QTHLOCATOR").ToString()) & "'"
 
             dr.Close()
+            End Using
         Catch ex As Exception
             writeDebug("frmLoadDatabase : getSwisslogMyQTHSqlValues : Error -> " & ex.Message, True)
             MessageBox.Show(ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -68,7 +69,7 @@ Partial Public Class frmLoadDatabase
             writeDebug("frmLoadDatabase : getSwisslogPQTHSqlValues : strSql -> " & strSql, True)
             Dim cmd As OdbcCommand = New OdbcCommand(strSql, tempConn)
             cmd.Parameters.AddWithValue("qthID", qthID)
-            Dim dr As OdbcDataReader = cmd.ExecuteReader()
+            Using dr As OdbcDataReader = cmd.ExecuteReader()
 
             dr.Read()
 
@@ -82,6 +83,7 @@ Partial Public Class frmLoadDatabase
             thisPQTH &= ",'" & fixString(thisDXCC) & "','" & fixString(getCountry(thisDXCC)) & "'"
 
             dr.Close()
+            End Using
         Catch ex As Exception
             writeDebug("frmLoadDatabase : getSwisslogPQTHSqlValues : Error -> " & ex.Message, True)
             MessageBox.Show(ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -253,6 +253,8 @@ Namespace JetStandIn
     End Class
 
     Public Class Reader
+        Implements IDisposable
+
         Protected ReadOnly cmd As DbCommand
         Protected ReadOnly r As DbDataReader
 
@@ -286,6 +288,10 @@ Namespace JetStandIn
         Public Sub Close()
             r.Close()
             cmd.Dispose()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Close()
         End Sub
     End Class
 End Namespace
