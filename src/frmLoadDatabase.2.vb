@@ -35,7 +35,13 @@ Partial Public Class frmLoadDatabase
         tempConn.Open()
 
         writeDebug("frmLoadDatabase : syncACLog4 : Execute countTempRecords", True)
-        Dim tempRecordCount As Integer = countTempRecords("tblContacts")
+        Dim tempRecordCount As Integer
+        Try
+            tempRecordCount = countTempRecords("tblContacts")
+        Catch
+            tempConn.Close()
+            Throw
+        End Try
 
         ProgressBar1.Minimum = 0
         ProgressBar1.Maximum = tempRecordCount
@@ -51,6 +57,7 @@ Partial Public Class frmLoadDatabase
         Catch ex As Exception
             writeDebug("frmLoadDatabase : syncACLog4 : Error deleting records -> " & ex.Message, True)
             MessageBox.Show(ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            tempConn.Close()
             Close()
             Exit Sub
         End Try
@@ -58,7 +65,12 @@ Partial Public Class frmLoadDatabase
         tempSQLString = "SELECT * FROM tblContacts"
         SQLString = Nothing
         tempCommand = New OdbcCommand(tempSQLString, tempConn)
-        tempReader = tempCommand.ExecuteReader()
+        Try
+            tempReader = tempCommand.ExecuteReader()
+        Catch
+            tempConn.Close()
+            Throw
+        End Try
 
         Try
             While tempReader.Read
@@ -76,6 +88,7 @@ Partial Public Class frmLoadDatabase
                     notes = tempReader("fldComments").ToString
                     If tempReader("fldComments").ToString.Contains("-") Then
                         Dim sa() As String = tempReader("fldComments").ToString.Split("-")
+                        notes = Nothing
                         For Each s As String In sa
                             notes = notes & s & vbNewLine
                         Next
