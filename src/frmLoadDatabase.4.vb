@@ -53,6 +53,8 @@ Partial Public Class frmLoadDatabase
 			Catch ex As Exception
 				writeDebug("frmLoadDatabase : syncMicroLog : Error deleting records -> " & ex.Message, True)
 				MessageBox.Show(ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+				rdrMySql.Close()
+				tempConn.Close()
 				Exit Sub
 			End Try
 
@@ -88,7 +90,7 @@ Partial Public Class frmLoadDatabase
 					insertValues.Add(rdrSql.Item("ArrlSectCodeXmtrLoc").ToString.Trim) ' ARRL Section
 					strInsert = strInsert & "COUNTRY" & "',?,0" ' Country ' ITU Zone
 					insertValues.Add(fixContinent(rdrSql.Item("ContinentXmtrLoc").ToString.Trim)) ' Continent
-					strInsert = strInsert & "," & checkNumber(CStr(rdrSql.Item("CqWazZoneXmtrLoc"))) & ",?" ' CQ Zone
+					strInsert = strInsert & "," & checkNumber(rdrSql.Item("CqWazZoneXmtrLoc").ToString) & ",?" ' CQ Zone
 					insertValues.Add(rdrSql.Item("GridXmtrLoc").ToString.Trim) ' Gridsquare
 					'create the latitude string
 					tempMyLatitude = rdrSql.Item("LatitudeXmtrLoc").ToString.Trim
@@ -101,7 +103,7 @@ Partial Public Class frmLoadDatabase
 					ElseIf tempMyLatitude.ToLower.EndsWith("n") = True Then
 						tempMyLatitude = tempMyLatitude.Substring(0, tempMyLatitude.Length - 1).Trim
 					End If
-					strInsert = strInsert & "," & Val(tempMyLatitude).ToString ' latitude
+					strInsert = strInsert & "," & Val(tempMyLatitude).ToString(Globalization.CultureInfo.InvariantCulture) ' latitude
 
 					'create the longitude string
 					tempMyLongitude = rdrSql.Item("LongitudeXmtrLoc").ToString.Trim
@@ -114,7 +116,7 @@ Partial Public Class frmLoadDatabase
 					Else
 						tempMyLongitude = CStr(Val(tempMyLongitude))
 					End If
-					strInsert = strInsert & "," & Val(tempMyLongitude).ToString ' longitude
+					strInsert = strInsert & "," & Val(tempMyLongitude).ToString(Globalization.CultureInfo.InvariantCulture) ' longitude
 
 					strInsert = strInsert & ",?"
 					insertValues.Add(rdrSql.Item("IotaCodeXmtrLoc").ToString.Trim)
