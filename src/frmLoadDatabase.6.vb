@@ -36,6 +36,7 @@ Partial Public Class frmLoadDatabase
         ' Everything until Finally runs inside one Try, so any failure outside a single insert
         ' ends the whole import.
         Dim sqliteDBConnection As New SQLiteConnection
+        Dim reader As SQLiteDataReader = Nothing
         Try
             'Open the database file
             writeDebug("LoadDatabase: syncPSKExpress - Connecting to SQLite database", True)
@@ -50,9 +51,10 @@ Partial Public Class frmLoadDatabase
             ' and the admin tool's query table. If there is no such table, reading tbl_name throws
             ' and the outer Catch reports it.
             sqliteCmd.CommandText = "SELECT * FROM sqlite_master WHERE type = 'table' AND tbl_name <> 'sqlite_sequence' AND tbl_name <> 'SQLITEADMIN_QUERIES';"
-            Dim reader As SQLiteDataReader = sqliteCmd.ExecuteReader()
+            reader = sqliteCmd.ExecuteReader()
             reader.Read()
             Dim tableName As String = reader("tbl_name").ToString
+            reader.Close()
             sqliteCmd.Dispose()
             writeDebug("LoadDatabase: syncPSKExpress - Table name is " & tableName, True)
 
@@ -65,6 +67,7 @@ Partial Public Class frmLoadDatabase
             reader = sqliteCmd.ExecuteReader
             reader.Read()
             recCnt = reader("recCnt")
+            reader.Close()
             sqliteCmd.Dispose()
             writeDebug("LoadDatabase: syncPSKExpress - Number of records is " & recCnt.ToString, True)
 
@@ -179,12 +182,14 @@ Partial Public Class frmLoadDatabase
                 ' DoEvents lets the bars and labels repaint during the long loop.
                 Application.DoEvents()
             End While
+            reader.Close()
             sqliteCmd.Dispose()
         Catch ex As Exception
             writeDebug("LoadDatabase: syncPSKExpress - " & ex.Message & " '" & sqlStr & "'", True)
             MessageBox.Show("Record Number: " & cntr.ToString & vbNewLine & ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' The connection is closed even when the import fails part way.
+            If reader IsNot Nothing Then reader.Close()
             sqliteDBConnection.Close()
         End Try
 
