@@ -30,6 +30,7 @@ Partial Public Class frmLoadDatabase
         emptyTempDatabase()
 
         Dim Condb As New SQLiteConnection()
+        Dim sdr As SQLiteDataReader = Nothing
 
         Try
 
@@ -43,10 +44,11 @@ Partial Public Class frmLoadDatabase
             Dim cmdb As SQLiteCommand = Condb.CreateCommand
             cmdb.CommandText = "SELECT COUNT(*) AS recCnt FROM Log"
 
-            Dim sdr As SQLiteDataReader = cmdb.ExecuteReader()
+            sdr = cmdb.ExecuteReader()
 
             sdr.Read()
             max = sdr.Item("recCnt")
+            sdr.Close()
 
             cmdb.Dispose()
 
@@ -82,8 +84,8 @@ Partial Public Class frmLoadDatabase
                 sql = sql & numbersOnly(sdr.Item("Age"))
 
                 sql = sql & "," & numbersOnly(sdr.Item("AIndex"))
-                sql = sql & "," & fixString(sdr.Item("AntAz"))
-                sql = sql & "," & fixString(sdr.Item("AntEl"))
+                sql = sql & "," & numbersOnly(sdr.Item("AntAz"))
+                sql = sql & "," & numbersOnly(sdr.Item("AntEl"))
                 sql = sql & ",'" & fixString(sdr.Item("Band")) & "'"
 
                 sql = sql & ",'" & fixString(sdr.Item("Comment")) & "'"
@@ -246,6 +248,7 @@ Partial Public Class frmLoadDatabase
 
         Finally
 
+            If sdr IsNot Nothing Then sdr.Close()
             Condb.Close()
 
         End Try
