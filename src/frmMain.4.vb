@@ -90,6 +90,7 @@ Partial Public Class frmMain
                                 "Award Tracker Fatal Error!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 writeDebug("frmMain : frmMain_Load : Create awardtracker.mdb failed -> " & ex.Message, True)
                 Application.Exit()
+                Exit Sub
             End Try
         Else
             writeDebug("frmMain: Check for awardtracker.mdb:  YES -> No action needed", True)
