@@ -43,13 +43,14 @@ Public Class frmSearchQueries
                 textQuery.Text = queryReader("query").ToString
 
                 writeDebug("frmSearch : cmbSavedQueries_SelectedIndexChanged : Database URL value -> " & queryReader("url").ToString.Trim, True)
-                ' A blank or whitespace address leaves urlToOpen holding whatever it held before.
+                ' A blank or whitespace address clears urlToOpen.
                 If queryReader("url").ToString.Trim <> Nothing Then
                     writeDebug("frmSearch : cmbSavedQueries_SelectedIndexChanged : Does URL exist for selected query? -> YES", True)
                     urlToOpen = queryReader("url").ToString.Trim
                     writeDebug("frmSearch : cmbSavedQueries_SelectedIndexChanged : btnAwardURL Enabled -> YES", True)
                 Else
                     writeDebug("frmSearch : cmbSavedQueries_SelectedIndexChanged : Does URL exist for selected query? -> NO", True)
+                    urlToOpen = Nothing
                     writeDebug("frmSearch : cmbSavedQueries_SelectedIndexChanged : btnAwardURL Enabled -> NO", True)
                 End If
 
@@ -93,6 +94,7 @@ Public Class frmSearchQueries
             writeDebug("frmSearch : populateSavedQueries : Error -> " & ex.Message, True)
         End Try
         queryReader.Close()
+        queryCmd.Dispose()
 
     End Sub
 End Class
