@@ -48,11 +48,15 @@ Public Class frmSplash
         Dim g As Graphics
         g = Graphics.FromImage(background)
 
-        g.FillRectangle(New LinearGradientBrush(Me.ClientRectangle, ColorTranslator.FromHtml("#efefef"), ColorTranslator.FromHtml("#999999"), 115), Me.ClientRectangle)
+        Using brush As New LinearGradientBrush(Me.ClientRectangle, ColorTranslator.FromHtml("#efefef"), ColorTranslator.FromHtml("#999999"), 115)
+            g.FillRectangle(brush, Me.ClientRectangle)
+        End Using
 
+        Dim oldBackground As Image = Me.BackgroundImage
         Me.BackgroundImage = background
+        If oldBackground IsNot Nothing Then oldBackground.Dispose()
 
-        ' Only the Graphics is disposed, since the bitmap stays in use as BackgroundImage.
+        ' The Graphics is disposed, while the new bitmap stays in use as BackgroundImage.
         g.Dispose()
     End Sub
     Private Sub btnUpdate_Click(sender As Object, e As EventArgs) Handles btnUpdate.Click
