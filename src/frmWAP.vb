@@ -88,6 +88,8 @@ Public Class frmWAP
         ' The reader is opened outside the Try, so an error from ExecuteReader goes to the caller
         ' and there is nothing to close.
         Dim reader As OdbcDataReader = cmd.ExecuteReader()
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
 
         Try
             Do While reader.Read()
@@ -123,6 +125,8 @@ Public Class frmWAP
             MessageBox.Show(ex.Message, "Award Tracker - Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
             reader.Close()
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
         End Try
     End Sub
 
@@ -250,7 +254,7 @@ Public Class frmWAP
 
     Private Sub ViewUsedListToolStripMenuItem_Click(sender As Object, e As EventArgs)
         Dim dbSQLstr As String = Nothing
-        Dim reader As OleDbDataReader
+        Dim reader As OleDbDataReader = Nothing
         Dim nCol As Long = 0
         ' Indexes 1 to 5 hold one grid row of five values. Index 0 is never used.
         Dim sCol(5) As String
@@ -265,6 +269,7 @@ Public Class frmWAP
 
         DataGridView1.Refresh()
 
+        Try
         If cmbAwards.SelectedIndex = 0 Then
             totRecords = countUsed("BAR")
 
@@ -507,6 +512,11 @@ Public Class frmWAP
 
             reader.Close()
         End If
+        Finally
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then
+                reader.Close()
+            End If
+        End Try
 
         ' Adds a final short row for leftovers, e.g. 12 values make two full rows and a row of 2.
         If sCol(1) <> Nothing Then
@@ -553,8 +563,8 @@ Public Class frmWAP
             textBand.Text = strBand
             Call writeDebug("frmWAP : textBand_LostFocus : Setting textBand value -> " & strBand, True)
         Else
-            Call writeDebug("frmWAP : textBand_LostFocus : Invalid Band Entered -> " & strBand, True)
-            MessageBox.Show("Invalid band entry '" & strBand & "'", "Award Tracker Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Call writeDebug("frmWAP : textBand_LostFocus : Invalid Band Entered -> " & textBand.Text, True)
+            MessageBox.Show("Invalid band entry '" & textBand.Text & "'", "Award Tracker Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
     End Sub

@@ -293,5 +293,11 @@ Namespace JetStandIn
         Public Sub Dispose() Implements IDisposable.Dispose
             Close()
         End Sub
+
+        Public ReadOnly Property IsClosed As Boolean
+            Get
+                Return r.IsClosed
+            End Get
+        End Property
     End Class
 End Namespace
