@@ -21,6 +21,7 @@ Module modADIF
     Friend adifBAND(50) As String
     Friend adifMode(100) As String
     Friend adifSubMode(100) As String
+    Private adifSubModeMode(100) As String
 
     ''' <summary>
     ''' Checks the name against a list fixed in code, separate from the adifField table that
@@ -394,7 +395,7 @@ Module modADIF
     Public Function adifIsValidMode(ByVal thisMode As String)
 
         For Each mode In adifMode
-            If mode.ToUpper = thisMode.ToUpper Then
+            If mode IsNot Nothing AndAlso mode.ToUpper = thisMode.ToUpper Then
                 Return True
             End If
         Next
@@ -472,7 +473,7 @@ Module modADIF
 
         writeDebug("modADIF : adifIsValidField -> Started", True)
         For Each adif In adifField
-            If adif.ToUpper = thisField.ToUpper Then
+            If adif IsNot Nothing AndAlso adif.ToUpper = thisField.ToUpper Then
                 Return True
             End If
         Next
@@ -483,7 +484,7 @@ Module modADIF
 
         writeDebug("modADIF : adifIsValidCont -> Started", True)
         For Each cont In adifCONT
-            If cont.ToUpper = thisCONT.ToUpper Then
+            If cont IsNot Nothing AndAlso cont.ToUpper = thisCONT.ToUpper Then
                 Return True
             End If
         Next
@@ -494,7 +495,7 @@ Module modADIF
 
         writeDebug("modADIF : adifIsValidAnt_Path -> Started", True)
         For Each path In adifANT_PATH
-            If path.ToUpper = thisPath.ToUpper Then
+            If path IsNot Nothing AndAlso path.ToUpper = thisPath.ToUpper Then
                 Return True
             End If
         Next
@@ -505,7 +506,7 @@ Module modADIF
 
         writeDebug("modADIF : adifIsValidBand -> Started", True)
         For Each band In adifBAND
-            If band.ToUpper = thisBand.ToUpper Then
+            If band IsNot Nothing AndAlso band.ToUpper = thisBand.ToUpper Then
                 Return True
             End If
         Next
@@ -528,7 +529,7 @@ Module modADIF
             If IO.File.Exists(datapath & "\adif-fields.txt") = False Then
                 Return True
             End If
-            Dim fileReader As New IO.StreamReader(datapath & "adif-fields.txt")
+            Using fileReader As New IO.StreamReader(datapath & "adif-fields.txt")
             While fileReader.Peek <> -1
                 thisLine = fileReader.ReadLine
                 writeDebug("modADIF : adifLoadFields : thisLine -> " & thisLine, True)
@@ -544,6 +545,7 @@ Module modADIF
                 adifFieldFixedWidth(x) = adif_fields(3)
                 x += 1
             End While
+            End Using
         Catch ex As Exception
             writeDebug("modADIF : adifLoadFields : Error -> " & ex.Message, True)
         End Try
@@ -564,13 +566,14 @@ Module modADIF
             If IO.File.Exists(datapath & "\adif-enum-modes.txt") = False Then
                 Return True
             End If
-            Dim fileReader As New IO.StreamReader(datapath & "\adif-enum-modes.txt")
+            Using fileReader As New IO.StreamReader(datapath & "\adif-enum-modes.txt")
             While fileReader.Peek <> -1
                 thisLine = fileReader.ReadLine
                 writeDebug("modMain : adifLoadMODE : thisLine -> " & thisLine, True)
                 adifMode(mode) = thisLine.Trim
                 mode += 1
             End While
+            End Using
         Catch ex As Exception
             writeDebug("modMain : adifLoadMODE : Error -> " & ex.Message, True)
         End Try
@@ -592,7 +595,7 @@ Module modADIF
                 Return True
             End If
             writeDebug("modADIF : adifLoadSUBMODE -> Loading adif-enum-submode.txt", True)
-            Dim fileReader As New IO.StreamReader(datapath & "\adif-enum-submode.txt")
+            Using fileReader As New IO.StreamReader(datapath & "\adif-enum-submode.txt")
             writeDebug("modADIF : adifLoadSUBMODE -> Loaded adif-enum-submode.txt", True)
             While fileReader.Peek <> -1
                 thisLine = fileReader.ReadLine
@@ -603,9 +606,10 @@ Module modADIF
                 ' The submode and mode from one line share an index. adifConvertSubmodeToMode
                 ' relies on this pairing to map a submode to its mode.
                 adifSubMode(submode) = SubMODE_Member(0)
-                adifMode(submode) = SubMODE_Member(1)
+                adifSubModeMode(submode) = SubMODE_Member(1)
                 submode += 1
             End While
+            End Using
         Catch ex As Exception
             writeDebug("modMain : adifLoadSUBMODE : Error -> " & ex.Message, True)
         End Try
@@ -623,7 +627,7 @@ Module modADIF
         If IO.File.Exists(datapath & "\adif-enum-cont.txt") = False Then
             Return True
         End If
-        Dim fileReader As New IO.StreamReader(datapath & "\adif-enum-cont.txt")
+        Using fileReader As New IO.StreamReader(datapath & "\adif-enum-cont.txt")
         While fileReader.Peek <> -1
             thisLine = fileReader.ReadLine
             writeDebug("modMain : adifLoadCONT : thisLine -> " & thisLine, True)
@@ -632,6 +636,7 @@ Module modADIF
             adifCONT(cont) = CONTmember(0)
             cont += 1
         End While
+        End Using
         writeDebug("modMain : adifLoadCONT -> Complete", True)
         Return True
     End Function
@@ -646,7 +651,7 @@ Module modADIF
         If IO.File.Exists(datapath & "\adif-enum-ant_path.txt") = False Then
             Return True
         End If
-        Dim fileReader As New IO.StreamReader(datapath & "\adif-enum-ant_path.txt")
+        Using fileReader As New IO.StreamReader(datapath & "\adif-enum-ant_path.txt")
         While fileReader.Peek <> -1
             thisLine = fileReader.ReadLine
             writeDebug("modMain : adifLoadANT_PATH : thisLine -> " & thisLine, True)
@@ -655,6 +660,7 @@ Module modADIF
             adifANT_PATH(ant_path) = ANT_PATHmember(0)
             ant_path += 1
         End While
+        End Using
         writeDebug("modMain : adifLoadANT_PATH -> Complete", True)
         Return True
     End Function
@@ -669,7 +675,7 @@ Module modADIF
         If IO.File.Exists(datapath & "\adif-enum-band.txt") = False Then
             Return True
         End If
-        Dim fileReader As New IO.StreamReader(datapath & "\adif-enum-band.txt")
+        Using fileReader As New IO.StreamReader(datapath & "\adif-enum-band.txt")
         While fileReader.Peek <> -1
             thisLine = fileReader.ReadLine
             writeDebug("modMain : adifLoadBAND : thisLine -> " & thisLine, True)
@@ -678,6 +684,7 @@ Module modADIF
             adifBAND(band) = BANDmember(0)
             band += 1
         End While
+        End Using
         writeDebug("modMain : adifLoadBAND -> Complete", True)
         Return True
     End Function
@@ -744,11 +751,11 @@ Module modADIF
         writeDebug("modADIF : adifConvertSubmodeToMode : valSubMode -> " & valSubmode, True)
 
         ' A separate counter walks adifSubMode so that the same index can read the paired entry in
-        ' adifMode. The = match ignores case under Option Compare Text.
+        ' adifSubModeMode. The = match ignores case under Option Compare Text.
         For Each mode In adifSubMode
             writeDebug("modADIF : adifConertSubmodeToMode : thisSubmode -> " & adifSubMode(iter), True)
             If adifSubMode(iter) = valSubmode Then
-                Return adifMode(iter)
+                Return adifSubModeMode(iter)
             End If
             iter += 1
         Next
@@ -766,11 +773,11 @@ Module modADIF
         writeDebug("modADIF : adifGetFixedWidthLength : Variable fieldName tolower value -> " & fieldName, True)
         Dim adifField_index As Short = -1
         Dim i As Short
-        For i = 0 To adifField.Length
+        For i = 0 To adifField.Length - 1
             writeDebug("modADIF : adifGetFixedWidthLength : Variable i -> " & i.ToString, True)
             writeDebug("modADIF : adifGetFixedWidthLength : Field Name -> " & adifField(i), True)
             writeDebug("modADIF : adifGetFixedWidthLength : Does fieldName match adifField name -> " & fieldName & " | " & adifField(i), True)
-            If adifField(i).ToLower = fieldName.ToLower Then
+            If adifField(i) IsNot Nothing AndAlso adifField(i).ToLower = fieldName.ToLower Then
                 writeDebug("modADIF : adifGetFixedWidthLength : Field Match -> " & adifField(i).ToString, True)
                 adifField_index = i
                 Exit For
