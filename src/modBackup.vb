@@ -26,7 +26,9 @@ Module modBackup
 
         Dim fileContents As Byte() = File.ReadAllBytes(fileToAdd)
 
-        packagePart.GetStream().Write(fileContents, 0, fileContents.Length)
+        Using partStream As Stream = packagePart.GetStream()
+            partStream.Write(fileContents, 0, fileContents.Length)
+        End Using
         Return True
     End Function
 
@@ -69,12 +71,11 @@ Module modBackup
                 End If
             Next
         End If
-        ' Subkeys are walked depth-first, and only the immediate subkey name is passed down, not
-        ' the full path.
+        ' Subkeys are walked depth-first, and the full path of each subkey is passed down.
         For Each sname In subkeynames
             Dim NewK As Microsoft.Win32.RegistryKey
             NewK = rkey.OpenSubKey(sname)
-            ScrollRegistry(NewK, sname)
+            ScrollRegistry(NewK, If(thisSubKey <> Nothing, thisSubKey & "\\" & sname, sname))
             NewK.Close()
         Next
         Return True
