@@ -352,7 +352,7 @@ Partial Module modMain
             Return True
         End If
 
-        Dim objReader As New StreamReader(datapath & "counties.txt")
+        Using objReader As New StreamReader(datapath & "counties.txt")
         Dim thisLine As String = Nothing
         Dim countyState As String = Nothing
         Do While objReader.Peek() <> -1
@@ -373,6 +373,7 @@ Partial Module modMain
         Loop
         objReader.Close()
         objReader.Dispose()
+        End Using
         Return True
     End Function
 
@@ -414,7 +415,7 @@ Partial Module modMain
             Return True
         End If
 
-        Dim objReader As New StreamReader(datapath & "\sota.txt")
+        Using objReader As New StreamReader(datapath & "\sota.txt")
         Dim sotaCode As String
 
         Do While objReader.Peek() <> -1
@@ -424,6 +425,7 @@ Partial Module modMain
                 Return True
             End If
         Loop
+        End Using
 
         Return False
 
@@ -438,7 +440,7 @@ Partial Module modMain
             Return True
         End If
 
-        Dim objReader As New StreamReader(datapath & "\sota.txt")
+        Using objReader As New StreamReader(datapath & "\sota.txt")
         Dim thisData() As String
 
         Do While objReader.Peek() <> -1
@@ -449,6 +451,7 @@ Partial Module modMain
                 Return thisData(10)
             End If
         Loop
+        End Using
 
         Return 0
 
@@ -623,7 +626,7 @@ Partial Module modMain
             Return True
         End If
 
-        Dim objReader As New StreamReader(datapath & "awdtrk-digital-modes.txt")
+        Using objReader As New StreamReader(datapath & "awdtrk-digital-modes.txt")
 
         Do While objReader.Peek() <> -1
             thisLine = objReader.ReadLine
@@ -636,6 +639,7 @@ Partial Module modMain
             awdtrkDigitalModes(thisCount) = thisDataArray(0)
             thisCount += 1
         Loop
+        End Using
 
         writeDebug("modMain : loadDigitalModes -> Complete", True)
 
