@@ -122,6 +122,7 @@ Partial Module modMain
             ' one, Windows accepts the doubled separator.
             usedStr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & datapath & "\awardtracker.mdb;"
 
+            If usedConn IsNot Nothing Then usedConn.Close()
             usedConn = New OleDb.OleDbConnection(usedStr)
             usedConn.Open()
             writeDebug("modMain: Connect_Database: Connected to award tracker database", True)
@@ -267,6 +268,7 @@ Partial Module modMain
 
             dbReader.Read()
             countUsed = CInt(Val(dbReader.Item("recCount").ToString))
+            dbReader.Close()
         Catch ex As Exception
 
         End Try
@@ -344,7 +346,7 @@ Partial Module modMain
             strInput = "CO"
         ElseIf strInput.ToUpper = "CONNECTICUT" Then
             strInput = "CT"
-        ElseIf strInput.ToUpper = "DELEWARE" Then
+        ElseIf strInput.ToUpper = "DELAWARE" Or strInput.ToUpper = "DELEWARE" Then
             strInput = "DE"
         ElseIf strInput.ToUpper = "FLORIDA" Then
             strInput = "FL"
