@@ -36,7 +36,7 @@ Partial Module modMain
     ElseIf strInput.ToUpper = "CT" Then
       strInput = "CONNECTICUT"
     ElseIf strInput.ToUpper = "DE" Then
-      strInput = "DELEWARE"
+      strInput = "DELAWARE"
     ElseIf strInput.ToUpper = "FL" Then
       strInput = "FLORIDA"
     ElseIf strInput.ToUpper = "GA" Then
@@ -563,7 +563,7 @@ Partial Module modMain
     End If
 
     Try
-      Dim input As New StreamReader(datapath & "\countries.txt")
+      Using input As New StreamReader(datapath & "\countries.txt")
       Dim iLine() As String
       While input.Peek() <> -1
         ' The code is matched against the second comma-separated field, ignoring case under Option
@@ -575,6 +575,7 @@ Partial Module modMain
           Return True
         End If
       End While
+      End Using
     Catch e As Exception
       writeDebug("modMain : checkDXCC : Error -> " & e.Message, True)
     End Try
