@@ -23,7 +23,7 @@ Partial Module modMain
         Else
             Try
                 'get the dxcc number of this country
-                Dim sr As StreamReader = New StreamReader(datapath & "\countries.txt")
+                Using sr As StreamReader = New StreamReader(datapath & "\countries.txt")
                 Do While sr.Peek() <> -1
                     'split at commas
                     splitline = Split(sr.ReadLine(), ",")
@@ -35,6 +35,7 @@ Partial Module modMain
                         Exit Do
                     End If
                 Loop
+                End Using
                 ' dxcc starts at 0, so a country not found in the file also returns 0.
                 Return dxcc
             Catch ex As Exception
@@ -56,7 +57,7 @@ Partial Module modMain
         Else
             Try
                 'get the country name of this dxcc number
-                Dim sr As StreamReader = New StreamReader(datapath & "\countries.txt")
+                Using sr As StreamReader = New StreamReader(datapath & "\countries.txt")
                 Do While sr.Peek() <> -1
                     'split at commas
                     splitline = Split(sr.ReadLine(), ",")
@@ -69,6 +70,7 @@ Partial Module modMain
                         Exit Try
                     End If
                 Loop
+                End Using
             Catch ex As Exception
                 writeDebug("modMain : getCountry : Error -> " & ex.Message, True)
             End Try
@@ -82,7 +84,7 @@ Partial Module modMain
         Dim chkCounty As String = state & ", " & county
         ' With no list to check against, every county is accepted. A read error returns False.
         If File.Exists(datapath & "\counties.txt") = False Then Return True
-        Dim sr As StreamReader
+        Dim sr As StreamReader = Nothing
         Try
             sr = New StreamReader(datapath & "\counties.txt")
 
@@ -93,6 +95,8 @@ Partial Module modMain
             Loop
         Catch ex As Exception
             writeDebug("modMain : checkCounty : Error -> " & ex.Message, True)
+        Finally
+            If sr IsNot Nothing Then sr.Close()
         End Try
 
         'if we get this far then no match found
@@ -108,7 +112,7 @@ Partial Module modMain
         If Not File.Exists(datapath & "\1010volunteers.txt") Then
             Return 9999
         Else
-            Dim sr As StreamReader = New StreamReader(datapath & "\1010volunteers.txt")
+            Using sr As StreamReader = New StreamReader(datapath & "\1010volunteers.txt")
 
             Do While sr.Peek() <> -1
                 year = sr.ReadLine().Trim
@@ -118,6 +122,7 @@ Partial Module modMain
                 End If
 
             Loop
+            End Using
 
             writeDebug("modMain : get1010VolunteerYear : Found year -> NO", True)
             Return 0
@@ -131,7 +136,7 @@ Partial Module modMain
             Return True
         Else
 
-            Dim sr As StreamReader = New StreamReader(datapath & "\1010volunteers.txt")
+            Using sr As StreamReader = New StreamReader(datapath & "\1010volunteers.txt")
 
             Do While sr.Peek() <> -1
                 ' Callsigns are compared trimmed and case-insensitively against whole lines, so
@@ -141,6 +146,7 @@ Partial Module modMain
                     Return True
                 End If
             Loop
+            End Using
 
             writeDebug("modMain : check1010Volunteer : Found callsign -> NO", True)
             Return False
@@ -154,7 +160,7 @@ Partial Module modMain
         End If
         Dim splitaf() As String
 
-        Dim acsr As StreamReader = New StreamReader(datapath & "\hrnafcapital.txt")
+        Using acsr As StreamReader = New StreamReader(datapath & "\hrnafcapital.txt")
 
         Do While acsr.Peek() <> -1
             splitaf = acsr.ReadLine().Split(",")
@@ -167,6 +173,7 @@ Partial Module modMain
             End If
 
         Loop
+        End Using
 
         Return False
     End Function
@@ -182,7 +189,7 @@ Partial Module modMain
             End If
             Dim splitol() As String
 
-            Dim acsr As StreamReader = New StreamReader(datapath & "\hrnsolympics.txt")
+            Using acsr As StreamReader = New StreamReader(datapath & "\hrnsolympics.txt")
 
             Do While acsr.Peek() <> -1
                 splitol = acsr.ReadLine().Split(",")
@@ -191,6 +198,7 @@ Partial Module modMain
                 End If
 
             Loop
+            End Using
         Catch ex As Exception
             writeDebug("modMain : hrnCheckSummerOlympics : Error -> " & ex.Message, True)
         End Try
@@ -202,7 +210,7 @@ Partial Module modMain
         End If
         Dim splitline() As String
 
-        Dim uscr As StreamReader = New StreamReader(datapath & "\hrnuscapital.txt")
+        Using uscr As StreamReader = New StreamReader(datapath & "\hrnuscapital.txt")
 
         Do While uscr.Peek() <> -1
             splitline = uscr.ReadLine().Split(",")
@@ -212,16 +220,17 @@ Partial Module modMain
             End If
 
         Loop
+        End Using
 
         Return False
     End Function
     Function hrnFetchUSCapital(state As String) As String
         If Not File.Exists(datapath & "\hrnuscapital.txt") Then
-            Return True
+            Return state
         End If
 
         Dim splitline() As String
-        Dim uscr As StreamReader = New StreamReader(datapath & "\hrnuscapital.txt")
+        Using uscr As StreamReader = New StreamReader(datapath & "\hrnuscapital.txt")
 
         Do While uscr.Peek() <> -1
             splitline = uscr.ReadLine().Split(",")
@@ -229,6 +238,7 @@ Partial Module modMain
                 Return splitline(0)
             End If
         Loop
+        End Using
 
         ' A state with no capital listed is returned as it was given.
         Return state
@@ -242,7 +252,7 @@ Partial Module modMain
         If Not File.Exists(datapath & "\hrnpresidential.txt") Then
             Return True
         Else
-            Dim presidsr As StreamReader = New StreamReader(datapath & "\hrnpresidential.txt")
+            Using presidsr As StreamReader = New StreamReader(datapath & "\hrnpresidential.txt")
 
             Do While presidsr.Peek() <> -1
                 presidential = presidsr.ReadLine()
@@ -274,6 +284,7 @@ Partial Module modMain
 
                 End If
             Loop
+            End Using
 
         End If
 
