@@ -25,11 +25,14 @@ Partial Module modMain
         writeDebug("modMain : loadADIFData : SQL -> " & sSQL, True)
         Dim oCmd As New OdbcCommand(sSQL, odbcConn)
         oCmd.Parameters.AddWithValue("@recid", recid)
-        Dim ord As OdbcDataReader
+        Dim ord As OdbcDataReader = Nothing
 
         Try
             ord = oCmd.ExecuteReader()
-            ord.Read()
+            If Not ord.Read() Then
+                writeDebug("modMain : loadADIFData : No record found for id -> " & recid, True)
+                Exit Try
+            End If
 
             sADIF = sADIF & "<call:" & ord("COL_CALL").ToString().Length & ">" & ord("COL_CALL").ToString()
             If ord("COL_ADDRESS").ToString().Length > 0 Then sADIF = sADIF & "<address:" & ord("COL_ADDRESS").ToString().Length & ">" & ord("COL_ADDRESS").ToString()
@@ -176,6 +179,8 @@ Partial Module modMain
         Catch ex As Exception
             writeDebug("modMain : loadADIFData : Error -> " & ex.Message, True)
             MessageBox.Show(ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If ord IsNot Nothing AndAlso Not ord.IsClosed Then ord.Close()
         End Try
 
         oCmd.Dispose()
