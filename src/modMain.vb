@@ -191,9 +191,12 @@ Partial Module modMain
 
       SubKey.SetValue(ValueName, Value)
     Catch ex As Exception
+      Return False
+    Finally
+      If SubKey IsNot Nothing Then SubKey.Close()
     End Try
 
-    ' This is True whether or not the write succeeded, because every exception above is swallowed.
+    ' This is reached only when the write succeeded, because any exception above returns False.
     Return True
   End Function
 
@@ -230,6 +233,7 @@ Partial Module modMain
       ' Nothing compares equal to "" in VB, so this fires both when the value is absent and when
       ' it is stored as an empty string. An exception message already in ErrInfo is kept.
       If ErrInfo = "" And message = "" Then ErrInfo = "No value found for requested registry key"
+      If didKey IsNot Nothing Then didKey.Close()
     End Try
 
     Return message
