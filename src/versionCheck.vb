@@ -15,7 +15,7 @@ Public Class versionCheck
         frmSplash.Show()
 
         '//String variables to get the version
-        Dim thisVer As Short = 0
+        Dim thisVer As Integer = 0
         Dim thisVersion As String = Nothing
         Dim tempInt As Integer
 
@@ -55,8 +55,8 @@ Public Class versionCheck
         writeDebug("versionCheck : checkForUpdates : thisVersionString -> " & thisVersion)
 
         'Now, after going through that mess, thisVersion contains a 4-digit number
-        'that is also an integer stored in a string, this is converted into a short integer
-        thisVer = CShort(Val(thisVersion))
+        'that is also an integer stored in a string, this is converted into an integer
+        thisVer = CInt(Val(thisVersion))
         thisVersionInfo = Nothing
         writeDebug("versionCheck : checkForUpdates : thisVer -> " & thisVer.ToString)
 
@@ -129,7 +129,7 @@ Public Class versionCheck
         'if updates are needed or not.
         Try
             writeDebug("versionCheck : updateLatestVersions : Loading URL -> " & awardTrackerVerUrl)
-            Dim responseStream As Stream = CType(CType(WebRequest.Create(awardTrackerVerUrl), HttpWebRequest).GetResponse(), HttpWebResponse).GetResponseStream()
+            Using responseStream As Stream = CType(CType(WebRequest.Create(awardTrackerVerUrl), HttpWebRequest).GetResponse(), HttpWebResponse).GetResponseStream()
             ' buffer(50) holds 51 bytes, and a longer version file is cut off there. The loop ends
             ' when the buffer is full or the stream ends.
             Dim buffer(50) As Byte
@@ -152,11 +152,13 @@ Public Class versionCheck
             If IO.File.Exists(My.Computer.FileSystem.SpecialDirectories.Temp.ToString() & "\atversion.txt") Then
                 IO.File.Delete(My.Computer.FileSystem.SpecialDirectories.Temp.ToString() & "\atversion.txt")
             End If
-            Dim dataFile As New IO.FileStream((My.Computer.FileSystem.SpecialDirectories.Temp & "\atversion.txt"), FileMode.OpenOrCreate, FileAccess.Write)
+            Using dataFile As New IO.FileStream((My.Computer.FileSystem.SpecialDirectories.Temp & "\atversion.txt"), FileMode.OpenOrCreate, FileAccess.Write)
 
             dataFile.Write(buffer, 0, numBytesRead)
             responseStream.Close()
             dataFile.Close()
+            End Using
+            End Using
 
         Catch ex As Exception
             writeDebug("versionCheck : updateLatestVersions : ERROR -> " & ex.Message)
