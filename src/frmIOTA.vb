@@ -1887,8 +1887,8 @@ Public Class frmIOTA
 
         Else
 
-            writeDebug("frmIOTA : textBand_LostFocus : Invalid Band Entered -> " & bandValue, True)
-            MessageBox.Show("Invalid band entry '" & bandValue & "'", "Award Tracker Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            writeDebug("frmIOTA : textBand_LostFocus : Invalid Band Entered -> " & textBand.Text, True)
+            MessageBox.Show("Invalid band entry '" & textBand.Text & "'", "Award Tracker Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End If
 
