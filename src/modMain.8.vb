@@ -95,7 +95,7 @@ Partial Module modMain
         If csvExportQuotes Then contactData &= """"
         ' Free-text fields like this one can hold line breaks. Those breaks are turned into spaces
         ' at the end rather than here.
-        If singleResult("COL_COMMENT").ToString.Length > 0 Then contactData &= If(csvExportQuotes, Replace(singleResult("COL_COMMENT").ToString, """", """"""), Replace(singleResult("COL_COMMENT").ToString, csvExportDelimiter, " "))
+        If singleResult("COL_COMMENT").ToString.Length > 0 Then contactData &= If(csvExportQuotes, singleResult("COL_COMMENT").ToString, Replace(singleResult("COL_COMMENT").ToString, csvExportDelimiter, " "))
         If csvExportQuotes Then contactData &= """"
         contactData &= csvExportDelimiter
         If csvExportQuotes Then contactData &= """"
