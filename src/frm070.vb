@@ -65,74 +65,81 @@ Public Class frm070
         writeDebug("frm070 : btnProcess_Click -> Execute configureSettings", True)
         configureSettings()
 
-        ' Each Case string must match the Populate_Awards text exactly (case aside, under Option
-        ' Compare Text). An item with no Case runs nothing and leaves ADIFTitle unchanged.
-        Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
-            Case "WALC-NA - Worked All Left Coast North America"
-                writeDebug("frm070: btnProcess: Execute processWALCNA", True)
-                processWALCNA()
-                ADIFTitle = "070 Club - Worked All Left Coast - NA"
-            Case "Lower 48"
-                writeDebug("frm070: btnProcess: Execute processLower48", True)
-                processLower48()
-                ADIFTitle = "070 Club - Lower 48"
-            Case "Alaska"
-                writeDebug("frm070: btnProcess: Execute processAlaska", True)
-                process070Alaska()
-                ADIFTitle = "070 Club - Alaska"
-            Case "Central-America"
-                writeDebug("frm070: btnProcess: Execute processCentralAmerica", True)
-                process070CentralAmerica()
-                ADIFTitle = "070 Club - Central-America"
-            Case "Maple Leaf"
-                writeDebug("frm070: btnProcess: Execute processMapleLeaf", True)
-                processMapleLeaf()
-                ADIFTitle = "070 Club - Maple Leaf"
-            Case "South American PSK31"
-                writeDebug("frm070: btnProcess: Execute process070SouthAmerican", True)
-                process070SouthAmerican()
-                ADIFTitle = "070 Club - South American PSK31"
-            Case "Wrk'd All Oz"
-                writeDebug("frm070: btnProcess: Execute process070WkdAllOz", True)
-                process070WkdAllOz()
-                ADIFTitle = "070 Club - Worked All OZ"
-            Case "Aloha"
-                writeDebug("frm070: btnProcess: Execute process070Aloha", True)
-                process070Aloha()
-                ADIFTitle = "070 Club - Aloha"
-            Case "China Clipper"
-                writeDebug("frm070: btnProcess: Execute process070ChinaClipper", True)
-                process070ChinaClipper()
-                ADIFTitle = "070 Club - China Clipper"
-            Case "PSK Golf"
-                writeDebug("frm070: btnProcess: Execute process070PSKGolf", True)
-                process070PSKGolf()
-                ADIFTitle = "070 Club - PSK Golf"
-            Case "WAC"
-                writeDebug("frm070: btnProcess: Execute process070WAC", True)
-                process070WAC()
-                ADIFTitle = "070 Club - Worked All Continents"
-            Case "TRI-WARC"
-                writeDebug("frm070: btnProcess: Execute process070TriWARC", True)
-                process070TriWARC()
-                ADIFTitle = "070 Club - Tri-WARC"
-            Case "12/12M"
-                writeDebug("frm070: btnProcess: Execute process0701212", True)
-                process0701212()
-                ADIFTitle = "070 Club - 12/12M"
-            Case "17/17M"
-                writeDebug("frm070: btnProcess: Execute process0701717", True)
-                process0701717()
-                ADIFTitle = "070 Club - 17/17M"
-            Case "30/30M"
-                writeDebug("frm070: btnProcess: Execute process0703030", True)
-                process0703030()
-                ADIFTitle = "070 Club - 30/30M"
-            Case "QRP Tri-Band"
-                writeDebug("frm070: btnProcess: Execute process070QRPTriBand", True)
-                process070QRPTriBand()
-                ADIFTitle = "070 Club - QRP Tri-Band"
-        End Select
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            ' Each Case string must match the Populate_Awards text exactly (case aside, under Option
+            ' Compare Text). An item with no Case runs nothing and leaves ADIFTitle unchanged.
+            Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
+                Case "WALC-NA - Worked All Left Coast North America"
+                    writeDebug("frm070: btnProcess: Execute processWALCNA", True)
+                    processWALCNA()
+                    ADIFTitle = "070 Club - Worked All Left Coast - NA"
+                Case "Lower 48"
+                    writeDebug("frm070: btnProcess: Execute processLower48", True)
+                    processLower48()
+                    ADIFTitle = "070 Club - Lower 48"
+                Case "Alaska"
+                    writeDebug("frm070: btnProcess: Execute processAlaska", True)
+                    process070Alaska()
+                    ADIFTitle = "070 Club - Alaska"
+                Case "Central-America"
+                    writeDebug("frm070: btnProcess: Execute processCentralAmerica", True)
+                    process070CentralAmerica()
+                    ADIFTitle = "070 Club - Central-America"
+                Case "Maple Leaf"
+                    writeDebug("frm070: btnProcess: Execute processMapleLeaf", True)
+                    processMapleLeaf()
+                    ADIFTitle = "070 Club - Maple Leaf"
+                Case "South American PSK31"
+                    writeDebug("frm070: btnProcess: Execute process070SouthAmerican", True)
+                    process070SouthAmerican()
+                    ADIFTitle = "070 Club - South American PSK31"
+                Case "Wrk'd All Oz"
+                    writeDebug("frm070: btnProcess: Execute process070WkdAllOz", True)
+                    process070WkdAllOz()
+                    ADIFTitle = "070 Club - Worked All OZ"
+                Case "Aloha"
+                    writeDebug("frm070: btnProcess: Execute process070Aloha", True)
+                    process070Aloha()
+                    ADIFTitle = "070 Club - Aloha"
+                Case "China Clipper"
+                    writeDebug("frm070: btnProcess: Execute process070ChinaClipper", True)
+                    process070ChinaClipper()
+                    ADIFTitle = "070 Club - China Clipper"
+                Case "PSK Golf"
+                    writeDebug("frm070: btnProcess: Execute process070PSKGolf", True)
+                    process070PSKGolf()
+                    ADIFTitle = "070 Club - PSK Golf"
+                Case "WAC"
+                    writeDebug("frm070: btnProcess: Execute process070WAC", True)
+                    process070WAC()
+                    ADIFTitle = "070 Club - Worked All Continents"
+                Case "TRI-WARC"
+                    writeDebug("frm070: btnProcess: Execute process070TriWARC", True)
+                    process070TriWARC()
+                    ADIFTitle = "070 Club - Tri-WARC"
+                Case "12/12M"
+                    writeDebug("frm070: btnProcess: Execute process0701212", True)
+                    process0701212()
+                    ADIFTitle = "070 Club - 12/12M"
+                Case "17/17M"
+                    writeDebug("frm070: btnProcess: Execute process0701717", True)
+                    process0701717()
+                    ADIFTitle = "070 Club - 17/17M"
+                Case "30/30M"
+                    writeDebug("frm070: btnProcess: Execute process0703030", True)
+                    process0703030()
+                    ADIFTitle = "070 Club - 30/30M"
+                Case "QRP Tri-Band"
+                    writeDebug("frm070: btnProcess: Execute process070QRPTriBand", True)
+                    process070QRPTriBand()
+                    ADIFTitle = "070 Club - QRP Tri-Band"
+            End Select
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
 
         writeDebug("frm070 : btnProcess_Click : ADIFTitle -> " & ADIFTitle, True)
 

@@ -125,60 +125,67 @@ Public Class frm1010
         ' skip Rows.Clear, because configureGrid has just added their fixed rows.
         configureGrid()
 
-        Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
-            Case "Bar Awards"
-                DataGridView1.Rows.Clear()
-                processBar()
-                ADIFTitle = "10-10 - Bar"
-            Case "Continents Award"
-                processContinents()
-                ADIFTitle = "10-10 - Worked all Continents"
-            Case "Counties Award"
-                DataGridView1.Rows.Clear()
-                processCounties()
-                ADIFTitle = "10-10 - US Counties"
-            Case "Countries Award"
-                DataGridView1.Rows.Clear()
-                processCountries()
-                ADIFTitle = "10-10 - Countries"
-            Case "CW Award"
-                DataGridView1.Rows.Clear()
-                processCW()
-                ADIFTitle = "10-10 - CW Award"
-            Case "Digital Award"
-                DataGridView1.Rows.Clear()
-                processDigital()
-                ADIFTitle = "10-10 - Digital Award"
-            Case "Mobile Contact Award"
-                DataGridView1.Rows.Clear()
-                processMobile()
-                ADIFTitle = "10-10 - Mobile Contact Award"
-            Case "Mobile WAS Award"
-                processMobileWAS()
-                ADIFTitle = "10-10 - Mobile WAS"
-            Case "OM/XYL Award"
-                ADIFTitle = "10-10 - OM/XYL"
-            Case "WPX (Prefix) Award"
-                DataGridView1.Rows.Clear()
-                processWPX()
-                ADIFTitle = "10-10 - WPX Award"
-            Case "VP Contact Award"
-                DataGridView1.Rows.Clear()
-                processVPBar()
-                ADIFTitle = "10-10 - VP Contact Award"
-            Case "VP Worked All States (WAS) Award"
-                processVPWAS()
-                ADIFTitle = "10-10 - VP Worked All States"
-            Case "Worked All States (WAS) Award"
-                processWAS()
-                ADIFTitle = "10-10 - Worked All States"
-            Case "Meet the Volunteers"
-                processMeetVol()
-                ADIFTitle = "10-10 - Meet the Volunteers"
-            Case "Anniversary QSO Party"
-                processAnniversary()
-                ADIFTitle = "10-10 - Anniversary QSO Party"
-        End Select
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
+                Case "Bar Awards"
+                    DataGridView1.Rows.Clear()
+                    processBar()
+                    ADIFTitle = "10-10 - Bar"
+                Case "Continents Award"
+                    processContinents()
+                    ADIFTitle = "10-10 - Worked all Continents"
+                Case "Counties Award"
+                    DataGridView1.Rows.Clear()
+                    processCounties()
+                    ADIFTitle = "10-10 - US Counties"
+                Case "Countries Award"
+                    DataGridView1.Rows.Clear()
+                    processCountries()
+                    ADIFTitle = "10-10 - Countries"
+                Case "CW Award"
+                    DataGridView1.Rows.Clear()
+                    processCW()
+                    ADIFTitle = "10-10 - CW Award"
+                Case "Digital Award"
+                    DataGridView1.Rows.Clear()
+                    processDigital()
+                    ADIFTitle = "10-10 - Digital Award"
+                Case "Mobile Contact Award"
+                    DataGridView1.Rows.Clear()
+                    processMobile()
+                    ADIFTitle = "10-10 - Mobile Contact Award"
+                Case "Mobile WAS Award"
+                    processMobileWAS()
+                    ADIFTitle = "10-10 - Mobile WAS"
+                Case "OM/XYL Award"
+                    ADIFTitle = "10-10 - OM/XYL"
+                Case "WPX (Prefix) Award"
+                    DataGridView1.Rows.Clear()
+                    processWPX()
+                    ADIFTitle = "10-10 - WPX Award"
+                Case "VP Contact Award"
+                    DataGridView1.Rows.Clear()
+                    processVPBar()
+                    ADIFTitle = "10-10 - VP Contact Award"
+                Case "VP Worked All States (WAS) Award"
+                    processVPWAS()
+                    ADIFTitle = "10-10 - VP Worked All States"
+                Case "Worked All States (WAS) Award"
+                    processWAS()
+                    ADIFTitle = "10-10 - Worked All States"
+                Case "Meet the Volunteers"
+                    processMeetVol()
+                    ADIFTitle = "10-10 - Meet the Volunteers"
+                Case "Anniversary QSO Party"
+                    processAnniversary()
+                    ADIFTitle = "10-10 - Anniversary QSO Party"
+            End Select
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
 
     End Sub
 

@@ -63,8 +63,15 @@ Public Class frmAAC
         ' The AAC menu is disabled for the run because Application.DoEvents in the loop lets menu
         ' clicks through while the reader is open and the grid is half filled.
         frmMain.AACToolStripMenuItem.Enabled = False
-        processAACConference()
-        frmMain.AACToolStripMenuItem.Enabled = True
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            processAACConference()
+        Finally
+            frmMain.AACToolStripMenuItem.Enabled = True
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
 
     End Sub
 

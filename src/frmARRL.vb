@@ -32,22 +32,29 @@ Public Class frmARRL
         ' The grid is rebuilt before every run, so results from an earlier run or award never mix.
         ' An award name with no Case here does nothing.
         configureGrid()
-        Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
-            Case "Worked All States"
-                processARRLWAS()
-            Case "Worked All Continents"
-                processARRLWAC()
-            Case "DX Century Club"
-                processARRLDXCC()
-            Case "5 Band Worked All States"
-                processARRL5WAS()
-            Case "WAS Triple Play"
-                processARRLWASTriplePlay()
-            Case "VHF/UHF Century Club"
-                processARRLVUCC()
-            Case "Fred Fish Memorial Award"
-                processFFMA()
-        End Select
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
+                Case "Worked All States"
+                    processARRLWAS()
+                Case "Worked All Continents"
+                    processARRLWAC()
+                Case "DX Century Club"
+                    processARRLDXCC()
+                Case "5 Band Worked All States"
+                    processARRL5WAS()
+                Case "WAS Triple Play"
+                    processARRLWASTriplePlay()
+                Case "VHF/UHF Century Club"
+                    processARRLVUCC()
+                Case "Fred Fish Memorial Award"
+                    processFFMA()
+            End Select
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
     End Sub
 
     Private Sub cmbAwards_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbAwards.SelectedIndexChanged

@@ -23,16 +23,23 @@ Public Class frmCQ
         ' what is already in the grid.
         configureGrid()
 
-        ' Option Compare Text makes these string comparisons case-insensitive.
-        If cmbAwards.Items(cmbAwards.SelectedIndex) = "CQ DX Award" Then
-            processCQDX()
-        ElseIf cmbAwards.Items(cmbAwards.SelectedIndex) = "CQ DX Field Award" Then
-            processCQDXField()
-        ElseIf cmbAwards.Items(cmbAwards.SelectedIndex) = "USA-CA Award" Then
-            processUSACA()
-        ElseIf cmbAwards.Items(cmbAwards.SelectedIndex) = "WAZ" Then
-            processCQWAZ()
-        End If
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            ' Option Compare Text makes these string comparisons case-insensitive.
+            If cmbAwards.Items(cmbAwards.SelectedIndex) = "CQ DX Award" Then
+                processCQDX()
+            ElseIf cmbAwards.Items(cmbAwards.SelectedIndex) = "CQ DX Field Award" Then
+                processCQDXField()
+            ElseIf cmbAwards.Items(cmbAwards.SelectedIndex) = "USA-CA Award" Then
+                processUSACA()
+            ElseIf cmbAwards.Items(cmbAwards.SelectedIndex) = "WAZ" Then
+                processCQWAZ()
+            End If
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
 
     End Sub
     Private Sub cmbAwards_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbAwards.SelectedIndexChanged

@@ -70,17 +70,24 @@ Public Class frmCountyHunter
         ADIFRecords = Nothing
         configureGrid(cmbAwards.SelectedIndex)
         DataGridView1.Refresh()
-        'If the selected combo box value is "AllUSCounties" then process all US counties
-        If cmbAwards.Items(cmbAwards.SelectedIndex).ToString.ToLower = "all us counties worked" Then
-            processAllCountiesWorked()
-        Else
-            ' addCounties must run first. processCounties only fills columns 1 to 4 of rows
-            ' already in the grid and never adds a row, so a county that addCounties did not list
-            ' stays out of the result.
-            addCounties(DataGridView1, stateAbbr(cmbAwards.Items(cmbAwards.SelectedIndex).ToString.ToLower))
-            DataGridView1.Refresh()
-            processCounties(stateAbbr(cmbAwards.Items(cmbAwards.SelectedIndex).ToString.ToLower))
-        End If
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            'If the selected combo box value is "AllUSCounties" then process all US counties
+            If cmbAwards.Items(cmbAwards.SelectedIndex).ToString.ToLower = "all us counties worked" Then
+                processAllCountiesWorked()
+            Else
+                ' addCounties must run first. processCounties only fills columns 1 to 4 of rows
+                ' already in the grid and never adds a row, so a county that addCounties did not list
+                ' stays out of the result.
+                addCounties(DataGridView1, stateAbbr(cmbAwards.Items(cmbAwards.SelectedIndex).ToString.ToLower))
+                DataGridView1.Refresh()
+                processCounties(stateAbbr(cmbAwards.Items(cmbAwards.SelectedIndex).ToString.ToLower))
+            End If
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
     End Sub
     Private Sub cmbAwards_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbAwards.SelectedIndexChanged
         configureGrid(cmbAwards.SelectedIndex)

@@ -51,19 +51,26 @@ Public Class frmEPC
         ' Configure the grid
         configureGrid()
 
-        ' Items(SelectedIndex) needs a selection; Populate_Awards selects index 0 at load.
-        Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
-            Case "WACPA - Worked All Continents PSK Awards"
-                ADIFTitle = "EPC - Worked all Continents"
-                processEpcContinents()
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            ' Items(SelectedIndex) needs a selection; Populate_Awards selects index 0 at load.
+            Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
+                Case "WACPA - Worked All Continents PSK Awards"
+                    ADIFTitle = "EPC - Worked all Continents"
+                    processEpcContinents()
 
-            Case "ESPANA - Spanish PSK Award Series"
-                ADIFTitle = "EPC - Spanish PSK Award Series"
-                processEpcEspana()
+                Case "ESPANA - Spanish PSK Award Series"
+                    ADIFTitle = "EPC - Spanish PSK Award Series"
+                    processEpcEspana()
 
-            Case Else
+                Case Else
 
-        End Select
+            End Select
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
 
     End Sub
 

@@ -56,82 +56,89 @@ Public Class frmIOTA
         ' matching only fills rows whose date is still empty.
         configureGrid()
 
-        ' Branches compare the selected item text. Under Option Compare Text the upper-case
-        ' literals and the ToLower forms below behave the same. Each branch ends the Sub after its
-        ' report.
-        If cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA ISLANDS OF THE WORLD" Then
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            ' Branches compare the selected item text. Under Option Compare Text the upper-case
+            ' literals and the ToLower forms below behave the same. Each branch ends the Sub after its
+            ' report.
+            If cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA ISLANDS OF THE WORLD" Then
 
-            writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAiotw", True)
-            processIOTAiotw()
-            Exit Sub
+                writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAiotw", True)
+                processIOTAiotw()
+                Exit Sub
 
-        ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA AFRICA" Then
+            ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA AFRICA" Then
 
-            writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAAfrica", True)
-            processIOTAAfrica()
-            Exit Sub
+                writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAAfrica", True)
+                processIOTAAfrica()
+                Exit Sub
 
-        ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA ANTARCTICA" Then
+            ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA ANTARCTICA" Then
 
-            writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAAntartica", True)
-            processIOTAAntartica()
-            Exit Sub
+                writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAAntartica", True)
+                processIOTAAntartica()
+                Exit Sub
 
-        ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA ASIA" Then
+            ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA ASIA" Then
 
-            writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAAsia", True)
-            processIOTAAsia()
-            Exit Sub
+                writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAAsia", True)
+                processIOTAAsia()
+                Exit Sub
 
-        ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA EUROPE" Then
+            ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA EUROPE" Then
 
-            writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAEurope", True)
-            processIOTAEurope()
-            Exit Sub
+                writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAEurope", True)
+                processIOTAEurope()
+                Exit Sub
 
-        ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA NORTH AMERICA" Then
+            ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA NORTH AMERICA" Then
 
-            writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTANa", True)
-            processIOTANa()
-            Exit Sub
+                writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTANa", True)
+                processIOTANa()
+                Exit Sub
 
-        ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA OCEANIA" Then
+            ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA OCEANIA" Then
 
-            writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAOceania", True)
-            processIOTAOceania()
-            Exit Sub
+                writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAOceania", True)
+                processIOTAOceania()
+                Exit Sub
 
-        ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA SOUTH AMERICA" Then
+            ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex) = "IOTA SOUTH AMERICA" Then
 
-            writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTASa", True)
-            processIOTASa()
-            Exit Sub
+                writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTASa", True)
+                processIOTASa()
+                Exit Sub
 
-        ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex).ToString.ToLower = "iota arctic isles" Then
+            ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex).ToString.ToLower = "iota arctic isles" Then
 
-            writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAArcticIsle", True)
-            processIOTAArcticIsle()
-            Exit Sub
+                writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAArcticIsle", True)
+                processIOTAArcticIsle()
+                Exit Sub
 
-        ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex).ToString.ToLower = "iota british isles" Then
+            ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex).ToString.ToLower = "iota british isles" Then
 
-            writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTABritishIsle", True)
-            processIOTABritishIsle()
-            Exit Sub
+                writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTABritishIsle", True)
+                processIOTABritishIsle()
+                Exit Sub
 
-        ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex).ToString.ToLower = "iota west indies" Then
+            ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex).ToString.ToLower = "iota west indies" Then
 
-            writeDebug("frmIOTA : btnProcess_Click : Execute -> processWestIndies", True)
-            processIOTAWestIndies()
-            Exit Sub
+                writeDebug("frmIOTA : btnProcess_Click : Execute -> processWestIndies", True)
+                processIOTAWestIndies()
+                Exit Sub
 
-        ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex).ToString.ToLower = "iota world diploma" Then
+            ElseIf cmbAwards.Items.Item(cmbAwards.SelectedIndex).ToString.ToLower = "iota world diploma" Then
 
-            writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAWorldDiploma", True)
-            processIOTAWorldDiploma()
-            Exit Sub
+                writeDebug("frmIOTA : btnProcess_Click : Execute -> processIOTAWorldDiploma", True)
+                processIOTAWorldDiploma()
+                Exit Sub
 
-        End If
+            End If
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
 
     End Sub
 

@@ -44,17 +44,24 @@ Public Class frmOMISS
         ADIFRecords = Nothing
         configureGrid()
 
-        Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
-            Case "OMISS Members"
-                processMembers()
-                ADIFTitle = "OMISS - Members"
-            Case "Worked All States"
-                processWAS()
-                ADIFTitle = "OMISS - Worked All States"
-            Case "WAS 5 Band", "WAS 6 Band", "WAS 7 Band"
-                processWASBands()
-                ADIFTitle = "OMISS - " & cmbAwards.Text
-        End Select
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
+                Case "OMISS Members"
+                    processMembers()
+                    ADIFTitle = "OMISS - Members"
+                Case "Worked All States"
+                    processWAS()
+                    ADIFTitle = "OMISS - Worked All States"
+                Case "WAS 5 Band", "WAS 6 Band", "WAS 7 Band"
+                    processWASBands()
+                    ADIFTitle = "OMISS - " & cmbAwards.Text
+            End Select
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
     End Sub
 
     Private Sub cmbAwards_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbAwards.SelectedIndexChanged

@@ -29,13 +29,20 @@ Public Class frmRAC
         ADIFRecords = Nothing
         configureGrid()
 
-        Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
-            Case "Canadaward" : processCanadaward()
-            Case "Provincial Capitals" : processProvincialCapitals()
-            Case "Seaway Award"
-            Case "Trans Canada"
-            Case "Worked All RAC" : processWARAC()
-        End Select
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
+                Case "Canadaward" : processCanadaward()
+                Case "Provincial Capitals" : processProvincialCapitals()
+                Case "Seaway Award"
+                Case "Trans Canada"
+                Case "Worked All RAC" : processWARAC()
+            End Select
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
 
     End Sub
 

@@ -37,17 +37,24 @@ Public Class frmSOTA
 
         configureGrid(cmbAwards.SelectedIndex)
 
-        ' Matching is on item text. Option Compare Text makes it case-insensitive, and the "X--"
-        ' placeholders fall through and do nothing.
-        Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            ' Matching is on item text. Option Compare Text makes it case-insensitive, and the "X--"
+            ' placeholders fall through and do nothing.
+            Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
 
-            Case "SOTA List"
+                Case "SOTA List"
 
-                processSOTAList()
+                    processSOTAList()
 
-            Case Else
+                Case Else
 
-        End Select
+            End Select
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
 
     End Sub
 

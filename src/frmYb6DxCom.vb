@@ -21,9 +21,16 @@ Public Class frmYb6DxCom
 
         configureGrid(cmbAwards.SelectedIndex)
 
-        If cmbAwards.SelectedItem = "President Award (3 Mode)" Then
-            processPresident3Mode()
-        End If
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            If cmbAwards.SelectedItem = "President Award (3 Mode)" Then
+                processPresident3Mode()
+            End If
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
 
     End Sub
 
