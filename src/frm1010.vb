@@ -1387,9 +1387,9 @@ Public Class frm1010
                 End If
 
                 ' configureOptions clears txtRecords for the WAS awards, so this only stops the
-                ' loop when the user has typed a limit. The row count stays fixed at the state
-                ' rows here, so a limit below that count ends the loop after the first record.
-                If Not txtRecords.Text = Nothing AndAlso (Val(txtRecords.Text) > 0 And (DataGridView1.Rows.Count > Val(txtRecords.Text))) Then
+                ' loop when the user has typed a limit. numTotalRecords counts the states filled,
+                ' so the fixed state rows do not count toward the limit.
+                If Not txtRecords.Text = Nothing AndAlso (Val(txtRecords.Text) > 0 And (numTotalRecords >= Val(txtRecords.Text))) Then
                     Exit While
                 End If
 
@@ -1462,7 +1462,7 @@ Public Class frm1010
 
             End If
 
-            If Not txtRecords.Text = Nothing AndAlso (Val(txtRecords.Text) > 0 And (DataGridView1.Rows.Count > Val(txtRecords.Text))) Then
+            If Not txtRecords.Text = Nothing AndAlso (Val(txtRecords.Text) > 0 And (numTotalRecords >= Val(txtRecords.Text))) Then
                 Exit While
             End If
 
@@ -1533,7 +1533,7 @@ Public Class frm1010
 
             End If
 
-            If Not txtRecords.Text = Nothing AndAlso (Val(txtRecords.Text) > 0 And (DataGridView1.Rows.Count > Val(txtRecords.Text))) Then
+            If Not txtRecords.Text = Nothing AndAlso (Val(txtRecords.Text) > 0 And (numTotalRecords >= Val(txtRecords.Text))) Then
                 Exit While
             End If
 
