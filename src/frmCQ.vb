@@ -443,7 +443,7 @@ Public Class frmCQ
                         System.Windows.Forms.Application.DoEvents()
 
                         If txtRecords.Text <> Nothing Then
-                            If Val(txtRecords.Text) > 0 And Me.DataGridView1.Rows.Count > (Val(txtRecords.Text)) Then
+                            If Val(txtRecords.Text) > 0 And recAdded >= (Val(txtRecords.Text)) Then
                                 ' Exit While leaves both the For and the While, so the limit check
                                 ' ends the whole scan.
                                 Exit While
