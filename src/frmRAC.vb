@@ -228,8 +228,8 @@ Public Class frmRAC
                 If txtRecords.Text <> Nothing Then
 
                     ' Val returns 0 for non-numeric text, so 0 turns the limit off. The limit is
-                    ' compared with the grid's row count.
-                    If Val(txtRecords.Text) > 0 And DataGridView1.Rows.Count > Val(txtRecords.Text) Then
+                    ' compared with the number of province rows filled.
+                    If Val(txtRecords.Text) > 0 And recordsMatched >= Val(txtRecords.Text) Then
                         Exit Do
                     End If
 
