@@ -79,6 +79,7 @@ Public Class frmYb6DxCom
         Dim foundRecords As Long = countRecords(False)
         Dim iRecords As Long = Nothing
         Dim rowCount As Long = 0
+        Dim iFilled As Long = 0
         Dim addRecord As Boolean = False
 
         ' Only contacts with a non-empty value in yb6dxField are read, and the form's filters are
@@ -103,6 +104,7 @@ Public Class frmYb6DxCom
                     ' Option Compare Text makes these mode tests case-insensitive. SSB, AM and FM
                     ' count as phone, CW stands alone, and every other mode falls to data/digital.
                     If rsRecord("COL_MODE") = "SSB" Or rsRecord("COL_MODE").ToString = "AM" Or rsRecord("COL_MODE").ToString = "FM" Then
+                        If String.IsNullOrEmpty(Convert.ToString(DataGridView1.Item(1, 0).Value)) Then iFilled += 1
                         DataGridView1.Item(1, 0).Value = rsRecord("COL_MODE").ToString
                         DataGridView1.Item(2, 0).Value = rsRecord("COL_QSO_DATE").ToString
                         DataGridView1.Item(3, 0).Value = rsRecord("COL_CALL").ToString
@@ -110,12 +112,14 @@ Public Class frmYb6DxCom
                         DataGridView1.Item(5, 0).Value = rsRecord("COL_BAND").ToString
                     Else
                         If rsRecord("COL_MODE") = "CW" Then
+                            If String.IsNullOrEmpty(Convert.ToString(DataGridView1.Item(1, 1).Value)) Then iFilled += 1
                             DataGridView1.Item(1, 1).Value = rsRecord("COL_MODE").ToString
                             DataGridView1.Item(2, 1).Value = rsRecord("COL_QSO_DATE").ToString
                             DataGridView1.Item(3, 1).Value = rsRecord("COL_CALL").ToString
                             DataGridView1.Item(4, 1).Value = rsRecord("COL_NAME").ToString
                             DataGridView1.Item(5, 1).Value = rsRecord("COL_BAND").ToString
                         Else
+                            If String.IsNullOrEmpty(Convert.ToString(DataGridView1.Item(1, 2).Value)) Then iFilled += 1
                             DataGridView1.Item(1, 2).Value = rsRecord("COL_MODE").ToString
                             DataGridView1.Item(2, 2).Value = rsRecord("COL_QSO_DATE").ToString
                             DataGridView1.Item(3, 2).Value = rsRecord("COL_CALL").ToString
@@ -134,10 +138,10 @@ Public Class frmYb6DxCom
                 End If
 
                 ' Blank text equals Nothing in VB and Val gives 0 for non-numeric text, so either
-                ' case means no limit. With a limit of 10 the loop stops once the grid holds 11
-                ' rows.
+                ' case means no limit. The three mode rows are already listed, so the limit is
+                ' compared with the number of them filled in.
                 If txtRecords.Text <> Nothing And Val(txtRecords.Text) > 0 Then
-                    If DataGridView1.Rows.Count > Val(txtRecords.Text) Then
+                    If iFilled >= Val(txtRecords.Text) Then
                         Exit Do
                     End If
                 End If
