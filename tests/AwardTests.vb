@@ -273,7 +273,12 @@ Public Class AwardTests
     <Fact>
     Public Sub AacAwards()
         StartLog(False)
-        Check(Open(Function(m) m.AsianAfricanConferenceToolStripMenuItem, Function() AT.Forms.frmAAC),
+        Dim frm As Form = Open(Function(m) m.AsianAfricanConferenceToolStripMenuItem, Function() AT.Forms.frmAAC)
+        Dim allBandAllMode As String = "Japan | JA | JA1ZZ | 2020-01-09 | 09:00 | 17M | PSK31" & vbLf & "South Africa | ZS | ZS6AA | 2020-01-10 | 10:00 | 12M | CW" & vbLf & "India | VU |  |  |  |  | "
+        ' A limit of 2 stops once two of the three listed countries are filled.
+        Assert.Equal(allBandAllMode, Process(frm, "All Band All Mode", Sub() CType(frm, frmAAC).txtRecords.Text = "2"))
+        Ui.Run(Sub() CType(frm, frmAAC).txtRecords.Text = "")
+        Check(frm,
               {"All Band All Mode", "Japan | JA | JA1ZZ | 2020-01-09 | 09:00 | 17M | PSK31", "South Africa | ZS | ZS6AA | 2020-01-10 | 10:00 | 12M | CW", "India | VU |  |  |  |  | "},
               {"All Band CW", "Japan | JA |  |  |  |  | ", "South Africa | ZS | ZS6AA | 2020-01-10 | 10:00 | 12M | CW", "India | VU |  |  |  |  | "},
               {"All Band Digital", "Japan | JA | JA1ZZ | 2020-01-09 | 09:00 | 17M | PSK31", "South Africa | ZS |  |  |  |  | ", "India | VU |  |  |  |  | "},

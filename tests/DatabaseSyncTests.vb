@@ -17,12 +17,14 @@ Public Class DatabaseSyncTests
         Dim db As String = NewDb("aclog.mdb",
             Table("tblContacts", "fldCall fldAge fldBand fldCheck fldComments fldClass fldContestID fldContinent fldCountryDXCC fldCountryWorked fldCountyR fldCountyS fldCQZone fldFists fldFrequency fldGridR fldGridS fldIOTA fldITUZone fldMode fldNameR fldNameS fldOther1 fldOther2 fldOther3 fldOther4 fldOther5 fldOther6 fldOther7 fldOther8 fldPower fldPrecedence fldPrefix fldPropMode fldSatName fldState fldTenTen fldDateStr fldTimeOnStr fldTimeOffStr fldQSLConfByR fldQSLConfByS"),
             "INSERT INTO tblContacts (fldCall, fldBand, fldMode, fldCountryWorked, fldFrequency, fldDateStr, fldTimeOnStr, fldTimeOffStr, fldCQZone, fldQSLConfByR) VALUES ('K1ABC', '20', 'SSB', 'United States', '14.074', '2021/03/07', '14:32', '14:40', '5', 'CL')",
-            "INSERT INTO tblContacts (fldCall, fldBand, fldMode, fldCountryWorked, fldFrequency, fldDateStr, fldTimeOnStr, fldTimeOffStr) VALUES ('DL1XYZ', '40', 'CW', 'Germany', '7.010', '2020/12/31', '23:59', '00:05')",
+            "INSERT INTO tblContacts (fldCall, fldBand, fldMode, fldCountryWorked, fldFrequency, fldDateStr, fldTimeOnStr, fldTimeOffStr, fldComments) VALUES ('DL1XYZ', '40', 'CW', 'Germany', '7.010', '2020/12/31', '23:59', '00:05', 'Hauptstr. 1-Berlin')",
             "INSERT INTO tblContacts (fldCall, fldBand, fldMode, fldDateStr, fldTimeOnStr) VALUES ('JA1AAA', '15', 'FT8', '2019/01/02', '09:05')")
-        Ui.StartWithLog("ACLog")
+        Ui.StartWithLog("ACLog", "ACLog Comment as Address", "yes")
         Ui.OpenLog(db)
         Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|090500|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|United States")
         Assert.Equal({"14.074"}, Ui.Contacts("COL_FREQ", "K1ABC"))
+        ' The comment's parts, one a line, are the address.
+        Assert.Equal({"Hauptstr. 1" & vbCrLf & "Berlin"}, Ui.Contacts("COL_ADDRESS", "DL1XYZ"))
     End Sub
 
     <Fact>
@@ -97,7 +99,7 @@ Public Class DatabaseSyncTests
             Table("MLog", "Date Time Call RSTOut RSTIn Mode Power QTH Prefix Country QSLVia QSLSent=0 QSLRcvd=0 Name Notes Grid IOTA County State TimeOff SatelliteName SatelliteMode LOTWSent LOTWRCVD eQSLSent eQSLRcvd Frequency"),
             "INSERT INTO MLog (Date, Time, Call, Mode, Country, Frequency, TimeOff, QSLSent) VALUES ('20210307', '1432', 'K1ABC', 'SSB', 'United States', 14.25, '1440', 20210310)",
             "INSERT INTO MLog (Date, Time, Call, Mode, Country, Frequency, TimeOff) VALUES ('20201231', '2359', 'DL1XYZ', 'CW', 'Germany', 7.01, '0005')",
-            "INSERT INTO MLog (Date, Time, Call, Mode, Frequency) VALUES ('20190102', '0905', 'JA1AAA', 'FT8', 21.074)")
+            "INSERT INTO MLog (Date, Time, Call, Mode, Frequency, QSLSent, QSLRcvd) VALUES ('20190102', '0905', 'JA1AAA', 'FT8', 21.074, NULL, NULL)")
         Ui.StartWithLog("XMLog")
         Ui.OpenLog(db)
         Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|090500|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|United States")
