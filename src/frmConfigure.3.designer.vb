@@ -1,4 +1,0 @@
-Partial Class frmConfigure
-    Inherits System.Windows.Forms.Form
-
-End Class
