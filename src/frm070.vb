@@ -1378,7 +1378,7 @@ Public Class frm070
     End Sub
 
     ''' <summary>
-    ''' Maple Leaf fills each province row once, using SearchExistingState to find rows still empty.
+    ''' Maple Leaf fills each province row once, using NoOpenRowForState to find rows still empty.
     ''' </summary>
     Private Sub processMapleLeaf()
         Dim sSQL As String = Nothing
@@ -1406,7 +1406,7 @@ Public Class frm070
                 Dim tTime As String = odbcReader("COL_TIME_ON")
 
                 'Check to see if State Exists already
-                If SearchExistingState(odbcReader("COL_STATE").ToString) = False Then
+                If NoOpenRowForState(odbcReader("COL_STATE").ToString) = False Then
                     bResult = True
                 End If
 
@@ -2084,7 +2084,7 @@ Public Class frm070
     End Sub
 
     ''' <summary>
-    ''' Lower 48 fills each state row once from DXCC '291' contacts, using SearchExistingState to
+    ''' Lower 48 fills each state row once from DXCC '291' contacts, using NoOpenRowForState to
     ''' find rows still empty.
     ''' </summary>
     Private Sub processLower48()
@@ -2115,7 +2115,7 @@ Public Class frm070
             Dim tTime As String = odbcReader("COL_TIME_ON")
 
             'Check to see if State Exists already
-            If SearchExistingState(odbcReader("COL_STATE").ToString) = False Then
+            If NoOpenRowForState(odbcReader("COL_STATE").ToString) = False Then
                 bResult = True
             End If
 
@@ -2412,10 +2412,9 @@ Public Class frm070
     ''' <summary>
     ''' Returns False when some row has strState in column 0 and an empty column 2 (the Time On
     ''' cell), which tells the caller that row may still be filled. It returns True when the state
-    ''' has no row or its row is already filled. The name reads the other way round, so callers test
-    ''' for False.
+    ''' has no row or its row is already filled, so callers test for False.
     ''' </summary>
-    Private Function SearchExistingState(strState As String) As Boolean
+    Private Function NoOpenRowForState(strState As String) As Boolean
         Dim bResult As Boolean
 
         Dim strQSO_DATE As String = Nothing
@@ -2440,7 +2439,7 @@ Public Class frm070
 
 END_FUNCTION:
 
-        SearchExistingState = bResult
+        NoOpenRowForState = bResult
     End Function
 
     Private Sub txtRecords_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs)

@@ -1355,7 +1355,7 @@ Public Class frm1010
 
                 okToAdd = False
 
-                If Not SearchExistingState(odbcDR("COL_STATE").ToString) Then
+                If Not NoOpenRowForState(odbcDR("COL_STATE").ToString) Then
                     okToAdd = True
                 End If
 
@@ -1437,7 +1437,7 @@ Public Class frm1010
 
             okToAdd = False
 
-            If Not SearchExistingState(odbcDR("COL_STATE").ToString) Then
+            If Not NoOpenRowForState(odbcDR("COL_STATE").ToString) Then
                 okToAdd = True
             End If
 
@@ -1507,14 +1507,14 @@ Public Class frm1010
 
             okToAdd = False
 
-            If Not SearchExistingState(odbcDR("COL_STATE").ToString) Then
+            If Not NoOpenRowForState(odbcDR("COL_STATE").ToString) Then
                 okToAdd = True
             End If
 
             If okToAdd = True Then
 
                 For I As Integer = 0 To 49
-                    ' For this award column 1 holds the VP number. SearchExistingState treats a
+                    ' For this award column 1 holds the VP number. NoOpenRowForState treats a
                     ' blank column 1 as "state still open", so the VP number must always be
                     ' written when a state is claimed.
                     If DataGridView1.Item(0, I).Value.ToString.Trim = odbcDR("COL_STATE").ToString.Trim Then
@@ -1801,7 +1801,7 @@ Public Class frm1010
     ''' the state and whose column 1 is still blank. The WAS routines fill column 1 when they claim
     ''' a state, so the first accepted contact for each state wins.
     ''' </summary>
-    Private Function SearchExistingState(ByVal strState As String) As Boolean
+    Private Function NoOpenRowForState(ByVal strState As String) As Boolean
 
         Dim strString As String = Nothing
 

@@ -270,12 +270,12 @@ Public Class frmARRL
                 addRecord = False
                 Dim bDate As String = sqlReader("COL_QSO_DATE")
                 'check the output to see if the field already exists
-                If SearchExistingState(sqlReader("COL_STATE").ToString) = False Then
+                If NoOpenRowForState(sqlReader("COL_STATE").ToString) = False Then
                     addRecord = True
                 End If
 
 
-                ' SearchExistingState returns False only for a listed state whose call cell is
+                ' NoOpenRowForState returns False only for a listed state whose call cell is
                 ' still empty. So the first contact read for each state is kept and later ones are
                 ' ignored. The query has no ORDER BY, so which contact comes first depends on the
                 ' driver's row order.
@@ -952,7 +952,7 @@ Public Class frmARRL
     ''' state that is already filled, or not in the grid, returns True, so contacts from unlisted
     ''' states are never added.
     ''' </summary>
-    Private Function SearchExistingState(strState As String) As Boolean
+    Private Function NoOpenRowForState(strState As String) As Boolean
         'search output to see if field exists
         Dim rowNumber As Integer
         Dim tRecords As String = Nothing

@@ -566,7 +566,7 @@ Public Class frmCQ
     ''' Returns False when a row for this state still has an empty column 2, and True when no such
     ''' open row exists.
     ''' </summary>
-    Private Function SearchExistingState(strState As String) As Boolean
+    Private Function NoOpenRowForState(strState As String) As Boolean
 
         'Search for Existing record...
 

@@ -940,7 +940,7 @@ Public Class frmEPC
         txtRecords.Clear()
     End Sub
 
-    Private Function SearchExistingState(strState As String) As Boolean
+    Private Function NoOpenRowForState(strState As String) As Boolean
         ' ===============================================================================================
         ' Lookup existing state is unworked - Read through the grid - If state found then check to see
         ' if the column 2 has a value.  If it has one then don't add it.

@@ -889,7 +889,7 @@ Public Class frmGeneral
         End If
     End Sub
 
-    Private Function SearchExistingState(strState As String) As Boolean
+    Private Function NoOpenRowForState(strState As String) As Boolean
         Dim i As Integer
         Dim value1 As String
 

@@ -86,7 +86,7 @@ Public Class frmRAC
                 DataGridView1.Columns.Add("band", "Band")
                 DataGridView1.Columns.Add("mode", "Mode")
                 DataGridView1.Columns.Add("date", "Date")
-                ' processCanadaward and SearchExistingState match COL_STATE against column 0 of
+                ' processCanadaward and NoOpenRowForState match COL_STATE against column 0 of
                 ' these rows, so column 0 must hold the province code.
                 addProvinces(DataGridView1)
 
@@ -188,7 +188,7 @@ Public Class frmRAC
                 Dim theDate As String = dr("COL_QSO_DATE")
 
                 ' check whether the state still needs a contact
-                If Not SearchExistingState(dr("COL_STATE").ToString) Then
+                If Not NoOpenRowForState(dr("COL_STATE").ToString) Then
                     foundEntry = True
                 End If
 
@@ -574,7 +574,7 @@ Public Class frmRAC
     ''' Returns False only when the state has a row whose band cell is still empty, that is, when it
     ''' still needs a contact. A state that is already filled, or has no row, returns True.
     ''' </summary>
-    Private Function SearchExistingState(ByVal strState As String) As Boolean
+    Private Function NoOpenRowForState(ByVal strState As String) As Boolean
 
         Dim curBand As String = Nothing
 

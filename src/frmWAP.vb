@@ -226,7 +226,7 @@ Public Class frmWAP
         Return False
     End Function
 
-    Private Function SearchExistingState(strState As String) As Boolean
+    Private Function NoOpenRowForState(strState As String) As Boolean
         Dim cntyEnd As String = Nothing
         Dim r As Integer = 0
 

@@ -262,7 +262,7 @@ Public Class frmYb6DxCom
     ''' meaning the state is not yet filled. No match also returns True. The loop stops one short of
     ''' the last row to skip the new-row line.
     ''' </summary>
-    Private Function SearchExistingState(strState As String) As Boolean
+    Private Function NoOpenRowForState(strState As String) As Boolean
         Dim i As Integer = Nothing
         Dim existingState As String = Nothing
 
