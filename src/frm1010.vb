@@ -1721,7 +1721,7 @@ Public Class frm1010
 
     End Sub
 
-    Private Sub frmMain_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
+    Private Sub frm1010_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
 
         If Me.WindowState <> FormWindowState.Minimized Then
 

@@ -294,7 +294,7 @@ Public Class frmCountyHunter
     ''' (width 120), Band at 140, Mode at 270, Power at 400 (width 150), QSL at 560 and Operator at
     ''' 700.
     ''' </summary>
-    Private Sub frmCountryHunter_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub frmCountyHunter_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         If Not Me.WindowState = FormWindowState.Minimized Then
             'Maximized or normal
             'Top Groupboxes

@@ -850,7 +850,7 @@ Public Class frmEPC
     ''' Lays out the form by hand on every resize. Skipped while minimized, so the grid is not sized
     ''' from the minimized window's dimensions.
     ''' </summary>
-    Private Sub frmMain_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
+    Private Sub frmEPC_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
         ' ===============================================================================================
         ' Capture the Form resizings
         ' ===============================================================================================

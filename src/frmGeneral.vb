@@ -813,7 +813,7 @@ Public Class frmGeneral
         drLocal.Close()
     End Sub
 
-    Private Sub frmMain_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
+    Private Sub frmGeneral_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
         ' No layout is done while minimized; sizes below are derived from the form size.
         If Me.WindowState = FormWindowState.Minimized Then
         Else

@@ -471,7 +471,7 @@ Public Class frmRAC
 
     End Sub
 
-    Private Sub frmMain_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub frmRAC_Resize(sender As Object, e As EventArgs) Handles Me.Resize
 
         ' A minimized form reports a very small size, and the offsets below would then give a
         ' negative grid height.

@@ -172,7 +172,7 @@ Public Class frmYb6DxCom
     ''' order. groupQSL is not moved and keeps its designer position, which groupOperator is placed
     ''' against.
     ''' </summary>
-    Private Sub frmTemplate_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub frmYb6DxCom_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         If Me.WindowState <> FormWindowState.Minimized Then
             DataGridView1.Top = 100
             ' A form 800 high leaves the grid 650 high, starting 100 from the top.
@@ -570,7 +570,7 @@ Public Class frmYb6DxCom
     ''' The form is shown and maximized before the awards are filled, so the grid is built at its
     ''' resized width.
     ''' </summary>
-    Private Sub frmTemplate_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmYb6DxCom_Load(sender As Object, e As EventArgs) Handles Me.Load
         setMainMenu("template")
         Me.Show()
         Me.WindowState = FormWindowState.Maximized
