@@ -103,20 +103,20 @@ Partial Public Class frmLoadDatabase
                         Dim tempFields(1000) As String
                         Dim fldCount As Short = 0
 
-                        Dim intDXCC As Boolean = False
+                        Dim foundDXCC As Boolean = False
                         Dim strDXCC As String = Nothing
-                        Dim intCntry As Boolean = False
+                        Dim foundCountry As Boolean = False
                         Dim strCntry As String = Nothing
-                        Dim intFreq As Boolean = False
+                        Dim foundFreq As Boolean = False
                         Dim strFreq As String = Nothing
-                        Dim intBand As Boolean = False
+                        Dim foundBand As Boolean = False
                         Dim strBand As String = Nothing
                         Dim tmpQSODate As String = Nothing
-                        Dim intOQSODate As Boolean = False
+                        Dim foundQsoDate As Boolean = False
                         Dim tmpQSOTime As String = Nothing
-                        Dim intOQSOTime As Boolean = False
+                        Dim foundTimeOn As Boolean = False
                         Dim tmpQSOTimeOff As String = Nothing
-                        Dim intOQSOTimeOff As Boolean = False
+                        Dim foundTimeOff As Boolean = False
                         Dim tmpField As String = Nothing
                         Dim tmpValue As String = Nothing
                         Dim tmpLength As String = Nothing
@@ -172,16 +172,16 @@ Partial Public Class frmLoadDatabase
                                 If tmpField.Substring(4).ToUpper = "CALL" Then tmpcall = tmpValue
                                 ' Date, times, frequency and band set validAppBand, so the generic
                                 ' branch below skips them and they are added once, after the loop.
-                                If tmpField.Substring(4).ToUpper = "QSO_DATE" Then tmpQSODate = tmpValue : intOQSODate = True : validAppBand = True
+                                If tmpField.Substring(4).ToUpper = "QSO_DATE" Then tmpQSODate = tmpValue : foundQsoDate = True : validAppBand = True
                                 If tmpField.Substring(4).ToUpper = "TIME_ON" Then
                                     writeDebug("frmLoadDatabase : syncLOTWFile : Found TIME_ON", True)
-                                    tmpQSOTime = tmpValue : intOQSOTime = True : validAppBand = True
+                                    tmpQSOTime = tmpValue : foundTimeOn = True : validAppBand = True
                                 End If
-                                If tmpField.Substring(4).ToUpper = "TIME_OFF" Then tmpQSOTimeOff = tmpValue : intOQSOTimeOff = True : validAppBand = True
-                                If tmpField.Substring(4).ToUpper = "DXCC" Then intDXCC = True : strDXCC = tmpValue
-                                If tmpField.Substring(4).ToUpper = "COUNTRY" Then intCntry = True : strCntry = tmpValue
-                                If tmpField.Substring(4).ToUpper = "FREQ" Then intFreq = True : strFreq = tmpValue : validAppBand = True
-                                If tmpField.Substring(4).ToUpper = "BAND" Then intBand = True : strBand = checkBand(tmpValue) : validAppBand = True
+                                If tmpField.Substring(4).ToUpper = "TIME_OFF" Then tmpQSOTimeOff = tmpValue : foundTimeOff = True : validAppBand = True
+                                If tmpField.Substring(4).ToUpper = "DXCC" Then foundDXCC = True : strDXCC = tmpValue
+                                If tmpField.Substring(4).ToUpper = "COUNTRY" Then foundCountry = True : strCntry = tmpValue
+                                If tmpField.Substring(4).ToUpper = "FREQ" Then foundFreq = True : strFreq = tmpValue : validAppBand = True
+                                If tmpField.Substring(4).ToUpper = "BAND" Then foundBand = True : strBand = checkBand(tmpValue) : validAppBand = True
 
                                 'Adjust for this stupid Field
                                 If tmpField.Substring(4) = "APP_LOTW_2XQSL" Then
@@ -220,11 +220,11 @@ Partial Public Class frmLoadDatabase
                         ' Only the missing one of DXCC or country is derived. If both are present
                         ' they were already added by the field loop, and if both are absent
                         ' nothing is added.
-                        If intDXCC = False And intCntry = True Then
+                        If foundDXCC = False And foundCountry = True Then
                             fldList = fldList & ",COL_DXCC"
                             valList = valList & ",?"
                             prmList.Add(getDXCC(strCntry))
-                        ElseIf intDXCC = True And intCntry = False Then
+                        ElseIf foundDXCC = True And foundCountry = False Then
                             fldList = fldList & ",COL_COUNTRY"
                             valList = valList & ",?"
                             prmList.Add(CType(getCountry(strDXCC), String))
@@ -232,7 +232,7 @@ Partial Public Class frmLoadDatabase
 
                         ' A frequency with no band gets its band derived from it. A band with no
                         ' frequency gets a frequency only when appBandtoFreq is set.
-                        If intBand = False And intFreq = True Then
+                        If foundBand = False And foundFreq = True Then
                             fldList = fldList & ",COL_FREQ"
                             valList = valList & ",?"
                             prmList.Add(formatFrequency(strFreq))
@@ -240,7 +240,7 @@ Partial Public Class frmLoadDatabase
                             valList = valList & ",?"
                             prmList.Add(freqToBand(strFreq))
 
-                        ElseIf intBand = True And intFreq = False And appBandtoFreq = True Then
+                        ElseIf foundBand = True And foundFreq = False And appBandtoFreq = True Then
                             fldList = fldList & ",COL_FREQ"
                             valList = valList & ",?"
                             prmList.Add(formatFrequency(bandToFreq("0", strBand)))
@@ -264,23 +264,23 @@ Partial Public Class frmLoadDatabase
 
                         ' A QSO_DATE with no TIME_ON gets the time "0". TIME_ON and TIME_OFF are
                         ' written only when QSO_DATE is present.
-                        If intOQSODate = True And intOQSOTime = True Then
+                        If foundQsoDate = True And foundTimeOn = True Then
                             fldList = fldList & ",COL_QSO_DATE,COL_TIME_ON"
                             valList = valList & ",?,?"
                             prmList.Add(tmpQSODate)
                             prmList.Add(tmpQSOTime)
-                        ElseIf intOQSODate = True And intOQSOTime = False Then
+                        ElseIf foundQsoDate = True And foundTimeOn = False Then
                             fldList = fldList & ",COL_QSO_DATE,COL_TIME_ON"
                             valList = valList & ",?,?"
                             prmList.Add(tmpQSODate)
                             prmList.Add("0")
                         End If
 
-                        If intOQSODate = True And intOQSOTimeOff = True Then
+                        If foundQsoDate = True And foundTimeOff = True Then
                             fldList = fldList & ",COL_TIME_OFF"
                             valList = valList & ",?"
                             prmList.Add(tmpQSOTimeOff)
-                        ElseIf intOQSODate = True And intOQSOTimeOff = False Then
+                        ElseIf foundQsoDate = True And foundTimeOff = False Then
                             fldList = fldList & ",COL_TIME_OFF"
                             valList = valList & ",?"
                             prmList.Add(0)
