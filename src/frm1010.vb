@@ -1918,9 +1918,9 @@ Public Class frm1010
     End Sub
     Private Sub txtRecords_KeyPress(sender As Object, e As KeyPressEventArgs)
 
-        ' Accepts only digits and backspace (Chr(8)), so the records box holds a whole number or
+        ' Accepts only digits and backspace (vbBack), so the records box holds a whole number or
         ' nothing.
-        If ("0123456789" & Chr(8)).IndexOf(e.KeyChar) = -1 Then
+        If ("0123456789" & vbBack).IndexOf(e.KeyChar) = -1 Then
             e.Handled = True
         End If
     End Sub

@@ -588,8 +588,8 @@ Public Class frmCQ
 
     Private Sub txtRecords_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtRecords.KeyPress
 
-        ' Only digits and backspace (Chr(8)) are accepted, so Val reads a plain count.
-        If InStr("0123456789" & Chr(8), e.KeyChar) = 0 Then e.Handled = True
+        ' Only digits and backspace (vbBack) are accepted, so Val reads a plain count.
+        If InStr("0123456789" & vbBack, e.KeyChar) = 0 Then e.Handled = True
 
     End Sub
 
