@@ -251,7 +251,7 @@ Partial Public Class frmLoadDatabase
                             sqlFields = sqlFields + ",COL_FREQ"
                             sqlValues = sqlValues & "," & formatFrequency(found_FreqValue)
                             sqlFields = sqlFields + ",COL_BAND"
-                            sqlValues = sqlValues & ",'" & fixString(CStr(freqToBand(found_FreqValue))) & "'"
+                            sqlValues = sqlValues & ",'" & fixString(freqToBand(found_FreqValue)) & "'"
 
                         ElseIf found_Band = True And found_Freq = False And appBandtoFreq = True Then
                             sqlFields = sqlFields + ",COL_FREQ"

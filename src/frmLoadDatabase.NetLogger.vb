@@ -217,14 +217,14 @@ Partial Public Class frmLoadDatabase
                                         Else ' string or other text format
                                             ' Lets see if we have a match for user defined field and 
                                             ' substitute match to that field
-                                            If adifField.Substring(4).ToString.ToLower() = "app_netlogger_club" Then ' User Defined 0 = Club Award
+                                            If adifField.Substring(4).ToLower() = "app_netlogger_club" Then ' User Defined 0 = Club Award
                                                 sqlValues &= ",'" & fixString(adifFieldValue) & "'"
                                                 sqlFields &= ",COL_USER_DEFINED_0"
-                                            ElseIf adifField.Substring(4).ToString.ToLower() = "app_netlogger_clubmemberid" Then ' User Defined 1 = Club Member ID
+                                            ElseIf adifField.Substring(4).ToLower() = "app_netlogger_clubmemberid" Then ' User Defined 1 = Club Member ID
 
                                                 sqlValues &= ",'" & fixString(adifFieldValue) & "'"
                                                 sqlFields &= ",COL_USER_DEFINED_1"
-                                            ElseIf adifField.Substring(4).ToString.ToLower() = "app_netlogger_net" Then ' User Defined 2 = Net Award 
+                                            ElseIf adifField.Substring(4).ToLower() = "app_netlogger_net" Then ' User Defined 2 = Net Award 
                                                 sqlValues &= ",'" & fixString(adifFieldValue) & "'"
                                                 sqlFields &= ",COL_USER_DEFINED_2"
                                             Else ' None of the above

@@ -26,7 +26,6 @@ Partial Public Class frmLoadDatabase
             Dim contactData As String = Nothing
             Dim table(1000) As String
             Dim rowCount As Integer
-            Dim connString As Object
 
             Dim sqlCmd As OdbcCommand
             Dim sqlReader As OdbcDataReader
@@ -36,10 +35,8 @@ Partial Public Class frmLoadDatabase
 
             strDsn = "DSN=" & dbDSN(i) & ";UID=" & dbUID(i) & ";PWD=" & dbPass(i) & ";"
 
-            connString = strDsn
-
             Try
-                tempConn = New OdbcConnection(CStr(connString))
+                tempConn = New OdbcConnection(strDsn)
                 tempConn.Open()
             Catch ex As Exception
                 writeDebug(ex.Message, True)
@@ -294,7 +291,7 @@ Partial Public Class frmLoadDatabase
                     ' CInt rounds to the nearest whole number, sending halves to the even
                     ' neighbour (2.5 becomes 2, 100.6 becomes 101). A value too large for Integer
                     ' throws, which the outer Catch turns into the end of the load.
-                    newSql = newSql & (CStr(CInt(fixPower(Val(sqlReader("COL_TX_PWR").ToString)))) & ",'" &
+                    newSql = newSql & (CStr(fixPower(Val(sqlReader("COL_TX_PWR").ToString))) & ",'" &
                                        fixString(sqlReader("COL_WEB").ToString) & "'," &
                                        "'" & fixString(sqlReader("COL_USER_DEFINED_0").ToString) & "','" &
                                        fixString(sqlReader("COL_USER_DEFINED_1").ToString) & "'," &

@@ -254,7 +254,7 @@ Partial Module modMain
                         writeDebug("modMain : getControlValue : " & controlName & " = " & grpCtrl.Name, True)
                         If TypeOf grpCtrl Is TextBox Then
                             writeDebug("modMain : getControlValue : " & grpCtrl.Name & " -> " & grpCtrl.Text, True)
-                            Return CStr(grpCtrl.Text.ToString)
+                            Return grpCtrl.Text
                         ElseIf TypeOf grpCtrl Is ComboBox Then
                             Return grpCtrl.Text
                         ElseIf TypeOf grpCtrl Is CheckBox Then

@@ -77,7 +77,7 @@ Public Class versionCheck
             'This converts the latest version taken from the downloaded version text
             'file into a workable integer. it turns A.0.0.0
             'into a string, then into a workable integer.
-            If CInt(CStr(atLatest(0).Replace(".", ""))) > thisVer Then
+            If CInt(atLatest(0).Replace(".", "")) > thisVer Then
                 ' Remote versions are compared with dots removed, so the file must pad like the
                 ' local number. "1.02.05" gives 10205, but "1.2.5" gives 125 and never counts as
                 ' newer.
@@ -93,7 +93,7 @@ Public Class versionCheck
                     .lblUpdate.Text = "An update is available!" & vbNewLine & templ
                     .btnUpdate.Visible = True
                 End With
-            ElseIf CInt(CStr(atLatest(1).Replace(".", ""))) > CInt(supportVersion.Replace(".", "")) Then
+            ElseIf CInt(atLatest(1).Replace(".", "")) > CInt(supportVersion.Replace(".", "")) Then
                 With frmSplash
                     .lblUpdate.ForeColor = Color.Red
                     .lblUpdate.Text = "An update is available for the support files!" & vbNewLine
