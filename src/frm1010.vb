@@ -125,60 +125,67 @@ Public Class frm1010
         ' skip Rows.Clear, because configureGrid has just added their fixed rows.
         configureGrid()
 
-        Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
-            Case "Bar Awards"
-                DataGridView1.Rows.Clear()
-                processBar()
-                ADIFTitle = "10-10 - Bar"
-            Case "Continents Award"
-                processContinents()
-                ADIFTitle = "10-10 - Worked all Continents"
-            Case "Counties Award"
-                DataGridView1.Rows.Clear()
-                processCounties()
-                ADIFTitle = "10-10 - US Counties"
-            Case "Countries Award"
-                DataGridView1.Rows.Clear()
-                processCountries()
-                ADIFTitle = "10-10 - Countries"
-            Case "CW Award"
-                DataGridView1.Rows.Clear()
-                processCW()
-                ADIFTitle = "10-10 - CW Award"
-            Case "Digital Award"
-                DataGridView1.Rows.Clear()
-                processDigital()
-                ADIFTitle = "10-10 - Digital Award"
-            Case "Mobile Contact Award"
-                DataGridView1.Rows.Clear()
-                processMobile()
-                ADIFTitle = "10-10 - Mobile Contact Award"
-            Case "Mobile WAS Award"
-                processMobileWAS()
-                ADIFTitle = "10-10 - Mobile WAS"
-            Case "OM/XYL Award"
-                ADIFTitle = "10-10 - OM/XYL"
-            Case "WPX (Prefix) Award"
-                DataGridView1.Rows.Clear()
-                processWPX()
-                ADIFTitle = "10-10 - WPX Award"
-            Case "VP Contact Award"
-                DataGridView1.Rows.Clear()
-                processVPBar()
-                ADIFTitle = "10-10 - VP Contact Award"
-            Case "VP Worked All States (WAS) Award"
-                processVPWAS()
-                ADIFTitle = "10-10 - VP Worked All States"
-            Case "Worked All States (WAS) Award"
-                processWAS()
-                ADIFTitle = "10-10 - Worked All States"
-            Case "Meet the Volunteers"
-                processMeetVol()
-                ADIFTitle = "10-10 - Meet the Volunteers"
-            Case "Anniversary QSO Party"
-                processAnniversary()
-                ADIFTitle = "10-10 - Anniversary QSO Party"
-        End Select
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
+                Case "Bar Awards"
+                    DataGridView1.Rows.Clear()
+                    processBar()
+                    ADIFTitle = "10-10 - Bar"
+                Case "Continents Award"
+                    processContinents()
+                    ADIFTitle = "10-10 - Worked all Continents"
+                Case "Counties Award"
+                    DataGridView1.Rows.Clear()
+                    processCounties()
+                    ADIFTitle = "10-10 - US Counties"
+                Case "Countries Award"
+                    DataGridView1.Rows.Clear()
+                    processCountries()
+                    ADIFTitle = "10-10 - Countries"
+                Case "CW Award"
+                    DataGridView1.Rows.Clear()
+                    processCW()
+                    ADIFTitle = "10-10 - CW Award"
+                Case "Digital Award"
+                    DataGridView1.Rows.Clear()
+                    processDigital()
+                    ADIFTitle = "10-10 - Digital Award"
+                Case "Mobile Contact Award"
+                    DataGridView1.Rows.Clear()
+                    processMobile()
+                    ADIFTitle = "10-10 - Mobile Contact Award"
+                Case "Mobile WAS Award"
+                    processMobileWAS()
+                    ADIFTitle = "10-10 - Mobile WAS"
+                Case "OM/XYL Award"
+                    ADIFTitle = "10-10 - OM/XYL"
+                Case "WPX (Prefix) Award"
+                    DataGridView1.Rows.Clear()
+                    processWPX()
+                    ADIFTitle = "10-10 - WPX Award"
+                Case "VP Contact Award"
+                    DataGridView1.Rows.Clear()
+                    processVPBar()
+                    ADIFTitle = "10-10 - VP Contact Award"
+                Case "VP Worked All States (WAS) Award"
+                    processVPWAS()
+                    ADIFTitle = "10-10 - VP Worked All States"
+                Case "Worked All States (WAS) Award"
+                    processWAS()
+                    ADIFTitle = "10-10 - Worked All States"
+                Case "Meet the Volunteers"
+                    processMeetVol()
+                    ADIFTitle = "10-10 - Meet the Volunteers"
+                Case "Anniversary QSO Party"
+                    processAnniversary()
+                    ADIFTitle = "10-10 - Anniversary QSO Party"
+            End Select
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
 
     End Sub
 
@@ -1348,7 +1355,7 @@ Public Class frm1010
 
                 okToAdd = False
 
-                If Not SearchExistingState(odbcDR("COL_STATE").ToString) Then
+                If Not NoOpenRowForState(odbcDR("COL_STATE").ToString) Then
                     okToAdd = True
                 End If
 
@@ -1380,9 +1387,9 @@ Public Class frm1010
                 End If
 
                 ' configureOptions clears txtRecords for the WAS awards, so this only stops the
-                ' loop when the user has typed a limit. The row count stays fixed at the state
-                ' rows here, so a limit below that count ends the loop after the first record.
-                If Not txtRecords.Text = Nothing AndAlso (Val(txtRecords.Text) > 0 And (DataGridView1.Rows.Count > Val(txtRecords.Text))) Then
+                ' loop when the user has typed a limit. numTotalRecords counts the states filled,
+                ' so the fixed state rows do not count toward the limit.
+                If Not txtRecords.Text = Nothing AndAlso (Val(txtRecords.Text) > 0 And (numTotalRecords >= Val(txtRecords.Text))) Then
                     Exit While
                 End If
 
@@ -1430,7 +1437,7 @@ Public Class frm1010
 
             okToAdd = False
 
-            If Not SearchExistingState(odbcDR("COL_STATE").ToString) Then
+            If Not NoOpenRowForState(odbcDR("COL_STATE").ToString) Then
                 okToAdd = True
             End If
 
@@ -1455,7 +1462,7 @@ Public Class frm1010
 
             End If
 
-            If Not txtRecords.Text = Nothing AndAlso (Val(txtRecords.Text) > 0 And (DataGridView1.Rows.Count > Val(txtRecords.Text))) Then
+            If Not txtRecords.Text = Nothing AndAlso (Val(txtRecords.Text) > 0 And (numTotalRecords >= Val(txtRecords.Text))) Then
                 Exit While
             End If
 
@@ -1500,14 +1507,14 @@ Public Class frm1010
 
             okToAdd = False
 
-            If Not SearchExistingState(odbcDR("COL_STATE").ToString) Then
+            If Not NoOpenRowForState(odbcDR("COL_STATE").ToString) Then
                 okToAdd = True
             End If
 
             If okToAdd = True Then
 
                 For I As Integer = 0 To 49
-                    ' For this award column 1 holds the VP number. SearchExistingState treats a
+                    ' For this award column 1 holds the VP number. NoOpenRowForState treats a
                     ' blank column 1 as "state still open", so the VP number must always be
                     ' written when a state is claimed.
                     If DataGridView1.Item(0, I).Value.ToString.Trim = odbcDR("COL_STATE").ToString.Trim Then
@@ -1526,7 +1533,7 @@ Public Class frm1010
 
             End If
 
-            If Not txtRecords.Text = Nothing AndAlso (Val(txtRecords.Text) > 0 And (DataGridView1.Rows.Count > Val(txtRecords.Text))) Then
+            If Not txtRecords.Text = Nothing AndAlso (Val(txtRecords.Text) > 0 And (numTotalRecords >= Val(txtRecords.Text))) Then
                 Exit While
             End If
 
@@ -1714,7 +1721,7 @@ Public Class frm1010
 
     End Sub
 
-    Private Sub frmMain_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
+    Private Sub frm1010_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
 
         If Me.WindowState <> FormWindowState.Minimized Then
 
@@ -1794,7 +1801,7 @@ Public Class frm1010
     ''' the state and whose column 1 is still blank. The WAS routines fill column 1 when they claim
     ''' a state, so the first accepted contact for each state wins.
     ''' </summary>
-    Private Function SearchExistingState(ByVal strState As String) As Boolean
+    Private Function NoOpenRowForState(ByVal strState As String) As Boolean
 
         Dim strString As String = Nothing
 
@@ -1911,9 +1918,9 @@ Public Class frm1010
     End Sub
     Private Sub txtRecords_KeyPress(sender As Object, e As KeyPressEventArgs)
 
-        ' Accepts only digits and backspace (Chr(8)), so the records box holds a whole number or
+        ' Accepts only digits and backspace (vbBack), so the records box holds a whole number or
         ' nothing.
-        If ("0123456789" & Chr(8)).IndexOf(e.KeyChar) = -1 Then
+        If ("0123456789" & vbBack).IndexOf(e.KeyChar) = -1 Then
             e.Handled = True
         End If
     End Sub

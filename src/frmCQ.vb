@@ -23,16 +23,23 @@ Public Class frmCQ
         ' what is already in the grid.
         configureGrid()
 
-        ' Option Compare Text makes these string comparisons case-insensitive.
-        If cmbAwards.Items(cmbAwards.SelectedIndex) = "CQ DX Award" Then
-            processCQDX()
-        ElseIf cmbAwards.Items(cmbAwards.SelectedIndex) = "CQ DX Field Award" Then
-            processCQDXField()
-        ElseIf cmbAwards.Items(cmbAwards.SelectedIndex) = "USA-CA Award" Then
-            processUSACA()
-        ElseIf cmbAwards.Items(cmbAwards.SelectedIndex) = "WAZ" Then
-            processCQWAZ()
-        End If
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            ' Option Compare Text makes these string comparisons case-insensitive.
+            If cmbAwards.Items(cmbAwards.SelectedIndex) = "CQ DX Award" Then
+                processCQDX()
+            ElseIf cmbAwards.Items(cmbAwards.SelectedIndex) = "CQ DX Field Award" Then
+                processCQDXField()
+            ElseIf cmbAwards.Items(cmbAwards.SelectedIndex) = "USA-CA Award" Then
+                processUSACA()
+            ElseIf cmbAwards.Items(cmbAwards.SelectedIndex) = "WAZ" Then
+                processCQWAZ()
+            End If
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
 
     End Sub
     Private Sub cmbAwards_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbAwards.SelectedIndexChanged
@@ -436,7 +443,7 @@ Public Class frmCQ
                         System.Windows.Forms.Application.DoEvents()
 
                         If txtRecords.Text <> Nothing Then
-                            If Val(txtRecords.Text) > 0 And Me.DataGridView1.Rows.Count > (Val(txtRecords.Text)) Then
+                            If Val(txtRecords.Text) > 0 And recAdded >= (Val(txtRecords.Text)) Then
                                 ' Exit While leaves both the For and the While, so the limit check
                                 ' ends the whole scan.
                                 Exit While
@@ -559,7 +566,7 @@ Public Class frmCQ
     ''' Returns False when a row for this state still has an empty column 2, and True when no such
     ''' open row exists.
     ''' </summary>
-    Private Function SearchExistingState(strState As String) As Boolean
+    Private Function NoOpenRowForState(strState As String) As Boolean
 
         'Search for Existing record...
 
@@ -581,8 +588,8 @@ Public Class frmCQ
 
     Private Sub txtRecords_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtRecords.KeyPress
 
-        ' Only digits and backspace (Chr(8)) are accepted, so Val reads a plain count.
-        If InStr("0123456789" & Chr(8), e.KeyChar) = 0 Then e.Handled = True
+        ' Only digits and backspace (vbBack) are accepted, so Val reads a plain count.
+        If InStr("0123456789" & vbBack, e.KeyChar) = 0 Then e.Handled = True
 
     End Sub
 

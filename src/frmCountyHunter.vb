@@ -70,17 +70,24 @@ Public Class frmCountyHunter
         ADIFRecords = Nothing
         configureGrid(cmbAwards.SelectedIndex)
         DataGridView1.Refresh()
-        'If the selected combo box value is "AllUSCounties" then process all US counties
-        If cmbAwards.Items(cmbAwards.SelectedIndex).ToString.ToLower = "all us counties worked" Then
-            processAllCountiesWorked()
-        Else
-            ' addCounties must run first. processCounties only fills columns 1 to 4 of rows
-            ' already in the grid and never adds a row, so a county that addCounties did not list
-            ' stays out of the result.
-            addCounties(DataGridView1, stateAbbr(cmbAwards.Items(cmbAwards.SelectedIndex).ToString.ToLower))
-            DataGridView1.Refresh()
-            processCounties(stateAbbr(cmbAwards.Items(cmbAwards.SelectedIndex).ToString.ToLower))
-        End If
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            'If the selected combo box value is "AllUSCounties" then process all US counties
+            If cmbAwards.Items(cmbAwards.SelectedIndex).ToString.ToLower = "all us counties worked" Then
+                processAllCountiesWorked()
+            Else
+                ' addCounties must run first. processCounties only fills columns 1 to 4 of rows
+                ' already in the grid and never adds a row, so a county that addCounties did not list
+                ' stays out of the result.
+                addCounties(DataGridView1, stateAbbr(cmbAwards.Items(cmbAwards.SelectedIndex).ToString.ToLower))
+                DataGridView1.Refresh()
+                processCounties(stateAbbr(cmbAwards.Items(cmbAwards.SelectedIndex).ToString.ToLower))
+            End If
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
     End Sub
     Private Sub cmbAwards_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbAwards.SelectedIndexChanged
         configureGrid(cmbAwards.SelectedIndex)
@@ -217,6 +224,7 @@ Public Class frmCountyHunter
         Dim iPercent As Long = 0
         Dim iCount As Long = 0
         Dim theState_St As String = Nothing
+        Dim iFilled As Long = 0
         Dim objReader As OdbcDataReader
         Dim addRecord As Boolean = False
         ' Build the SQL
@@ -249,6 +257,7 @@ Public Class frmCountyHunter
                         ' under Option Compare Text, so addCounties must write column 0 in that
                         ' same form.
                         If DataGridView1(0, i).Value.ToString.Trim = theState_St Then
+                            If String.IsNullOrEmpty(Convert.ToString(DataGridView1(1, i).Value)) Then iFilled += 1
                             DataGridView1(1, i).Value = objReader("COL_CALL").ToString.Trim
                             DataGridView1(2, i).Value = convertADIFDate(objReader("COL_QSO_DATE").ToString)
                             DataGridView1(3, i).Value = objReader("COL_BAND").ToString.Trim
@@ -261,10 +270,10 @@ Public Class frmCountyHunter
                 End If
                 'Bail out if we have displayed the number of records that we wanted to see
                 If txtRecords.Text <> Nothing Then
-                    ' Here Rows.Count already holds every county row from addCounties, so the
-                    ' limit is compared with the number of counties listed, not with the number
-                    ' filled in.
-                    If Val(txtRecords.Text) > 0 And DataGridView1.Rows.Count > Val(txtRecords.Text) Then
+                    ' Rows.Count already holds every county row from addCounties, so the limit
+                    ' is compared with the number of counties filled in, not with the number
+                    ' listed.
+                    If Val(txtRecords.Text) > 0 And iFilled >= Val(txtRecords.Text) Then
                         Exit Do
                     End If
                 End If
@@ -285,7 +294,7 @@ Public Class frmCountyHunter
     ''' (width 120), Band at 140, Mode at 270, Power at 400 (width 150), QSL at 560 and Operator at
     ''' 700.
     ''' </summary>
-    Private Sub frmCountryHunter_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub frmCountyHunter_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         If Not Me.WindowState = FormWindowState.Minimized Then
             'Maximized or normal
             'Top Groupboxes

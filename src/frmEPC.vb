@@ -51,19 +51,26 @@ Public Class frmEPC
         ' Configure the grid
         configureGrid()
 
-        ' Items(SelectedIndex) needs a selection; Populate_Awards selects index 0 at load.
-        Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
-            Case "WACPA - Worked All Continents PSK Awards"
-                ADIFTitle = "EPC - Worked all Continents"
-                processEpcContinents()
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            ' Items(SelectedIndex) needs a selection; Populate_Awards selects index 0 at load.
+            Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
+                Case "WACPA - Worked All Continents PSK Awards"
+                    ADIFTitle = "EPC - Worked all Continents"
+                    processEpcContinents()
 
-            Case "ESPANA - Spanish PSK Award Series"
-                ADIFTitle = "EPC - Spanish PSK Award Series"
-                processEpcEspana()
+                Case "ESPANA - Spanish PSK Award Series"
+                    ADIFTitle = "EPC - Spanish PSK Award Series"
+                    processEpcEspana()
 
-            Case Else
+                Case Else
 
-        End Select
+            End Select
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
 
     End Sub
 
@@ -715,8 +722,8 @@ Public Class frmEPC
         Dim cmdContact As New Odbc.OdbcCommand(strSQL, odbcConn)
         Dim drContact As Odbc.OdbcDataReader = cmdContact.ExecuteReader()
 
-        ' Any exception ends the whole pass. Rows filled so far stay, and the error goes only to
-        ' the debug log.
+        ' Any exception ends the whole pass. Rows filled so far stay, and the error goes to the
+        ' debug log and is shown to the user.
         Try
 
             ' Read Records one at a time - We have to read all records
@@ -755,6 +762,7 @@ Public Class frmEPC
 
         Catch ex As Exception
             writeDebug("frmEPC : processEpcEspana : Error -> " & ex.Message, True)
+            MessageBox.Show(ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Finally
             drContact.Close()
@@ -828,6 +836,7 @@ Public Class frmEPC
 
         Catch ex As Exception
             writeDebug("frmEPC : processEpcEspana : Error -> " & ex.Message, True)
+            MessageBox.Show(ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Finally
             drContact.Close()
@@ -841,7 +850,7 @@ Public Class frmEPC
     ''' Lays out the form by hand on every resize. Skipped while minimized, so the grid is not sized
     ''' from the minimized window's dimensions.
     ''' </summary>
-    Private Sub frmMain_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
+    Private Sub frmEPC_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
         ' ===============================================================================================
         ' Capture the Form resizings
         ' ===============================================================================================
@@ -931,7 +940,7 @@ Public Class frmEPC
         txtRecords.Clear()
     End Sub
 
-    Private Function SearchExistingState(strState As String) As Boolean
+    Private Function NoOpenRowForState(strState As String) As Boolean
         ' ===============================================================================================
         ' Lookup existing state is unworked - Read through the grid - If state found then check to see
         ' if the column 2 has a value.  If it has one then don't add it.

@@ -29,13 +29,20 @@ Public Class frmRAC
         ADIFRecords = Nothing
         configureGrid()
 
-        Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
-            Case "Canadaward" : processCanadaward()
-            Case "Provincial Capitals" : processProvincialCapitals()
-            Case "Seaway Award"
-            Case "Trans Canada"
-            Case "Worked All RAC" : processWARAC()
-        End Select
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            Select Case cmbAwards.Items(cmbAwards.SelectedIndex)
+                Case "Canadaward" : processCanadaward()
+                Case "Provincial Capitals" : processProvincialCapitals()
+                Case "Seaway Award"
+                Case "Trans Canada"
+                Case "Worked All RAC" : processWARAC()
+            End Select
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
 
     End Sub
 
@@ -79,7 +86,7 @@ Public Class frmRAC
                 DataGridView1.Columns.Add("band", "Band")
                 DataGridView1.Columns.Add("mode", "Mode")
                 DataGridView1.Columns.Add("date", "Date")
-                ' processCanadaward and SearchExistingState match COL_STATE against column 0 of
+                ' processCanadaward and NoOpenRowForState match COL_STATE against column 0 of
                 ' these rows, so column 0 must hold the province code.
                 addProvinces(DataGridView1)
 
@@ -181,7 +188,7 @@ Public Class frmRAC
                 Dim theDate As String = dr("COL_QSO_DATE")
 
                 ' check whether the state still needs a contact
-                If Not SearchExistingState(dr("COL_STATE").ToString) Then
+                If Not NoOpenRowForState(dr("COL_STATE").ToString) Then
                     foundEntry = True
                 End If
 
@@ -221,8 +228,8 @@ Public Class frmRAC
                 If txtRecords.Text <> Nothing Then
 
                     ' Val returns 0 for non-numeric text, so 0 turns the limit off. The limit is
-                    ' compared with the grid's row count.
-                    If Val(txtRecords.Text) > 0 And DataGridView1.Rows.Count > Val(txtRecords.Text) Then
+                    ' compared with the number of province rows filled.
+                    If Val(txtRecords.Text) > 0 And recordsMatched >= Val(txtRecords.Text) Then
                         Exit Do
                     End If
 
@@ -464,7 +471,7 @@ Public Class frmRAC
 
     End Sub
 
-    Private Sub frmMain_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub frmRAC_Resize(sender As Object, e As EventArgs) Handles Me.Resize
 
         ' A minimized form reports a very small size, and the offsets below would then give a
         ' negative grid height.
@@ -567,7 +574,7 @@ Public Class frmRAC
     ''' Returns False only when the state has a row whose band cell is still empty, that is, when it
     ''' still needs a contact. A state that is already filled, or has no row, returns True.
     ''' </summary>
-    Private Function SearchExistingState(ByVal strState As String) As Boolean
+    Private Function NoOpenRowForState(ByVal strState As String) As Boolean
 
         Dim curBand As String = Nothing
 

@@ -21,9 +21,16 @@ Public Class frmYb6DxCom
 
         configureGrid(cmbAwards.SelectedIndex)
 
-        If cmbAwards.SelectedItem = "President Award (3 Mode)" Then
-            processPresident3Mode()
-        End If
+        btnProcess.Enabled = False
+        cmbAwards.Enabled = False
+        Try
+            If cmbAwards.SelectedItem = "President Award (3 Mode)" Then
+                processPresident3Mode()
+            End If
+        Finally
+            btnProcess.Enabled = True
+            cmbAwards.Enabled = True
+        End Try
 
     End Sub
 
@@ -72,6 +79,7 @@ Public Class frmYb6DxCom
         Dim foundRecords As Long = countRecords(False)
         Dim iRecords As Long = Nothing
         Dim rowCount As Long = 0
+        Dim iFilled As Long = 0
         Dim addRecord As Boolean = False
 
         ' Only contacts with a non-empty value in yb6dxField are read, and the form's filters are
@@ -96,6 +104,7 @@ Public Class frmYb6DxCom
                     ' Option Compare Text makes these mode tests case-insensitive. SSB, AM and FM
                     ' count as phone, CW stands alone, and every other mode falls to data/digital.
                     If rsRecord("COL_MODE") = "SSB" Or rsRecord("COL_MODE").ToString = "AM" Or rsRecord("COL_MODE").ToString = "FM" Then
+                        If String.IsNullOrEmpty(Convert.ToString(DataGridView1.Item(1, 0).Value)) Then iFilled += 1
                         DataGridView1.Item(1, 0).Value = rsRecord("COL_MODE").ToString
                         DataGridView1.Item(2, 0).Value = rsRecord("COL_QSO_DATE").ToString
                         DataGridView1.Item(3, 0).Value = rsRecord("COL_CALL").ToString
@@ -103,12 +112,14 @@ Public Class frmYb6DxCom
                         DataGridView1.Item(5, 0).Value = rsRecord("COL_BAND").ToString
                     Else
                         If rsRecord("COL_MODE") = "CW" Then
+                            If String.IsNullOrEmpty(Convert.ToString(DataGridView1.Item(1, 1).Value)) Then iFilled += 1
                             DataGridView1.Item(1, 1).Value = rsRecord("COL_MODE").ToString
                             DataGridView1.Item(2, 1).Value = rsRecord("COL_QSO_DATE").ToString
                             DataGridView1.Item(3, 1).Value = rsRecord("COL_CALL").ToString
                             DataGridView1.Item(4, 1).Value = rsRecord("COL_NAME").ToString
                             DataGridView1.Item(5, 1).Value = rsRecord("COL_BAND").ToString
                         Else
+                            If String.IsNullOrEmpty(Convert.ToString(DataGridView1.Item(1, 2).Value)) Then iFilled += 1
                             DataGridView1.Item(1, 2).Value = rsRecord("COL_MODE").ToString
                             DataGridView1.Item(2, 2).Value = rsRecord("COL_QSO_DATE").ToString
                             DataGridView1.Item(3, 2).Value = rsRecord("COL_CALL").ToString
@@ -127,10 +138,10 @@ Public Class frmYb6DxCom
                 End If
 
                 ' Blank text equals Nothing in VB and Val gives 0 for non-numeric text, so either
-                ' case means no limit. With a limit of 10 the loop stops once the grid holds 11
-                ' rows.
+                ' case means no limit. The three mode rows are already listed, so the limit is
+                ' compared with the number of them filled in.
                 If txtRecords.Text <> Nothing And Val(txtRecords.Text) > 0 Then
-                    If DataGridView1.Rows.Count > Val(txtRecords.Text) Then
+                    If iFilled >= Val(txtRecords.Text) Then
                         Exit Do
                     End If
                 End If
@@ -161,7 +172,7 @@ Public Class frmYb6DxCom
     ''' order. groupQSL is not moved and keeps its designer position, which groupOperator is placed
     ''' against.
     ''' </summary>
-    Private Sub frmTemplate_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub frmYb6DxCom_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         If Me.WindowState <> FormWindowState.Minimized Then
             DataGridView1.Top = 100
             ' A form 800 high leaves the grid 650 high, starting 100 from the top.
@@ -251,7 +262,7 @@ Public Class frmYb6DxCom
     ''' meaning the state is not yet filled. No match also returns True. The loop stops one short of
     ''' the last row to skip the new-row line.
     ''' </summary>
-    Private Function SearchExistingState(strState As String) As Boolean
+    Private Function NoOpenRowForState(strState As String) As Boolean
         Dim i As Integer = Nothing
         Dim existingState As String = Nothing
 
@@ -559,7 +570,7 @@ Public Class frmYb6DxCom
     ''' The form is shown and maximized before the awards are filled, so the grid is built at its
     ''' resized width.
     ''' </summary>
-    Private Sub frmTemplate_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmYb6DxCom_Load(sender As Object, e As EventArgs) Handles Me.Load
         setMainMenu("template")
         Me.Show()
         Me.WindowState = FormWindowState.Maximized
