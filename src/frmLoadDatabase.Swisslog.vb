@@ -31,7 +31,7 @@ Partial Public Class frmLoadDatabase
         Catch ex As Exception
             writeDebug($"frmLoadDatabase : syncSwisslog : Error opening database -> {ex.Message}", True)
             MessageBox.Show(ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            tempConn.Dispose()
+            tempConn.Close()
             Exit Sub
         End Try
         ' The contacts table is emptied here, after the source file has opened.

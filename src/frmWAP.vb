@@ -513,9 +513,7 @@ Public Class frmWAP
             reader.Close()
         End If
         Finally
-            If reader IsNot Nothing AndAlso Not reader.IsClosed Then
-                reader.Close()
-            End If
+            If reader IsNot Nothing Then reader.Close()
         End Try
 
         ' Adds a final short row for leftovers, e.g. 12 values make two full rows and a row of 2.

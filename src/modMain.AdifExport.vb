@@ -180,7 +180,7 @@ Partial Module modMain
             writeDebug("modMain : loadADIFData : Error -> " & ex.Message, True)
             MessageBox.Show(ex.Message, "Award Tracker - Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            If ord IsNot Nothing AndAlso Not ord.IsClosed Then ord.Close()
+            If ord IsNot Nothing Then ord.Close()
         End Try
 
         oCmd.Dispose()

@@ -371,8 +371,6 @@ Partial Module modMain
                 thisGrid.Rows.Add(thisLine, "", "", "")
             End If
         Loop
-        objReader.Close()
-        objReader.Dispose()
         End Using
         Return True
     End Function

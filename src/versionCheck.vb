@@ -155,8 +155,6 @@ Public Class versionCheck
             Using dataFile As New IO.FileStream((My.Computer.FileSystem.SpecialDirectories.Temp & "\atversion.txt"), FileMode.OpenOrCreate, FileAccess.Write)
 
             dataFile.Write(buffer, 0, numBytesRead)
-            responseStream.Close()
-            dataFile.Close()
             End Using
             End Using
 

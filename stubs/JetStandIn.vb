@@ -154,8 +154,6 @@ Namespace JetStandIn
     End Module
 
     Public Class Connection
-        Implements IDisposable
-
         Public Property ConnectionString As String
         Friend Inner As DbConnection
         Friend IsSQLite As Boolean
@@ -185,10 +183,6 @@ Namespace JetStandIn
                 Inner.Dispose()
                 Inner = Nothing
             End If
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Close()
         End Sub
 
         ''' <summary>The "Tables" collection: one row a table, restricted by name (restrictions(2)).</summary>
@@ -293,11 +287,5 @@ Namespace JetStandIn
         Public Sub Dispose() Implements IDisposable.Dispose
             Close()
         End Sub
-
-        Public ReadOnly Property IsClosed As Boolean
-            Get
-                Return r.IsClosed
-            End Get
-        End Property
     End Class
 End Namespace
