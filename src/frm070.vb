@@ -1216,8 +1216,9 @@ Public Class frm070
 
         End Try
 
-        ' This line is outside the Try, so it runs even when the empty Catch has ended the scan
-        ' early.
+        ' These lines are outside the Try, so they run even when the empty Catch has ended the
+        ' scan early.
+        odbcReader.Close()
         frmMain.statusPBar.Value = 100
 
     End Sub
@@ -1536,6 +1537,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_DXCC").ToString.Trim = "112" Then
                     writeDebug("frm070: process070SouthAmerican: DXCC 112 Match: Chile", True)
                     If DataGridView1.Item(1, 3).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: process070SouthAmerican: Data for DXCC 112 Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 3).Value = modADIF.convertADIFDate(sDate)
                         DataGridView1.Item(2, 3).Value = modADIF.convertADIFTime(tTime)

@@ -1286,7 +1286,7 @@ Public Class frm1010
 
             If frmMain.TenTenIgnoreUsedListsToolStripMenuItem.Checked = True Then
                 okToAdd = True
-            ElseIf SearchUsed("BAR", odbcDR("COL_TEN_TEN").ToString.Trim, Nothing) = False Then
+            ElseIf SearchUsed("MOBILE", odbcDR("COL_TEN_TEN").ToString.Trim, Nothing) = False Then
                 okToAdd = True
             End If
 
@@ -1842,9 +1842,9 @@ Public Class frm1010
             End If
 
             ' These branches test the combo position, not its text, so they depend on the order in
-            ' Populate_Awards: 0 Bar, 2 Counties, 3 Countries, 4 CW, 5 Digital, 8 WPX, 9 VP
-            ' Contact. The column read in each branch must be the one configureGrid gave that
-            ' award's key: 10-10 number, county, country, prefix or VP number.
+            ' Populate_Awards: 0 Bar, 2 Counties, 3 Countries, 4 CW, 5 Digital, 6 Mobile Contact,
+            ' 8 WPX, 9 VP Contact. The column read in each branch must be the one configureGrid
+            ' gave that award's key: 10-10 number, county, country, prefix or VP number.
             If cmbAwards.SelectedIndex = 0 Then
                 strTableName = "bar_used"
                 strFieldName = "col_ten_ten"
@@ -1865,6 +1865,10 @@ Public Class frm1010
                 strTableName = "digital_used"
                 strFieldName = "col_ten_ten"
                 strValue = DataGridView1.Item(2, I).Value
+            ElseIf cmbAwards.SelectedIndex = 6 Then
+                strTableName = "mobile_used"
+                strFieldName = "col_ten_ten"
+                strValue = DataGridView1.Item(1, I).Value
             ElseIf cmbAwards.SelectedIndex = 8 Then
                 strTableName = "wpx_used"
                 strFieldName = "col_pfx"

@@ -1096,8 +1096,8 @@ Public Class frmARRL
         writeDebug("frmARRL : DataGridView1_CellDoubleClick : Started : Cell -> " & e.ColumnIndex.ToString & ", " & e.RowIndex.ToString, True)
         Dim strSql As String
         ' The contact list opens for any cell when 5 Band Worked All States is selected. For the
-        ' other awards it opens only when column 1 of the clicked row is empty.
-        If Not (cmbAwards.Items(cmbAwards.SelectedIndex) <> "5 Band Worked All States" And DataGridView1(1, e.RowIndex).Value.ToString.Trim <> Nothing) Then
+        ' other awards it opens only when column 1 of the clicked row is filled, that is, worked.
+        If cmbAwards.Items(cmbAwards.SelectedIndex) = "5 Band Worked All States" OrElse Convert.ToString(DataGridView1(1, e.RowIndex).Value).Trim <> Nothing Then
             strSql = Nothing
             ' frmShowMore is reused for each double-click, so its rows and columns are cleared
             ' before the new list is built.

@@ -317,7 +317,7 @@ Partial Public Class frmLoadDatabase
                     Application.DoEvents()
 
 
-                Loop Until objReader.EndOfStream
+                Loop Until objReader.EndOfStream And InStr(allFields.ToUpper, "<EOR>", CompareMethod.Text) = 0
 
                 objReader.Close()
 

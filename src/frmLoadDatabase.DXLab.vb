@@ -70,7 +70,7 @@ Partial Public Class frmLoadDatabase
                         "','" & fixString(odbcReader1.Item("RST_Rcvd").ToString) & "'" & _
                         ",'" & fixString(odbcReader1.Item("RST_Sent")) & _
                         "','" & fixString(odbcReader1.Item("State")) & _
-                        "','" & convertToAdifDate(odbcReader1.Item("QSLSDATE")) & "'" & _
+                        "'," & convertToAdifDate(odbcReader1.Item("QSLSDATE")) & _
                         "," & convertToAdifDate(odbcReader1.Item("QSLRDATE")) & _
                         "," & fixPower(numbersOnly(odbcReader1.Item("TX_Power"))) & _
                         ",'" & convertToAdifTime(odbcReader1.Item("QSO_Begin")) & "'" & _

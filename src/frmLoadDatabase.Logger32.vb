@@ -327,7 +327,7 @@ Partial Public Class frmLoadDatabase
                     End If
 
                     Application.DoEvents()
-                Loop Until objReader.EndOfStream
+                Loop Until objReader.EndOfStream And InStr(adifTotalRecord.ToUpper, "<EOR>", CompareMethod.Text) = 0
 
                 objReader.Close()
             Catch ex As Exception

@@ -397,7 +397,7 @@ Partial Public Class frmLoadDatabase
 
                         Application.DoEvents()
 
-                    Loop Until dataStream.EndOfStream
+                    Loop Until dataStream.EndOfStream And InStr(fileData.ToUpper, "<EOR>", CompareMethod.Text) = 0
 
                     dataStream.Close()
 

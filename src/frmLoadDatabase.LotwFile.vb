@@ -328,7 +328,7 @@ Partial Public Class frmLoadDatabase
                         lblPercent.Text = Math.Round((totalData / ProgressBar1.Maximum) * 100).ToString & "%"
                     End If
                     Application.DoEvents()
-                Loop Until sr.EndOfStream
+                Loop Until sr.EndOfStream And InStr(strData.ToUpper, "<EOR>") = 0
                 sr.Close()
 
             Catch ex As Exception

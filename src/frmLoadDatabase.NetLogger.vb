@@ -339,7 +339,7 @@ Partial Public Class frmLoadDatabase
                     End If
 
                     Application.DoEvents() ' Easy on the pedal...
-                Loop Until sr.EndOfStream ' Next record
+                Loop Until sr.EndOfStream And InStr(bigSTR.ToUpper(), "<EOR>", CompareMethod.Text) = 0 ' Next record
                 sr.Close()
             Catch ex As Exception
                 writeDebug("frmLoadDatabase : syncNetLoggerFile : Error -> " & ex.Message, True)

@@ -47,8 +47,9 @@ Partial Public Class frmMain
                             writeDebug("frmMain : FixedWidthDisplayedFieldsToolStripMenuItem_Click : Exporting Column -> " & CStr(cols), True)
                             writeDebug("frmMain : FixedWidthDisplayedFieldsToolStripMenuItem_Click : Exporting Cell Value -> " & printDataGridView.Item(cols, rows).Value & "".ToString(), True)
                             ' Concatenating with "" turns a Nothing cell value into an empty
-                            ' string, so createFixedWidth always gets a string.
-                            outputString = outputString & createFixedWidth(printDataGridView.Item(cols, rows).Value & "".ToString, adifGetFixedWidthLength("CALL"))
+                            ' string, so createFixedWidth always gets a string. Each column takes
+                            ' the width of the ADIF field it is named for, without any COL_ prefix.
+                            outputString = outputString & createFixedWidth(printDataGridView.Item(cols, rows).Value & "".ToString, adifGetFixedWidthLength(Replace(printDataGridView.Columns(cols).Name, "COL_", "")))
                         Next cols
 
                         outputString = outputString & vbCrLf

@@ -61,13 +61,18 @@ Module modBackup
         If rkey.ValueCount > 0 Then
             strValueNames = rkey.GetValueNames()
             For nCounter = 0 To rkey.ValueCount - 1
+                ' A multi-string value is written as its strings joined by commas and a binary
+                ' value as its bytes in hex, such as 01-FF, so their data is kept.
+                Dim regValue As Object = rkey.GetValue(strValueNames(nCounter))
+                If TypeOf regValue Is String() Then regValue = String.Join(",", CType(regValue, String()))
+                If TypeOf regValue Is Byte() Then regValue = BitConverter.ToString(CType(regValue, Byte()))
                 ' An empty or Nothing subkey name writes the value name alone. The literal "\\" is
                 ' two backslashes in Visual Basic, so subkey Settings with value Theme gives
                 ' "[Settings\\Theme]=...".
                 If thisSubKey <> Nothing Then
-                    writeRegBackup(thisSubKey & "\\" & strValueNames(nCounter), rkey.GetValue(strValueNames(nCounter)).ToString, True)
+                    writeRegBackup(thisSubKey & "\\" & strValueNames(nCounter), regValue.ToString, True)
                 Else
-                    writeRegBackup(strValueNames(nCounter), rkey.GetValue(strValueNames(nCounter)).ToString, True)
+                    writeRegBackup(strValueNames(nCounter), regValue.ToString, True)
                 End If
             Next
         End If

@@ -222,13 +222,13 @@ Partial Module modMain
             WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "url Digital Modes File", "http://www.telreno.com/awdtrk/awdtrk-digital-modes.txt")
         End If
         If ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "url Update File", sErr) = vbNullString Then
-            WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "url Update File", "http://www.telreno.com/awdtrk/download/AwardTracker.msi")
+            WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "url Update File", "https://www.telreno.com/awdtrk/download/AwardTracker.msi")
             'used for update to 3.170
-        ElseIf ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "url Update File", sErr) = "http://www.telreno.com/awdtrk/download/AwardTracker2.msi" Then
-            ' Reached only when a value is present and equals one specific older installer
-            ' address. Any other stored address is left as it is. The value is read again for this
+        ElseIf ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "url Update File", sErr) = "http://www.telreno.com/awdtrk/download/AwardTracker2.msi" Or ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "url Update File", sErr) = "http://www.telreno.com/awdtrk/download/AwardTracker.msi" Then
+            ' Reached only when a value is present and equals one of the older plain-http installer
+            ' addresses. Any other stored address is left as it is. The value is read again for this
             ' test rather than reused from the emptiness check.
-            WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "url Update File", "http://www.telreno.com/awdtrk/download/AwardTracker.msi")
+            WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "url Update File", "https://www.telreno.com/awdtrk/download/AwardTracker.msi")
         End If
         If ReadRegValue(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker", "url Internet Check", sErr) = vbNullString Then
             WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, "SOFTWARE\TELRENO\Award Tracker\", "url Internet Check", "http://www.evvivik.com")

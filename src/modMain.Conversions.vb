@@ -291,7 +291,7 @@ Partial Module modMain
             ' and Nothing is returned.
             Dim minutes As Integer = Val(cString(1))
 
-            newString = degree.ToString & "." & Math.Round((minutes / 60), 0).ToString
+            newString = (degree + minutes / 60).ToString(Globalization.CultureInfo.InvariantCulture)
 
         Catch ex As Exception
             writeDebug("modMain : convertDXLabCoordinate : Error -> " & ex.Message)
@@ -380,9 +380,9 @@ Partial Module modMain
         Dim tempFreq As String = frequency
         Dim fCount As Int32 = countCharacters(frequency, ".")
 
-        ' Only a dot-free value between 0 and 450 is divided by 1,000,000. A value with exactly
-        ' one dot, or outside that range, passes through unchanged.
-        If fCount = 0 And (Val(frequency) > 0) And (Val(frequency) < 450) Then
+        ' Only a dot-free value of 450 or more, a frequency in Hz, is divided by 1,000,000. A
+        ' value with exactly one dot, or a smaller one already in MHz, passes through unchanged.
+        If fCount = 0 And (Val(frequency) >= 450) Then
             ' Change frequency to mhz
             tempFreq = (frequency / 1000 / 1000).ToString
         ElseIf fCount > 1 Then

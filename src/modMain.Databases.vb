@@ -298,7 +298,7 @@ Partial Module modMain
         ElseIf award = "VPBAR" Then
             dbstr = "SELECT COUNT(*) AS recCount FROM vp_used WHERE COL_TEN_TEN_VP = ?"
         ElseIf award = "MOBILE" Then
-            dbstr = "SELECT COUNT(*) AS recCount FROM mobile_used WHERE COL_TEN_TEN_VP = ?"
+            dbstr = "SELECT COUNT(*) AS recCount FROM mobile_used WHERE COL_TEN_TEN = ?"
         ElseIf award = "AAC" Then
             dbstr = "SELECT COUNT(*) AS recCount FROM aac_used WHERE col_call = ?"
         Else

@@ -87,15 +87,19 @@ Public Class AdifSyncTests
         Assert.Equal("England|7|40M", Row("G4XY", "COL_COUNTRY,COL_FREQ,COL_BAND"))
     End Sub
 
-    ''' <summary>An LF-ended log with one field a line loads to its last record in each ADIF reader.</summary>
+    ''' <summary>An LF-ended log with one field a line, or with all its records on one line, loads to its last record in each ADIF reader.</summary>
     <Theory>
-    <InlineData("ADIF File", "lastADIFFile")>
-    <InlineData("ADIF - LOTW", "lastLOTWFile")>
-    <InlineData("NetLogger", "lastNetLogger")>
-    <InlineData("Logger32", "lastLogger32")>
-    Public Sub LfEndedLogLoadsEveryRecord(program As String, setting As String)
+    <InlineData("ADIF File", "lastADIFFile", False)>
+    <InlineData("ADIF - LOTW", "lastLOTWFile", False)>
+    <InlineData("NetLogger", "lastNetLogger", False)>
+    <InlineData("Logger32", "lastLogger32", False)>
+    <InlineData("ADIF File", "lastADIFFile", True)>
+    <InlineData("ADIF - LOTW", "lastLOTWFile", True)>
+    <InlineData("NetLogger", "lastNetLogger", True)>
+    <InlineData("Logger32", "lastLogger32", True)>
+    Public Sub LfEndedLogLoadsEveryRecord(program As String, setting As String, oneLine As Boolean)
         Dim records As String() = Enumerable.Range(1, 5).Select(Function(i) "<CALL:4>K" & i & "AB <QSO_DATE:8>2023011" & i & " <BAND:3>20M <APP_LOGGER32_QSO_NUMBER:1>" & i & " <EOR>").ToArray()
-        Ui.StartWithLog(program, setting, Ui.WriteFile("log.adi", "Test log" & vbLf & "<EOH>" & vbLf & OneFieldALine(records)))
+        Ui.StartWithLog(program, setting, Ui.WriteFile("log.adi", "Test log" & vbLf & "<EOH>" & vbLf & If(oneLine, String.Concat(records) & vbLf, OneFieldALine(records))))
         Assert.Equal(5, Count())
     End Sub
 
@@ -115,7 +119,7 @@ Public Class AdifSyncTests
 
     ''' <summary>
     ''' Logger32 at start: user fields and the Lat/Lon fields the settings name go to their columns,
-    ''' and with the ADIF audit trail on (LF-ended, one field a line), the audit file's new QSO is added and its deleted one removed.
+    ''' and with the ADIF audit trail on (LF-ended, one field a line, the deletion on the line that ends the new QSO), the audit file's new QSO is added and its deleted one removed.
     ''' </summary>
     <Fact>
     Public Sub Logger32LoadsAtStartAndAppliesTheAuditTrail()
@@ -124,8 +128,8 @@ Public Class AdifSyncTests
                                      Malformed,
                                      "<CALL:4>G4XY <QSO_DATE:8>20230116 <BAND:3>40M <APP_LOGGER32_QSO_NUMBER:1>2 <EOR>")
         File.WriteAllText(Path.Combine(folder, "ADIF audit trail.txt"),
-                          OneFieldALine("<CALL:5>JA1AA <QSO_DATE:8>20230117 <TIME_ON:4>0915 <BAND:3>15M <APP_LOGGER32_QSO_NUMBER:1>3 <EOR>",
-                                        "<CALL:4>G4XY <APP_LOGGER32_QSO_NUMBER:1>2 <APP_QSO_DELETED:1>Y <EOR>"))
+                          OneFieldALine("<CALL:5>JA1AA <QSO_DATE:8>20230117 <TIME_ON:4>0915 <BAND:3>15M <APP_LOGGER32_QSO_NUMBER:1>3 <EOR>").TrimEnd(CChar(vbLf)) &
+                          "<CALL:4>G4XY <APP_LOGGER32_QSO_NUMBER:1>2 <APP_QSO_DELETED:1>Y <EOR>" & vbLf)
         Ui.StartWithLog("Logger32", "lastLogger32", log, "Logger32 Path", folder, "Logger32 Enable ADIF audit trail", "Y")
         Assert.Equal(2, Count())
         Assert.Equal("1|20230115|083200|084005|20M|OMISS|N040 12.000", Row("K1ABC", "COL_PRIMARY_KEY,COL_QSO_DATE,COL_TIME_ON,COL_TIME_OFF,COL_BAND,COL_USER_DEFINED_0,COL_LAT"))

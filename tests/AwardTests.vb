@@ -160,16 +160,24 @@ Public Class AwardTests
               {"5 Band Worked All States", "AK | KL7AA |  |  |  | ", "CA |  |  | K6AA |  | ", "CT |  |  | W1AW |  | ", "FL |  |  | W4PSK |  | ", "HI |  | KH6BB |  |  | ", "OR | W7XX/M |  |  |  | "})
 
         Dim shown As String = Nothing
-        Ui.Run(Sub()
-                   Ui.WhenShown(Function() AT.Forms.frmShowMore,
-                                Sub(more)
-                                    shown = more.Text & vbLf & Grid(more)
-                                    more.Close()
-                                End Sub)
-                   ' CT is row 6 of the state list and 20M is column 3.
-                   GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.Controls.Find("DataGridView1", True)(0), {New DataGridViewCellEventArgs(3, 6)})
-               End Sub)
+        Dim doubleClick = Sub(col As Integer, row As Integer)
+                              shown = Nothing
+                              Ui.Run(Sub()
+                                         Ui.WhenShown(Function() AT.Forms.frmShowMore,
+                                                      Sub(more)
+                                                          shown = more.Text & vbLf & Grid(more)
+                                                          more.Close()
+                                                      End Sub)
+                                         GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.Controls.Find("DataGridView1", True)(0), {New DataGridViewCellEventArgs(col, row)})
+                                     End Sub)
+                          End Sub
+        ' CT is row 6 of the state list and 20M is column 3.
+        doubleClick(3, 6)
         Assert.Equal("All Contacts for CT on 20M" & vbLf & "CT | 2020-01-01 | W1AW | 20M | CW | Y | ", shown)
+        ' A worked continent's row lists its contacts too.
+        Process(frm, "Worked All Continents")
+        doubleClick(0, 0)
+        Assert.Equal("All Contacts for AF" & vbLf & "AF | 2020-01-10 | ZS6AA | 12M | CW |  | ", shown)
 
         Ui.Run(Sub() Award_Tracker.modMain.WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, Ui.SettingsKey & "\Award Urls\ARRL\", "Worked All States", "http://127.0.0.1:9/was"))
         Process(frm, "Worked All States", Sub() CType(frm, frmARRL).btnAwardUrl.PerformClick())
@@ -259,6 +267,12 @@ Public Class AwardTests
               {"17/17M", "1 | 17M | 2020-01-09 | 09:00 | JA1ZZ"},
               {"30/30M", "1 | 30M | 2020-01-11 | 11:00 | LU1AA"},
               {"QRP Tri-Band", "2020-01-07 | 18:00 | VE7YY | 20M"})
+
+        ' A Chile contact goes into the South American award's export like the other countries.
+        Ui.OpenLog(Ui.WriteFile("chile.adi", "<EOH>" & Q("CALL", "CE3AA", "BAND", "20M", "MODE", "PSK31", "QSO_DATE", "20200120", "TIME_ON", "1200", "DXCC", "112", "COUNTRY", "Chile", "CONT", "SA", "QSL_RCVD", "Y", "LOTW_QSL_RCVD", "Y")))
+        Dim frm = Open(Function(m) m.ClubToolStripMenuItem, Function() AT.Forms.frm070)
+        Assert.Contains("CE3AA", Process(frm, "South American PSK31"))
+        Assert.Equal(Ui.Contacts("COL_PRIMARY_KEY")(0) & "|", Ui.RunGet(Function() modMain.ADIFRecords))
     End Sub
 
     ''' <summary>The EPC form, opened by its toolbar button (PSK preset).</summary>

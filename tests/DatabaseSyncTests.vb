@@ -54,6 +54,7 @@ Public Class DatabaseSyncTests
         Ui.OpenLog(db)
         Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|090500|15M|FT8|Japan", "K1ABC|20210307|143200|20M|SSB|USA")
         Assert.Equal({"Y"}, Ui.Contacts("COL_LOTW_QSL_SENT", "K1ABC"))
+        Assert.Equal({"41.7166666666667|72.7333333333333"}, Ui.Contacts("COL_LAT, COL_LON", "K1ABC"))
     End Sub
 
     <Fact>
@@ -85,12 +86,15 @@ Public Class DatabaseSyncTests
         Dim db As String = NewDb("commcat.mdb",
             Table("MainLog", "Call Tx_Frequency Rx_Frequency Mode His_RST His_Name His_Email His_URL His_Age Time_Start Time_End QTH State County Country Continent QSL_Note DXCC IOTA Gridsquare CQZone ITUZone WPX_Prefix ten_ten Contest_ID His_Power TX_Power Beam_Heading Comment Band Propagation_Mode Sat_Name Sat_Mode QSL_Address QSL_Received QSL_Sent QSL_Received_Via QSL_Sent_Via"),
             "INSERT INTO MainLog (Call, Band, Mode, Country, Tx_Frequency, Time_Start, Time_End, CQZone, QSL_Received, QSL_Received_Via, QSL_Sent_Via) VALUES ('K1ABC', '20M', 'SSB', 'United States', '14.250', '2021-03-07 14:32:00', '2021-03-07 14:40:00', '5', 'Y', 'LoTW', 'eQSL')",
-            "INSERT INTO MainLog (Call, Band, Mode, Country, Tx_Frequency, Time_Start, Time_End) VALUES ('DL1XYZ', '40M', 'CW', 'Germany', '7.010', '2020-12-31 23:59:00', '2021-01-01 00:05:00')",
+            "INSERT INTO MainLog (Call, Band, Mode, Country, Tx_Frequency, Time_Start, Time_End) VALUES ('DL1XYZ', '40M', 'CW', 'Germany', '7010000', '2020-12-31 23:59:00', '2021-01-01 00:05:00')",
             "INSERT INTO MainLog (Call, Band, Mode, Time_Start) VALUES ('JA1AAA', '15M', 'FT8', '2019-01-02 09:05:00')")
         Ui.StartWithLog("CommCat")
         Ui.OpenLog(db)
         Loaded("DL1XYZ|20201231|235900|40M|CW|Germany", "JA1AAA|20190102|090500|15M|FT8|", "K1ABC|20210307|143200|20M|SSB|United States")
         Assert.Equal({"Y|N"}, Ui.Contacts("COL_EQSL_QSL_SENT, COL_EQSL_QSL_RCVD", "K1ABC"))
+        ' A dot-free frequency is in Hz, one with a dot in MHz.
+        Assert.Equal({"7.01"}, Ui.Contacts("COL_FREQ", "DL1XYZ"))
+        Assert.Equal({"14.25"}, Ui.Contacts("COL_FREQ", "K1ABC"))
     End Sub
 
     <Fact>

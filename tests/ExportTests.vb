@@ -39,7 +39,7 @@ Public Class ExportTests
     ''' <summary>
     ''' Each export menu writes the award just run: ADIF and CSV (All fields) the 80 records of the
     ''' second run alone, the displayed-fields exports every grid row, empty cells included, and the
-    ''' fixed-width file no header left from the 10-10 form.
+    ''' fixed-width file no header left from the 10-10 form and each column in its field's width.
     ''' </summary>
     <Fact>
     Public Sub EachExportWritesTheAwardJustRun()
@@ -68,8 +68,8 @@ Public Class ExportTests
         Ui.Run(Sub() Award_Tracker.modADIF.adifLoadFields())
         Dim fixedWidth As String() = Export(Function() Forms.frmMain.FixedWidthDisplayedFieldsToolStripMenuItem, "wpx.txt")
         Assert.Equal(80, fixedWidth.Length)
-        Assert.All(fixedWidth, Sub(line) Assert.Equal(7 * 13, line.Length))
-        Assert.Equal("80           K9AB         20M          CW                        2020-01-01   K9           ", fixedWidth(79))
+        Assert.All(fixedWidth, Sub(line) Assert.Equal(13 + 6 + 5 * 10, line.Length))
+        Assert.Equal("80        K9AB         20M   CW                  2020-01-01K9        ", fixedWidth(79))
 
         ' WAS - Summary leaves cells of its spacer and summary rows empty.
         Ui.Run(Sub()
@@ -114,6 +114,9 @@ Public Class ExportTests
     <Fact>
     Public Sub BackupZipsTheDataFolderAndTheSettings()
         Ui.StartProgram(New Dictionary(Of String, String) From {{"First Run", "No"}, {"LogProgram", "ADIF File"}})
+        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Ui.SettingsKey, True)
+            key.SetValue("Binary Value", New Byte() {1, 255})
+        End Using
         Dim zip As String = Nothing
         For i As Integer = 1 To 2
             zip = Path.Combine(dir, $"backup{i}.zip")
@@ -127,6 +130,7 @@ Public Class ExportTests
             Using reader As New StreamReader(archive.GetInputStream(archive.GetEntry("registry.bkp")))
                 Dim settings As String = reader.ReadToEnd()
                 Assert.Single(settings.Split({vbCrLf}, StringSplitOptions.None), "[LogProgram]=ADIF File")
+                Assert.Contains("[Binary Value]=01-FF" & vbCrLf, settings)
             End Using
         End Using
         Assert.True(Ui.RunGet(Function() Award_Tracker.modMain.tableExists("aac_used")))

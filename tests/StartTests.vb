@@ -47,5 +47,6 @@ Public Class StartTests
         Assert.Equal(0.0, Ui.RunGet(Function() CDbl(Award_Tracker.modMain.countRecords())))
         Assert.True(Ui.RunGet(Function() Award_Tracker.modMain.tableExists("aac_used")))
         Assert.True(Ui.RunGet(Function() Award_Tracker.My.MyProject.Forms.frmConfigure.Visible))
+        Assert.StartsWith("https://", Ui.Setting("url Update File"))
     End Sub
 End Class

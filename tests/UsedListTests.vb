@@ -13,7 +13,7 @@ Public Class UsedListTests
     Private Sub StartWithLog(ParamArray extra As String())
         Dim log As String = "Award Tracker test log<EOH>" & vbCrLf
         For Each q As String() In {({"K1AA", "101", "United States"}), ({"JA1BB", "102", "Japan"}), ({"5N1CC", "103", "Nigeria"}),
-                                   ({"W2DD", "104", "United States"}), ({"VE3EE", "105", "Canada"})}
+                                   ({"W2DD/M", "104", "United States"}), ({"VE3EE", "105", "Canada"})}
             log &= "<CALL:" & q(0).Length & ">" & q(0) & "<TEN_TEN:3>" & q(1) & "<COUNTRY:" & q(2).Length & ">" & q(2) &
                 "<BAND:3>10M<MODE:3>SSB<QSO_DATE:8>20200105<TIME_ON:4>1200<EOR>" & vbCrLf
         Next
@@ -41,7 +41,7 @@ Public Class UsedListTests
 
     ''' <summary>
     ''' 10-10 Bar: Add to Used List stores the run's numbers, View and Export show them, the next run
-    ''' skips them, Ignore Used Lists brings them back, Clear Used Lists empties the table.
+    ''' skips them, Ignore Used Lists brings them back, Clear Used Lists empties the table; Mobile Contact's Add fills its own list.
     ''' </summary>
     <Fact>
     Public Sub TenTenBarUsedListAddViewExportSkipIgnoreClear()
@@ -81,6 +81,18 @@ Public Class UsedListTests
         Ui.Run(Sub() Forms.frmMain.TenTenClearUsedListsToolStripMenuItem.PerformClick())
         Assert.Contains("Award Tracker: The 10-10 Bar Awards used list has been cleared.", Ui.Messages)
         Assert.Equal(0, Ui.RunGet(Function() Award_Tracker.modMain.countUsed("BAR")))
+
+        ' Mobile Contact: Add stores the run's numbers in the mobile list, which its next run skips.
+        Ui.Answers.Enqueue("Yes")
+        Ui.Run(Sub()
+                   Forms.frmMain.TenTenIgnoreUsedListsToolStripMenuItem.PerformClick()
+                   Forms.frm1010.cmbAwards.SelectedItem = "Mobile Contact Award"
+                   Forms.frm1010.btnProcess.PerformClick()
+                   Forms.frmMain.TenTenAddtoUsedListToolStripMenuItem.PerformClick()
+               End Sub)
+        Assert.Equal(1, Ui.RunGet(Function() Award_Tracker.modMain.countUsed("MOBILE")))
+        Ui.Run(Sub() Forms.frm1010.btnProcess.PerformClick())
+        Assert.Equal("", Column(grid, 1))
     End Sub
 
     ''' <summary>
