@@ -933,6 +933,7 @@ Public Class frm070
                 If odbcReader("COL_DXCC").ToString.Trim = "66" Then
                     writeDebug("frm070: processCentralAmerica: DXCC 66 Match: Belize", True)
                     If DataGridView1.Item(1, 0).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: processCentralAmerica: Data for DXCC 66 Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 0).Value = modADIF.convertADIFDate(sDate)
                         DataGridView1.Item(2, 0).Value = modADIF.convertADIFTime(tTime)
@@ -945,6 +946,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_DXCC").ToString.Trim = "308" Then
                     writeDebug("frm070: processCentralAmerica: DXCC 308 Match: Costa Rica", True)
                     If DataGridView1.Item(1, 1).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: processCentralAmerica: Data for DXCC 308 Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 1).Value = modADIF.convertADIFDate(sDate)
                         DataGridView1.Item(2, 1).Value = modADIF.convertADIFTime(tTime)
@@ -957,6 +959,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_DXCC").ToString.Trim = "74" Then
                     writeDebug("frm070: processCentralAmerica: DXCC 74 Match: El Salvador", True)
                     If DataGridView1.Item(1, 2).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: processCentralAmerica: Data for DXCC 74 Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 2).Value = modADIF.convertADIFDate(sDate)
                         DataGridView1.Item(2, 2).Value = modADIF.convertADIFTime(tTime)
@@ -969,6 +972,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_DXCC").ToString.Trim = "76" Then
                     writeDebug("frm070: processCentralAmerica: DXCC Match: 76", True)
                     If DataGridView1.Item(1, 3).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: processCentralAmerica: Data for DXCC 76 Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 3).Value = modADIF.convertADIFDate(sDate)
                         DataGridView1.Item(2, 3).Value = modADIF.convertADIFTime(tTime)
@@ -981,6 +985,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_DXCC").ToString.Trim = "80" Then
                     writeDebug("frm070: processCentralAmerica: DXCC Match: 80", True)
                     If DataGridView1.Item(1, 4).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: processCentralAmerica: Data for DXCC 80 Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 4).Value = modADIF.convertADIFDate(sDate)
                         DataGridView1.Item(2, 4).Value = modADIF.convertADIFTime(tTime)
@@ -993,6 +998,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_DXCC").ToString.Trim = "86" Then
                     writeDebug("frm070: processCentralAmerica: DXCC Match: 86", True)
                     If DataGridView1.Item(1, 5).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: processCentralAmerica: Data for DXCC 86 Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 5).Value = modADIF.convertADIFDate(sDate)
                         DataGridView1.Item(2, 5).Value = modADIF.convertADIFTime(tTime)
@@ -1005,6 +1011,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_DXCC").ToString.Trim = "88" Then
                     writeDebug("frm070: processCentralAmerica: DXCC Match: 88", True)
                     If DataGridView1.Item(1, 6).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: processCentralAmerica: Data for DXCC 88 Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 6).Value = modADIF.convertADIFDate(sDate)
                         DataGridView1.Item(2, 6).Value = modADIF.convertADIFTime(tTime)
@@ -1070,6 +1077,7 @@ Public Class frm070
                 If odbcReader("COL_DXCC").ToString.Trim = "291" And odbcReader("COL_STATE").ToString.Trim = "CA" Then
                     writeDebug("frm070: process070ChinaClipper: Match: California", True)
                     If DataGridView1.Item(1, 0).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: process070ChinaClipper: Data for California Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 0).Value = modADIF.convertADIFDate(sDate)
                         DataGridView1.Item(2, 0).Value = modADIF.convertADIFTime(tTime)
@@ -1082,6 +1090,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_DXCC").ToString.Trim = "110" Then
                     writeDebug("frm070: process070ChinaClipper: DXCC 110 Match: Hawaii", True)
                     If DataGridView1.Item(1, 1).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: process070ChinaClipper: Data for DXCC 110 Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 1).Value = modADIF.convertADIFDate(sDate)
                         DataGridView1.Item(2, 1).Value = modADIF.convertADIFTime(tTime)
@@ -1094,6 +1103,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_DXCC").ToString.Trim = "339" Then
                     writeDebug("frm070: process070ChinaClipper: DXCC 339 Match: Japan", True)
                     If DataGridView1.Item(1, 2).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: process070ChinaClipper: Data for DXCC 339 Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 2).Value = modADIF.convertADIFDate(sDate)
                         DataGridView1.Item(2, 2).Value = modADIF.convertADIFTime(tTime)
@@ -1106,6 +1116,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_DXCC").ToString.Trim = "386" Then
                     writeDebug("frm070: process070ChinaClipper: DXCC 386 Match: Taiwan", True)
                     If DataGridView1.Item(1, 3).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: process070ChinaClipper: Data for DXCC 386 Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 3).Value = modADIF.convertADIFDate(sDate)
                         DataGridView1.Item(2, 3).Value = modADIF.convertADIFTime(tTime)
@@ -1118,6 +1129,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_DXCC").ToString.Trim = "375" Then
                     writeDebug("frm070: process070ChinaClipper: DXCC 375 Match: Philippines", True)
                     If DataGridView1.Item(1, 4).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: process070ChinaClipper: Data for DXCC 375 Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 4).Value = modADIF.convertADIFDate(sDate)
                         DataGridView1.Item(2, 4).Value = modADIF.convertADIFTime(tTime)
@@ -1194,6 +1206,7 @@ Public Class frm070
                 ' Holes are 1 to 18 and map to rows 0 to 17. A 0 from an unknown grid or a missing
                 ' file fails the range test, which keeps nHole - 1 from indexing row -1.
                 If nHole >= 1 AndAlso nHole <= 18 AndAlso DataGridView1.Item(1, nHole - 1).Value = Nothing Then
+                    addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                     DataGridView1.Item(1, nHole - 1).Value = modADIF.convertADIFDate(dDate)
                     DataGridView1.Item(2, nHole - 1).Value = modADIF.convertADIFTime(tTime)
                     DataGridView1.Item(3, nHole - 1).Value = odbcReader("COL_CALL").ToString.Trim
@@ -2197,6 +2210,7 @@ Public Class frm070
                 If odbcReader("COL_STATE").ToString.Trim = "WA" And odbcReader("COL_DXCC").ToString.Trim = "150" Then
                     writeDebug("frm070: process070WkdAllOz: State Match: WA", True)
                     If DataGridView1.Item(1, 0).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: process070WkdAllOz: Data for State WA Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 0).Value = odbcReader("COL_CALL").ToString.Trim
                         DataGridView1.Item(2, 0).Value = odbcReader("COL_BAND").ToString.Trim
@@ -2210,6 +2224,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_STATE").ToString.Trim = "SA" And odbcReader("COL_DXCC").ToString.Trim = "150" Then
                     writeDebug("frm070: process070WkdAllOz: State Match: SA", True)
                     If DataGridView1.Item(1, 1).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: process070WkdAllOz: Data for State SA Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 1).Value = odbcReader("COL_CALL").ToString.Trim
                         DataGridView1.Item(2, 1).Value = odbcReader("COL_BAND").ToString.Trim
@@ -2223,6 +2238,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_STATE").ToString.Trim = "QLD" And odbcReader("COL_DXCC").ToString.Trim = "150" Then
                     writeDebug("frm070: process070WkdAllOz: State Match: QLD", True)
                     If DataGridView1.Item(1, 2).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: process070WkdAllOz: Data for State QLD Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 2).Value = odbcReader("COL_CALL").ToString.Trim
                         DataGridView1.Item(2, 2).Value = odbcReader("COL_BAND").ToString.Trim
@@ -2236,6 +2252,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_STATE").ToString.Trim = "NSW" And odbcReader("COL_DXCC").ToString.Trim = "150" Then
                     writeDebug("frm070: process070WkdAllOz: State Match: NSW", True)
                     If DataGridView1.Item(1, 3).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: process070WkdAllOz: Data for State NSW Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 3).Value = odbcReader("COL_CALL").ToString.Trim
                         DataGridView1.Item(2, 3).Value = odbcReader("COL_BAND").ToString.Trim
@@ -2249,6 +2266,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_STATE").ToString.Trim = "VIC" And odbcReader("COL_DXCC").ToString.Trim = "150" Then
                     writeDebug("frm070: process070WkdAllOz: State Match: VIC", True)
                     If DataGridView1.Item(1, 4).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: process070WkdAllOz: Data for State VIC Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 4).Value = odbcReader("COL_CALL").ToString.Trim
                         DataGridView1.Item(2, 4).Value = odbcReader("COL_BAND").ToString.Trim
@@ -2262,6 +2280,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_STATE").ToString.Trim = "TAS" And odbcReader("COL_DXCC").ToString.Trim = "150" Then
                     writeDebug("frm070: process070WkdAllOz: State Match: TAS", True)
                     If DataGridView1.Item(1, 5).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: process070WkdAllOz: Data for State TAS Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 5).Value = odbcReader("COL_CALL").ToString.Trim
                         DataGridView1.Item(2, 5).Value = odbcReader("COL_BAND").ToString.Trim
@@ -2275,6 +2294,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_STATE").ToString.Trim = "NT" And odbcReader("COL_DXCC").ToString.Trim = "150" Then
                     writeDebug("frm070: process070WkdAllOz: State Match: NT", True)
                     If DataGridView1.Item(1, 6).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: process070WkdAllOz: Data for State NT Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 6).Value = odbcReader("COL_CALL").ToString.Trim
                         DataGridView1.Item(2, 6).Value = odbcReader("COL_BAND").ToString.Trim
@@ -2288,6 +2308,7 @@ Public Class frm070
                 ElseIf odbcReader("COL_STATE").ToString.Trim = "ACT" And odbcReader("COL_DXCC").ToString.Trim = "150" Then
                     writeDebug("frm070: process070WkdAllOz: State Match: ACT", True)
                     If DataGridView1.Item(1, 7).Value = Nothing Then
+                        addToExport(odbcReader("COL_PRIMARY_KEY").ToString)
                         writeDebug("frm070: process070WkdAllOz: Data for State ACT Exist: NO -> Adding", True)
                         DataGridView1.Item(1, 7).Value = odbcReader("COL_CALL").ToString.Trim
                         DataGridView1.Item(2, 7).Value = odbcReader("COL_BAND").ToString.Trim

@@ -250,7 +250,8 @@ Public Class AwardTests
     <Fact>
     Public Sub Club070Awards()
         StartLog(False)
-        Check(Open(Function(m) m.ClubToolStripMenuItem, Function() AT.Forms.frm070),
+        Dim frm = Open(Function(m) m.ClubToolStripMenuItem, Function() AT.Forms.frm070)
+        Check(frm,
               {"WALC-NA - Worked All Left Coast North America", "AK | KL7AA | 10M | 2020-01-04", "BC | VE7YY | 20M | 2020-01-07"},
               {"Lower 48", "FL | 2020-01-18 | 04:00 | W4PSK | 20M"},
               {"Alaska", "AK | 2020-01-04 | 15:00 | KL7AA | 10M"},
@@ -268,9 +269,12 @@ Public Class AwardTests
               {"30/30M", "1 | 30M | 2020-01-11 | 11:00 | LU1AA"},
               {"QRP Tri-Band", "2020-01-07 | 18:00 | VE7YY | 20M"})
 
-        ' A Chile contact goes into the South American award's export like the other countries.
+        ' The contacts an award lists go into its export: Central-America's, and a Chile contact in
+        ' the South American award like the other countries.
+        Process(frm, "Central-America")
+        Assert.Equal(Ui.Contacts("COL_PRIMARY_KEY", "TI2AA")(0) & "|", Ui.RunGet(Function() modMain.ADIFRecords))
         Ui.OpenLog(Ui.WriteFile("chile.adi", "<EOH>" & Q("CALL", "CE3AA", "BAND", "20M", "MODE", "PSK31", "QSO_DATE", "20200120", "TIME_ON", "1200", "DXCC", "112", "COUNTRY", "Chile", "CONT", "SA", "QSL_RCVD", "Y", "LOTW_QSL_RCVD", "Y")))
-        Dim frm = Open(Function(m) m.ClubToolStripMenuItem, Function() AT.Forms.frm070)
+        frm = Open(Function(m) m.ClubToolStripMenuItem, Function() AT.Forms.frm070)
         Assert.Contains("CE3AA", Process(frm, "South American PSK31"))
         Assert.Equal(Ui.Contacts("COL_PRIMARY_KEY")(0) & "|", Ui.RunGet(Function() modMain.ADIFRecords))
     End Sub
