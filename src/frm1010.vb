@@ -499,6 +499,7 @@ Public Class frm1010
         ElseIf (cmbAwards.Items(cmbAwards.SelectedIndex) = "Meet the Volunteers") Then
             frmMain.TenTenUsedToolStripMenuItem.Enabled = False
             groupQSL.Enabled = False
+            txtRecords.Text = Nothing
         ElseIf cmbAwards.Items(cmbAwards.SelectedIndex) = "Mobile Contact Award" Then
             frmMain.TenTenUsedToolStripMenuItem.Enabled = True
             If countUsed("MOBILE") < 100 Then

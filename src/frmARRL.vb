@@ -355,17 +355,16 @@ Public Class frmARRL
                 ' becomes "20M". A band with no column returns 0, the State column, whose cell is
                 ' never empty, so such contacts are skipped.
                 colOffset = findColumn(sqlReader("COL_BAND").ToString.ToUpper)
-                ' findRow also returns 0 when the state is not found, which is the same index as
-                ' the first state row.
+                ' findRow returns -1 when the state has no row, and such contacts are skipped.
                 rowOffset = findRow(sqlReader("COL_STATE").ToString.ToUpper)
 
                 writeDebug("frmARRL : processARRL5WAS : thisColumn -> " & colOffset, True)
                 writeDebug("frmARRL : processARRL5WAS : thisRow -> " & rowOffset, True)
-                writeDebug("frmARRL : processARRL5WAS : Cell Value -> " & DataGridView1(colOffset, rowOffset).Value, True)
+                If rowOffset >= 0 Then writeDebug("frmARRL : processARRL5WAS : Cell Value -> " & DataGridView1(colOffset, rowOffset).Value, True)
 
                 ' An unset or empty cell means the state and band pair is still open. Only the
                 ' first contact for each pair is kept.
-                If DataGridView1(colOffset, rowOffset).Value = Nothing Then
+                If rowOffset >= 0 AndAlso DataGridView1(colOffset, rowOffset).Value = Nothing Then
                     addRecord = True
                 End If
                 writeDebug("frmARRL : processARRL5WAS : addRecord -> " & addRecord.ToString, True)
@@ -809,20 +808,19 @@ Public Class frmARRL
                     ' is unset.
                     For i = 0 To DataGridView1.Rows.Count - 2
                         writeDebug("frmARRL : processFFMA : Checking current grid value -> " & DataGridView1(0, i).Value.ToString.Trim, True)
-                        writeDebug("frmARRL : processFFMA : Current db Gridsquare value -> " & sqlReader("COL_GRIDSQUARE").ToString.Trim.Substring(0, 4), True)
+                        writeDebug("frmARRL : processFFMA : Current db Gridsquare value -> " & Mid(sqlReader("COL_GRIDSQUARE").ToString.Trim, 1, 4), True)
                         ' A match overwrites the row each time, so the last matching contact read
-                        ' is the one shown. recordFound counts matching contacts, not distinct
-                        ' grids, and can exceed the number of grids. A COL_GRIDSQUARE shorter than
-                        ' 4 characters makes Substring throw, which ends the run through the
-                        ' Catch.
-                        If DataGridView1(0, i).Value.ToString.Trim = sqlReader("COL_GRIDSQUARE").ToString.Trim.Substring(0, 4) Then
+                        ' is the one shown. recordFound counts a grid when its row is first
+                        ' filled. Mid gives a COL_GRIDSQUARE shorter than 4 characters whole, and
+                        ' it matches no grid.
+                        If DataGridView1(0, i).Value.ToString.Trim = Mid(sqlReader("COL_GRIDSQUARE").ToString.Trim, 1, 4) Then
                             writeDebug("frmARRL : processFFMA : Match Found -> YES", True)
+                            If DataGridView1(1, i).Value = Nothing Then recordFound += 1
                             addToExport(sqlReader("COL_PRIMARY_KEY").ToString)
                             DataGridView1(1, i).Value = convertADIFDate(bDate)
                             DataGridView1(2, i).Value = sqlReader("COL_CALL").ToString.Trim
                             DataGridView1(3, i).Value = UCase(sqlReader("COL_BAND").ToString.Trim)
                             DataGridView1(4, i).Value = sqlReader("COL_MODE").ToString.Trim
-                            recordFound += 1
                         Else
                             writeDebug("frmARRL : processFFMA : Match Found -> NO", True)
                         End If
@@ -1008,7 +1006,7 @@ Public Class frmARRL
 
     ''' <summary>
     ''' Searches one column, column 0 by default, case-insensitively, and skips the new-row line. It
-    ''' returns 0 when not found, the same value as a match on the first row.
+    ''' returns -1 when not found.
     ''' </summary>
     Private Function findRow(ByVal text As String, Optional column As Integer = 0) As Integer
         'function used to locate row in int grid -> 5 band was award
@@ -1024,7 +1022,7 @@ Public Class frmARRL
             End If
         Next
         writeDebug("frmARRL : findRow : Row -> Not Found", True)
-        Return 0
+        Return -1
     End Function
 
     Private Sub txtRecords_KeyPress(sender As Object, e As KeyPressEventArgs)

@@ -67,7 +67,7 @@ Partial Public Class frmLoadDatabase
                         intFSize = intFSize + 2
                     End If
 
-                    allFields = allFields & strLine
+                    allFields = allFields & strLine & vbCrLf
                     writeDebug("frmLoadDatabase : syncADIFFile : Current Data String -> " & allFields, True)
 
                     'Start Import

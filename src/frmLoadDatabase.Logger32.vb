@@ -57,8 +57,9 @@ Partial Public Class frmLoadDatabase
                         currentTotal = currentTotal + 2
                     End If
                     ' Lines are collected until a full record is in the buffer, because one ADIF
-                    ' record may span several lines.
-                    adifTotalRecord = adifTotalRecord & adifRecord
+                    ' record may span several lines. The line break that ReadLine drops is put
+                    ' back, as a value's declared length counts it.
+                    adifTotalRecord = adifTotalRecord & adifRecord & vbCrLf
                     writeDebug("frmLoadDatabase : syncLogger32 : Current Data String -> " & adifTotalRecord, True)
                     If InStr(adifTotalRecord.ToUpper, "<EOH>", CompareMethod.Text) > 0 Then
                         ' Drops the header along with its marker. InStr is 1-based, so with

@@ -16,7 +16,7 @@ Partial Public Class frmLoadDatabase
 
         Dim audFile As FileInfo
         Dim foundDelete As Boolean
-        Dim foundDeletePrimaryKey As Short
+        Dim foundDeletePrimaryKey As Integer
         Dim sqlCmd As OdbcCommand
         Dim sqlFields As String
         Dim sqlString As String
@@ -105,7 +105,7 @@ Partial Public Class frmLoadDatabase
                             currentOffset += 2
                         End If
 
-                        fileData &= auditLine
+                        fileData &= auditLine & vbCrLf
 
                         writeDebug("frmLoadDatabase : syncLogger32AdifAudit : Current Data String -> " & fileData, True)
 
@@ -262,7 +262,7 @@ Partial Public Class frmLoadDatabase
                                     End If
                                     If adifField.Substring(4).ToUpper = "APP_LOGGER32_QSO_NUMBER" Then
                                         adifField = "COL_PRIMARY_KEY"
-                                        foundDeletePrimaryKey = CShort(Val(adifValue.Trim))
+                                        foundDeletePrimaryKey = CInt(Val(adifValue.Trim))
                                     End If
 
                                     If valBandFound = False Then

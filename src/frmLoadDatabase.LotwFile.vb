@@ -69,9 +69,10 @@ Partial Public Class frmLoadDatabase
                         totalData += 2
                     End If
 
-                    ' Lines are joined with no separator, so a record split across lines becomes
+                    ' Lines are joined with the line break that ReadLine drops put back, as a
+                    ' value's declared length counts it, so a record split across lines becomes
                     ' one string. Text after the last <EOR> carries over to the next pass.
-                    strData = strData & tmpFileRecord
+                    strData = strData & tmpFileRecord & vbCrLf
                     writeDebug("frmLoadDatabase : syncLOTWFile : Current Data String -> " & strData, True)
                     If InStr(strData.ToUpper, "<EOH>") > 0 Then
 

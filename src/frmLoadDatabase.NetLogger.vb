@@ -63,7 +63,7 @@ Partial Public Class frmLoadDatabase
                     If recordSTR Is Nothing = False Then pbarIndex += recordSTR.Length + 2 'Compensation for end of line characters
                     If recordSTR Is Nothing Then pbarIndex += 2
 
-                    bigSTR &= recordSTR
+                    bigSTR &= recordSTR & vbCrLf
                     writeDebug("frmLoadDatabase : syncNetLoggerFile : Current Data String -> " & bigSTR, True)
 
                     If InStr(bigSTR.ToUpper(), "<EOH>", CompareMethod.Text) > 0 Then

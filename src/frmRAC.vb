@@ -405,7 +405,7 @@ Public Class frmRAC
         cmd = New OdbcCommand(qry, odbcConn)
 
         qry = "SELECT * FROM contacts"
-        qry = qry & " WHERE COL_DXCC = '1' AND COL_TIME_ON >= #1998-07-01#"
+        qry = qry & " WHERE COL_DXCC = '1' AND COL_QSO_DATE >= 19980701"
 
         qry = qry & AddFilters(Me)
 
@@ -422,45 +422,44 @@ Public Class frmRAC
             Try
 
                 Dim x As Object = dr("COL_CALL").ToString.Trim
-                ' 0 means no grid row matched, and nothing is written for the record.
+                ' 0 means no grid row matched, and nothing is written for the record. A match
+                ' gives the 1-based number of its province's row, so row y - 1 is filled.
                 Dim y As Int16 = 0 ' points to location in grid to update
 
-                If x = "VO1" Or x = "VO2" Then
+                If x = "VO1RAC" Then
                     y = 1
-                ElseIf x = "VA2" Then
+                ElseIf x = "VO2RAC" Then
                     y = 2
                 ElseIf x = "VA1RAC" Or x = "VE1RAC" Then
                     y = 3
-                ElseIf x = "VA4" Then
+                ElseIf x = "VE9RAC" Then
                     y = 4
-                ElseIf x = "VA5" Then
+                ElseIf x = "VY2RAC" Then
                     y = 5
-                ElseIf x = "VA6" Then
+                ElseIf x = "VA2RAC" Or x = "VE2RAC" Then
                     y = 6
-                ElseIf x = "VA6" Then
+                ElseIf x = "VA3RAC" Or x = "VE3RAC" Then
                     y = 7
                 ElseIf x = "VE4RAC" Or x = "VA4RAC" Then
                     y = 8
-                ElseIf x = "VA6" Then
+                ElseIf x = "VA5RAC" Or x = "VE5RAC" Then
                     y = 9
-                ElseIf x = "VA6" Then
+                ElseIf x = "VA6RAC" Or x = "VE6RAC" Then
                     y = 10
-                ElseIf x = "VA6" Then
+                ElseIf x = "VA7RAC" Or x = "VE7RAC" Then
                     y = 11
-                ElseIf x = "VA6" Then
+                ElseIf x = "VE8RAC" Then
                     y = 12
-                ElseIf x = "VA6" Then
+                ElseIf x = "VY1RAC" Then
                     y = 13
-                ElseIf x = "VA6" Then
-                    y = 14
                 End If
 
                 ' populate the grid location
                 If y > 0 Then
-                    DataGridView1.Item(2, y).Value = dr("COL_CALL").ToString.Trim
-                    DataGridView1.Item(3, y).Value = dr("COL_CALL").ToString.Trim
-                    DataGridView1.Item(4, y).Value = dr("COL_CALL").ToString.Trim
-                    DataGridView1.Item(5, y).Value = dr("COL_CALL").ToString.Trim
+                    DataGridView1.Item(2, y - 1).Value = dr("COL_CALL").ToString.Trim
+                    DataGridView1.Item(3, y - 1).Value = convertADIFDate(dr("COL_QSO_DATE").ToString)
+                    DataGridView1.Item(4, y - 1).Value = dr("COL_BAND").ToString.Trim.ToUpper
+                    DataGridView1.Item(5, y - 1).Value = dr("COL_MODE").ToString.Trim.ToUpper
                 End If
 
             Catch ex As Exception
@@ -468,6 +467,8 @@ Public Class frmRAC
             End Try
 
         Loop
+
+        dr.Close()
 
     End Sub
 

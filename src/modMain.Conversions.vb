@@ -563,7 +563,9 @@ Partial Module modMain
             Dim bands = thisBand.Split(",")
             Dim returnBand As String = Nothing
             For Each band In bands
-                If Not band.EndsWith("M") Then
+                ' As for a single band, only a numeric part gets "M", so "20m" and "HF" are
+                ' kept as they are.
+                If band.Trim = "" OrElse IsNumeric(band) Then
                     band += "M"
                 End If
                 returnBand += band & ","

@@ -87,7 +87,7 @@ Public Class AdifSyncTests
         Assert.Equal("England|7|40M", Row("G4XY", "COL_COUNTRY,COL_FREQ,COL_BAND"))
     End Sub
 
-    ''' <summary>An LF-ended log with one field a line, or with all its records on one line, loads to its last record in each ADIF reader.</summary>
+    ''' <summary>An LF-ended log with one field a line, or with all its records on one line, loads to its last record in each ADIF reader, a comment's line break counted in its length.</summary>
     <Theory>
     <InlineData("ADIF File", "lastADIFFile", False)>
     <InlineData("ADIF - LOTW", "lastLOTWFile", False)>
@@ -98,9 +98,10 @@ Public Class AdifSyncTests
     <InlineData("NetLogger", "lastNetLogger", True)>
     <InlineData("Logger32", "lastLogger32", True)>
     Public Sub LfEndedLogLoadsEveryRecord(program As String, setting As String, oneLine As Boolean)
-        Dim records As String() = Enumerable.Range(1, 5).Select(Function(i) "<CALL:4>K" & i & "AB <QSO_DATE:8>2023011" & i & " <BAND:3>20M <APP_LOGGER32_QSO_NUMBER:1>" & i & " <EOR>").ToArray()
+        Dim records As String() = Enumerable.Range(1, 5).Select(Function(i) "<CALL:4>K" & i & "AB <COMMENT:11>first" & vbCrLf & "line <QSO_DATE:8>2023011" & i & " <BAND:3>20M <APP_LOGGER32_QSO_NUMBER:1>" & i & " <EOR>").ToArray()
         Ui.StartWithLog(program, setting, Ui.WriteFile("log.adi", "Test log" & vbLf & "<EOH>" & vbLf & If(oneLine, String.Concat(records) & vbLf, OneFieldALine(records))))
         Assert.Equal(5, Count())
+        Assert.Equal("20230115", Row("K5AB", "COL_QSO_DATE"))
     End Sub
 
     ''' <summary>Configure > Save syncs the chosen program's log again, NetLogger among them.</summary>
@@ -119,17 +120,17 @@ Public Class AdifSyncTests
 
     ''' <summary>
     ''' Logger32 at start: user fields and the Lat/Lon fields the settings name go to their columns,
-    ''' and with the ADIF audit trail on (LF-ended, one field a line, the deletion on the line that ends the new QSO), the audit file's new QSO is added and its deleted one removed.
+    ''' and with the ADIF audit trail on (LF-ended, one field a line, the deletion on the line that ends the new QSO), the audit file's new QSO, with a two-line comment, is added and its deleted one, numbered above 32767, removed.
     ''' </summary>
     <Fact>
     Public Sub Logger32LoadsAtStartAndAppliesTheAuditTrail()
         Dim folder As String = Ui.NewFolder()
         Dim log As String = WriteLog("<CALL:5>K1ABC <QSO_DATE:8>20230115 <TIME_ON:4>0832 <TIME_OFF:6>084005 <FREQ:6>14.074 <APP_LOGGER32_QSO_NUMBER:1>1 <APP_LOGGER32_USER_1:5>OMISS <APP_LOGGER32_LAT:11>N040 12.000 <EOR>",
                                      Malformed,
-                                     "<CALL:4>G4XY <QSO_DATE:8>20230116 <BAND:3>40M <APP_LOGGER32_QSO_NUMBER:1>2 <EOR>")
+                                     "<CALL:4>G4XY <QSO_DATE:8>20230116 <BAND:3>40M <APP_LOGGER32_QSO_NUMBER:5>40000 <EOR>")
         File.WriteAllText(Path.Combine(folder, "ADIF audit trail.txt"),
-                          OneFieldALine("<CALL:5>JA1AA <QSO_DATE:8>20230117 <TIME_ON:4>0915 <BAND:3>15M <APP_LOGGER32_QSO_NUMBER:1>3 <EOR>").TrimEnd(CChar(vbLf)) &
-                          "<CALL:4>G4XY <APP_LOGGER32_QSO_NUMBER:1>2 <APP_QSO_DELETED:1>Y <EOR>" & vbLf)
+                          OneFieldALine("<CALL:5>JA1AA <QSO_DATE:8>20230117 <COMMENT:11>first" & vbCrLf & "line <TIME_ON:4>0915 <BAND:3>15M <APP_LOGGER32_QSO_NUMBER:1>3 <EOR>").TrimEnd(CChar(vbLf)) &
+                          "<CALL:4>G4XY <APP_LOGGER32_QSO_NUMBER:5>40000 <APP_QSO_DELETED:1>Y <EOR>" & vbLf)
         Ui.StartWithLog("Logger32", "lastLogger32", log, "Logger32 Path", folder, "Logger32 Enable ADIF audit trail", "Y")
         Assert.Equal(2, Count())
         Assert.Equal("1|20230115|083200|084005|20M|OMISS|N040 12.000", Row("K1ABC", "COL_PRIMARY_KEY,COL_QSO_DATE,COL_TIME_ON,COL_TIME_OFF,COL_BAND,COL_USER_DEFINED_0,COL_LAT"))

@@ -182,6 +182,16 @@ Public Class AwardTests
         Ui.Run(Sub() Award_Tracker.modMain.WriteToRegistry(Microsoft.Win32.RegistryHive.CurrentUser, Ui.SettingsKey & "\Award Urls\ARRL\", "Worked All States", "http://127.0.0.1:9/was"))
         Process(frm, "Worked All States", Sub() CType(frm, frmARRL).btnAwardUrl.PerformClick())
         Assert.Equal("http://127.0.0.1:9/was", Ui.RunGet(Function() AT.Forms.frmWebBrowser.textUrl.Text))
+
+        ' A state with no row and a two-letter grid credit nothing, and a grid worked twice counts once.
+        Ui.OpenLog(Ui.WriteFile("more.adi", "<EOH>" &
+            Q("CALL", "W3DC", "BAND", "80M", "MODE", "CW", "QSO_DATE", "20200120", "STATE", "DC", "DXCC", "291", "QSL_RCVD", "Y", "LOTW_QSL_RCVD", "Y") &
+            Q("CALL", "W5AA", "BAND", "6M", "MODE", "SSB", "QSO_DATE", "20200121", "STATE", "TX", "DXCC", "291", "GRIDSQUARE", "EM", "QSL_RCVD", "Y", "LOTW_QSL_RCVD", "Y") &
+            Q("CALL", "W5BB", "BAND", "6M", "MODE", "SSB", "QSO_DATE", "20200122", "STATE", "TX", "DXCC", "291", "GRIDSQUARE", "EM10aa", "QSL_RCVD", "Y", "LOTW_QSL_RCVD", "Y") &
+            Q("CALL", "W5CC", "BAND", "6M", "MODE", "SSB", "QSO_DATE", "20200123", "STATE", "TX", "DXCC", "291", "GRIDSQUARE", "EM10", "QSL_RCVD", "Y", "LOTW_QSL_RCVD", "Y")))
+        Check(Open(Function(m) m.ARRLToolStripMenuItem, Function() AT.Forms.frmARRL),
+              {"5 Band Worked All States"},
+              {"Fred Fish Memorial Award", "EM10 | 2020-01-23 | W5CC | 6M | SSB", "Summary | Required | Found | Needed | ", " | 2 | 1 | 1 | "})
     End Sub
 
     <Fact>
@@ -229,7 +239,8 @@ Public Class AwardTests
     Public Sub TenTenAwards()
         StartLog(True)
         Dim ann As String = Anniversary & "-06-15", num As String = (Anniversary - 1963) & "77"
-        Check(Open(Function(m) m.Tool1010, Function() AT.Forms.frm1010),
+        Dim frm = CType(Open(Function(m) m.Tool1010, Function() AT.Forms.frm1010), frm1010)
+        Check(frm,
               {"Bar Awards", "1 | 44 | KL7AA |  | AK | 2020-01-04", "2 | 3003 | W7XX/M |  | OR | 2020-01-03", "3 | " & num & " | N0ANN |  | United States | " & ann, "Summary | Required | Found | Needed |  | ", " | 100 | 3 | 97 |  | "},
               {"Continents Award", "North America | 44 | KL7AA |  | Alaska | 2020-01-04", "Summary | Required | Found | Needed |  | ", " | 5 | 1 | 4 |  | "},
               {"Counties Award", "1 | W7XX/M | 3003 |  | OR, MULTNOMAH | 2020-01-03", "Summary | Required | Found | Needed |  | ", " | 100 | 1 | 99 |  | "},
@@ -244,6 +255,10 @@ Public Class AwardTests
               {"Worked All States (WAS) Award", "AK | KL7AA | 44 | , AK, USA | 2020-01-04", "OR | W7XX/M | 3003 | , OR, USA | 2020-01-03", "Summary | Required | Found | Needed | ", " | 50 | 2 | 48 | "},
               {"Meet the Volunteers", "1 | 44 | KL7AA |  | AK | 2020-01-04", "Summary | Required | Found | Needed |  | ", " | 1 | 1 | 0 |  | "},
               {"Anniversary QSO Party", "1 | " & num & " | N0ANN |  | United States | " & ann, "Summary | Required | Found | Needed |  | ", " |  | 1 | 0 |  | "})
+        ' Meet the Volunteers clears the limit an award before it set.
+        Process(frm, "Bar Awards")
+        Process(frm, "Meet the Volunteers")
+        Assert.Equal("", Ui.RunGet(Function() frm.txtRecords.Text))
     End Sub
 
     ''' <summary>The 070 Club form, opened by its Awards menu item (PSK31 and HF+6 preset).</summary>
@@ -379,6 +394,14 @@ Public Class AwardTests
                                                      End Sub)
             Assert.Equal(c.Item2, String.Join(",", grid.Split(CChar(vbLf)).Select(Function(l) l.Split("|"c)(6).Trim)))
         Next
+        ' A band list is checked as the box loses focus; lower-case m and named bands pass.
+        Ui.Messages.Clear()
+        Ui.Run(Sub()
+                   frm.textBand.Text = "6m;HF"
+                   GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.textBand, {EventArgs.Empty})
+               End Sub)
+        Assert.Equal("6m,HF", Ui.RunGet(Function() frm.textBand.Text))
+        Assert.Empty(Ui.Messages)
     End Sub
 
     ''' <summary>Without the 10-10 date, the VP date or the OMISS field, the award shows the form's own message and opens Configure.</summary>
